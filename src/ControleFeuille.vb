@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Runtime.CompilerServices
 Imports DAO
 
@@ -893,28 +893,28 @@ Public Class ControleFeuille
 
         With FDME
 
-            If Anomalie_Score(.sc_Tb_rec, .sc_Pr2_rec, .sc_Tb_vis, .sc_Pr2_vis) Then
+            If Me.Anomalie_Score(.sc_Tb_rec, .sc_Pr2_rec, .sc_Tb_vis, .sc_Pr2_vis) Then
                 ' These messages contain RTF escape sequences instead of accented letters, unlike
                 ' the plain messages recorded later.
                 ANOMALIE_SCORE = ANOMALIE_SCORE & vbNewLine & " Le score apr\'e8s Tirs au but ne peut \'eatre inf\'e9rieur au score  apr\'e8s prolongation "
             End If
 
-            If Anomalie_Score(.sc_Tb_rec, .sc_Fi_rec, .sc_Tb_vis, .sc_Fi_vis) Then
+            If Me.Anomalie_Score(.sc_Tb_rec, .sc_Fi_rec, .sc_Tb_vis, .sc_Fi_vis) Then
                 ANOMALIE_SCORE = ANOMALIE_SCORE & vbNewLine & "  Le score apr\'e8s Tirs au but ne peut \'eatre inf\'e9rieur au score  final temps r\'e8glementaire "
             End If
 
-            If Anomalie_Score(.sc_Pr2_rec, .sc_Pr1_rec, .sc_Pr2_vis, .sc_Pr1_vis) Then
+            If Me.Anomalie_Score(.sc_Pr2_rec, .sc_Pr1_rec, .sc_Pr2_vis, .sc_Pr1_vis) Then
                 ANOMALIE_SCORE = ANOMALIE_SCORE & vbNewLine & "  Le score apr\'e8s 2\'e8me prolongation ne peut \'eatre inf\'e9rieur au score  apr\'e8s 1\'e8re prolongation  "
             End If
 
-            If Anomalie_Score(.sc_Pr1_rec, .sc_Fi_rec, .sc_Pr1_vis, .sc_Fi_vis) Then
+            If Me.Anomalie_Score(.sc_Pr1_rec, .sc_Fi_rec, .sc_Pr1_vis, .sc_Fi_vis) Then
                 ANOMALIE_SCORE = ANOMALIE_SCORE & vbNewLine & " Le score apr\'e8s 1\'e8re prolongation ne peut \'eatre inf\'e9rieur au score  final temps r\'e8glementaire"
             End If
 
             ' The half-time check needs at least one period score for both teams; element 0 is the
             ' first period.
             If .sc_per_rec.Count > 0 And .sc_per_vis.Count > 0 Then
-                If Anomalie_Score(.sc_Fi_rec, .sc_per_rec(0), .sc_Fi_vis, .sc_per_vis(0)) Then
+                If Me.Anomalie_Score(.sc_Fi_rec, .sc_per_rec(0), .sc_Fi_vis, .sc_per_vis(0)) Then
                     ANOMALIE_SCORE = ANOMALIE_SCORE & vbNewLine & " Le score final temps r\'e8glementaire ne peut \'eatre inf\'e9rieur au score \'e0 la mi-temps"
                 End If
             End If

@@ -13,7 +13,6 @@ Imports System.Web
 Imports System.Text
 Imports SaisieFeuilleHand.Cryptage
 Imports AxRichTextBoxExV
-Imports System.Net.WebRequestMethods
 
 Partial Module FonctionsFeuille
 
@@ -396,7 +395,7 @@ Partial Module FonctionsFeuille
         Try
             Dim rep As String = IO.Path.GetDirectoryName(nomfich)
             ' The extension is stripped, so nomfich may be given with or without one.
-            nomfich = rep & "\" & IO.Path.GetFileNameWithoutExtension(nomfich)
+            nomfich = rep & "/" & IO.Path.GetFileNameWithoutExtension(nomfich)
             If IO.File.Exists(nomfich & extFich) Then
                 Dim nomSSext = IO.Path.GetFileNameWithoutExtension(nomfich)
                 ' Numbering starts at the count of existing copies and then skips taken numbers.
@@ -423,8 +422,8 @@ Partial Module FonctionsFeuille
                 If EstClefUsb(Drive) Then
                     ' The file name is taken relative to the drive root. Only the first USB key
                     ' that holds it is archived.
-                    If IO.File.Exists(Drive.path & ("\") & nomfich & extFich) Then
-                        ArchiveFile(Drive.path & ("\") & nomfich, extFich)
+                    If IO.File.Exists(Drive.path & ("/") & nomfich & extFich) Then
+                        ArchiveFile(Drive.path & ("/") & nomfich, extFich)
                         Exit Sub
                     End If
                 End If
@@ -470,10 +469,10 @@ Partial Module FonctionsFeuille
             FSute = CreateObject("Scripting.FileSystemObject")
             For Each Drive In FSute.Drives
                 If EstClefUsb(Drive) Then
-                    If IO.File.Exists(Drive.path & ("\") & nomfich) Then
+                    If IO.File.Exists(Drive.path & ("/") & nomfich) Then
                         ' The first USB key holding the file wins. An empty string means either
                         ' the file is absent or an error occurred.
-                        Return IO.File.ReadAllText(Drive.path & ("\") & nomfich)
+                        Return IO.File.ReadAllText(Drive.path & ("/") & nomfich)
                     End If
                 End If
             Next
@@ -500,8 +499,8 @@ Partial Module FonctionsFeuille
         Dim FSute = CreateObject("Scripting.FileSystemObject")
 
         For Each Drive In FSute.Drives
-            If EstClefUsb(Drive) AndAlso IO.Directory.Exists(Drive.path & ("\") & CONST_NOMREPFEUILLES) Then
-                DossiersImp = IO.Directory.GetFiles(Drive.path & ("\") & CONST_NOMREPFEUILLES, "*.fdme")
+            If EstClefUsb(Drive) AndAlso IO.Directory.Exists(Drive.path & ("/") & CONST_NOMREPFEUILLES) Then
+                DossiersImp = IO.Directory.GetFiles(Drive.path & ("/") & CONST_NOMREPFEUILLES, "*.fdme")
                 ' This grows the array to hold every drive's files. For example, with 3 files
                 ' already and 2 new ones, the upper bound becomes 4, and the new files go to
                 ' indexes 3 and 4.
@@ -538,22 +537,22 @@ Partial Module FonctionsFeuille
                                 File.Copy(FichUsb, CONST_REPFEUILLES & fichisole & ".fdme")
                                 ' The USB copy is turned into a numbered .sve_ archive on the key,
                                 ' so the same sheet is not imported again on the next run.
-                                ArchiveFile(IO.Path.GetDirectoryName(FichUsb) & "\" & IO.Path.GetFileNameWithoutExtension(FichUsb), ".fdme")
+                                ArchiveFile(IO.Path.GetDirectoryName(FichUsb) & "/" & IO.Path.GetFileNameWithoutExtension(FichUsb), ".fdme")
                                 NomPDF = fichFeuille.GenereNomFich
                                 dossierPdf = IO.Path.GetDirectoryName(FichUsb)
-                                If IO.File.Exists(dossierPdf & "\pdf\" & NomPDF & ".pdf") Then
-                                    If IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomPDF & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomPDF)
+                                If IO.File.Exists(dossierPdf & "/pdf/" & NomPDF & ".pdf") Then
+                                    If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
                                     End If
-                                    File.Copy(dossierPdf & "\pdf\" & NomPDF & ".pdf", CONST_REPFEUILLES & "\pdf\" & NomPDF & ".pdf")
+                                    File.Copy(dossierPdf & "/pdf/" & NomPDF & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf")
                                 Else
                                     'sauvegarde du fichier pdf si inexistant
-                                    If IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomPDF & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomPDF)
+                                    If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
                                     End If
                                     ' When the key has no PDF for this sheet, one is generated
                                     ' from the imported sheet instead.
-                                    fichFeuille.GenerePdf(CONST_REPFEUILLES & "pdf\" & NomPDF & ".pdf", False)
+                                    fichFeuille.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomPDF & ".pdf", False)
 
                                 End If
                             End If
@@ -572,7 +571,7 @@ Partial Module FonctionsFeuille
                             ' TestFeuilleDisque found neither .fdme nor .sve locally, so this copy
                             ' has no existing target.
                             File.Copy(FichUsb, CONST_REPFEUILLES & fichisole & ".fdme")
-                            ArchiveFile(IO.Path.GetDirectoryName(FichUsb) & "\" & IO.Path.GetFileNameWithoutExtension(FichUsb), ".fdme")
+                            ArchiveFile(IO.Path.GetDirectoryName(FichUsb) & "/" & IO.Path.GetFileNameWithoutExtension(FichUsb), ".fdme")
 
                             Dim ObjetFeuilleUsb As New XMLFeuille
                             ' The sheet is read from the local copy, because the USB file has just
@@ -583,17 +582,17 @@ Partial Module FonctionsFeuille
                             SauveFeuilleMdb(fichFeuille)
                             NomPDF = fichFeuille.GenereNomFich
                             dossierPdf = IO.Path.GetDirectoryName(FichUsb)
-                            If IO.File.Exists(dossierPdf & "\pdf\" & NomPDF & ".pdf") Then
-                                If IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomPDF & ".pdf") Then
-                                    ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomPDF)
+                            If IO.File.Exists(dossierPdf & "/pdf/" & NomPDF & ".pdf") Then
+                                If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
+                                    ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
                                 End If
-                                File.Copy(dossierPdf & "\pdf\" & NomPDF & ".pdf", CONST_REPFEUILLES & "\pdf\" & NomPDF & ".pdf")
+                                File.Copy(dossierPdf & "/pdf/" & NomPDF & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf")
                             Else
                                 'sauvegarde du fichier pdf si inexistant
-                                If IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomPDF & ".pdf") Then
-                                    ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomPDF)
+                                If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
+                                    ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
                                 End If
-                                fichFeuille.GenerePdf(CONST_REPFEUILLES & "pdf\" & NomPDF & ".pdf", False)
+                                fichFeuille.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomPDF & ".pdf", False)
 
                             End If
                         End If

@@ -1,8 +1,9 @@
+Imports System
 Imports ICSharpCode
 Imports System.Net.Mail
 Imports ICSharpCode.SharpZipLib
 Imports System.Security.Cryptography
-Imports System.Data.OleDb
+Imports OleDb
 
 Imports MigraDoc.DocumentObjectModel
 Imports MigraDoc.DocumentObjectModel.Styles
@@ -53,7 +54,7 @@ Partial Module FonctionsFeuille
                 If Math.Abs(DateDiff(DateInterval.Day, feuille.dateRenc, Now)) < 5 Then
                     Message = feuille.conclusion.coderenc & ":  " & feuille.dateRenc.ToString("dd/MM/yyyy hh:mm") & " " & feuille.conclusion.Des_rencontre(True)
                     Form_EnvoiMail.ListBoxFeuille.Items.Add(Message)
-                    System.IO.File.Copy(fi, CONST_REPFEUILLES & "\mail\" & NomFich)
+                    System.IO.File.Copy(fi, CONST_REPFEUILLES & "/mail/" & NomFich)
                     AddFichRep = True
                 Else
                     If feuille.dateRenc < Now Then
@@ -130,9 +131,9 @@ Partial Module FonctionsFeuille
             zipOutStream.SetLevel(9) ' Set compression level [0-9] - 9 is very good compression
 
             ' Skips the source folder name and its separator so entries are stored relative to it.
-            ' For example, sourceDir "mail" gives offset 5, so "mail\a.fdme" is stored as
-            ' "a.fdme". A trailing "\" is already counted in the length.
-            Dim folderOffset As Integer = sourceDir.Length + (If(sourceDir.EndsWith("\"), 0, 1))
+            ' For example, sourceDir "mail" gives offset 5, so "mail/a.fdme" is stored as
+            ' "a.fdme". A trailing "/" is already counted in the length.
+            Dim folderOffset As Integer = sourceDir.Length + (If(sourceDir.EndsWith("/"), 0, 1))
 
             CompressFolder(sourceDir, zipOutStream, folderOffset)
 
@@ -183,7 +184,7 @@ Partial Module FonctionsFeuille
             nomloc = System.IO.Path.GetFileNameWithoutExtension(entryFileName)
             ' Entries with any other extension are skipped without being extracted.
             If System.IO.Path.GetExtension(entryFileName).ToLower = ".fdme" Then
-                NomImp = CONST_REPFEUILLES & "MailImp\" & nomloc & ".fdme"
+                NomImp = CONST_REPFEUILLES & "MailImp/" & nomloc & ".fdme"
                 sw = System.IO.File.Create(NomImp)
                 ' BaseStream is sw itself, so closing buf closes the file; the StreamWriter never
                 ' writes anything.
@@ -221,22 +222,22 @@ Partial Module FonctionsFeuille
                                 System.IO.File.Copy(NomImp, CONST_REPFEUILLES & nomloc & ".fdme")
                                 ' The imported copy left in MailImp is archived once it has been
                                 ' copied to the sheets folder.
-                                ArchiveFile(IO.Path.GetDirectoryName(NomImp) & "\" & IO.Path.GetFileNameWithoutExtension(NomImp), ".fdme")
+                                ArchiveFile(IO.Path.GetDirectoryName(NomImp) & "/" & IO.Path.GetFileNameWithoutExtension(NomImp), ".fdme")
 
                                 NomReduit = Data.GenereNomFich
                                 Dim Repimp = IO.Path.GetDirectoryName(NomImp)
-                                If System.IO.File.Exists(Repimp & "\pdf\" & NomReduit & ".pdf") Then ' Le pdf est present ,copie dans repertoire local
-                                    If System.IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomReduit & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomReduit)
+                                If System.IO.File.Exists(Repimp & "/pdf/" & NomReduit & ".pdf") Then ' Le pdf est present ,copie dans repertoire local
+                                    If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
                                     End If
-                                    System.IO.File.Copy(Repimp & "\pdf\" & NomReduit & ".pdf", CONST_REPFEUILLES & "\pdf\" & NomReduit & ".pdf")
+                                    System.IO.File.Copy(Repimp & "/pdf/" & NomReduit & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf")
                                 Else
-                                    If System.IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomReduit & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomReduit)
+                                    If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
                                     End If
                                     ' No PDF came with the import, so it is regenerated from the
                                     ' sheet data.
-                                    Data.GenerePdf(CONST_REPFEUILLES & "pdf\" & NomReduit & ".pdf", False)
+                                    Data.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomReduit & ".pdf", False)
                                 End If
 
                             End If
@@ -250,7 +251,7 @@ Partial Module FonctionsFeuille
                     Try
                         ' A sheet not yet on disk is copied and saved whatever its state.
                         System.IO.File.Copy(NomImp, CONST_REPFEUILLES & nomloc & ".fdme")
-                        ArchiveFile(IO.Path.GetDirectoryName(NomImp) & "\" & IO.Path.GetFileNameWithoutExtension(NomImp), ".fdme")
+                        ArchiveFile(IO.Path.GetDirectoryName(NomImp) & "/" & IO.Path.GetFileNameWithoutExtension(NomImp), ".fdme")
                         Dim fdme As New XMLFeuille
                         fdme.LitFeuille(CONST_REPFEUILLES & nomloc & ".fdme", True)
                         Data = fdme.feuille
@@ -258,16 +259,16 @@ Partial Module FonctionsFeuille
 
                         NomReduit = Data.GenereNomFich
                         Dim Repimp = IO.Path.GetDirectoryName(NomImp)
-                        If System.IO.File.Exists(Repimp & "\pdf\" & NomReduit & ".pdf") Then ' Le pdf est present ,copie dans repertoire local
-                            If System.IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomReduit & ".pdf") Then
-                                ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomReduit)
+                        If System.IO.File.Exists(Repimp & "/pdf/" & NomReduit & ".pdf") Then ' Le pdf est present ,copie dans repertoire local
+                            If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
+                                ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
                             End If
-                            System.IO.File.Copy(Repimp & "\pdf\" & NomReduit & ".pdf", CONST_REPFEUILLES & "\pdf\" & NomReduit & ".pdf")
+                            System.IO.File.Copy(Repimp & "/pdf/" & NomReduit & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf")
                         Else
-                            If System.IO.File.Exists(CONST_REPFEUILLES & "\pdf\" & NomReduit & ".pdf") Then
-                                ArchiveFilePdf(CONST_REPFEUILLES & "\pdf\" & NomReduit)
+                            If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
+                                ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
                             End If
-                            Data.GenerePdf(CONST_REPFEUILLES & "pdf\" & NomReduit & ".pdf", False)
+                            Data.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomReduit & ".pdf", False)
                         End If
                     Catch ex As Exception
                         traiterreur(False, "Erreur traitement  fichier usb :" & NomImp & " format incorrect " & ex.Message & vbCrLf & ex.StackTrace, True)

@@ -1,7 +1,7 @@
 Imports System
 Imports System.Data
 Imports System.IO
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Text
 Imports System.Management
 Imports System.Net
@@ -14,6 +14,13 @@ Partial Module FonctionsFeuille
     Public Const fdmek As String = "<ENCRYPTION_KEY>"
 
     Public Const CODE_BUTS_SPEC As Integer = 22
+    Public Const CODE_GARDT_ON As Integer = 14
+    Public Const CODE_ENTJOU As Integer = 15
+    Public Const CODE_SORJOU As Integer = 16
+    Public Const CODE_COMMOTION_OK As Integer = 17
+    Public Const CODE_COMMOTION_NOK As Integer = 18
+    Public Const CODE_COMMOTION_INC As Integer = 19
+    Public Const CODE_BUTS_2 As Integer = 21
 
     Public Sub traiterreur(ByVal critique As Boolean, ByVal msg As String, Optional AffBox As Boolean = True)
         If critique Then
@@ -130,7 +137,7 @@ Partial Module FonctionsFeuille
                 For kCmpt As Integer = Asc("A") To Asc("Z")
                     For lCmpt As Integer = Asc("A") To Asc("Z")
 
-                        IO.Directory.CreateDirectory(DirOri + Chr(iCmpt2) + "\" + Chr(jCmpt) + "\" + Chr(kCmpt) + "\" + Chr(lCmpt))
+                        IO.Directory.CreateDirectory(DirOri + Chr(iCmpt2) + "/" + Chr(jCmpt) + "/" + Chr(kCmpt) + "/" + Chr(lCmpt))
 
                     Next
                 Next
@@ -278,19 +285,6 @@ Partial Module FonctionsFeuille
         Dim anomalie As String
     End Structure
 
-    Public Enum OsNames
-        Windows95
-        Windows98
-        WindowsME
-        WindowsNT3
-        WindowsNT4
-        Windows2000
-        WindowsXP
-        Windows2003
-        WindowsVista
-        Windows7
-        Unknown
-    End Enum
 
     ''' <summary>
     ''' Efface un fichier via FTP

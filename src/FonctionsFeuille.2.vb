@@ -1,5 +1,5 @@
 Imports System.IO
-Imports System.Data.OleDb
+Imports OleDb
 Imports SaisieFeuilleHand.selrivan
 
 Partial Module FonctionsFeuille
@@ -302,11 +302,11 @@ Partial Module FonctionsFeuille
     End Function
     Sub ArchiveBasePhoto(NomRep As String)
 
-        Dim NomBasePhoto As String = CONST_REPDATA & "Photos\PhotoLic.mdb"
+        Dim NomBasePhoto As String = CONST_REPDATA & "Photos/PhotoLic.mdb"
 
 
         Dim NomCsvPhoto As String = NomRep & "PhotoLic.csv"
-        Dim NomCsvPhotRac As String = CONST_REPDATA & "Photos\PhotoLic.csv"
+        Dim NomCsvPhotRac As String = CONST_REPDATA & "Photos/PhotoLic.csv"
         Dim sqle As String
 
         Dim dtac As New OleDbDataAdapter
@@ -337,24 +337,24 @@ Partial Module FonctionsFeuille
             DeconnecteBasePhoto()
 
 
-            Dim di As New IO.DirectoryInfo(CONST_REPDATA & "Photos\Temp")
+            Dim di As New IO.DirectoryInfo(CONST_REPDATA & "Photos/Temp")
             ' Temp is deleted before copying so it is not carried onto the key.
-            If Directory.Exists(CONST_REPDATA & "Photos\Temp") Then
-                Directory.Delete(CONST_REPDATA & "Photos\Temp", True)
+            If Directory.Exists(CONST_REPDATA & "Photos/Temp") Then
+                Directory.Delete(CONST_REPDATA & "Photos/Temp", True)
             End If
 
             Form_VisuTelech.AddAction("Copie Répertoire Photos ")
-            For Each Foldertocopy In Directory.EnumerateDirectories(CONST_REPDATA & "Photos\")
+            For Each Foldertocopy In Directory.EnumerateDirectories(CONST_REPDATA & "Photos/")
 
-                Form_VisuTelech.AddAction("Copie Répertoire Photos\" & Path.GetFileName(Foldertocopy))
+                Form_VisuTelech.AddAction("Copie Répertoire Photos/" & Path.GetFileName(Foldertocopy))
                 ' Existing folders and files on the key are overwritten.
-                My.Computer.FileSystem.CopyDirectory(Foldertocopy, NomRep & "Photos\" & Path.GetFileName(Foldertocopy), True)
+                My.Computer.FileSystem.CopyDirectory(Foldertocopy, NomRep & "Photos/" & Path.GetFileName(Foldertocopy), True)
             Next
 
             For Each Filetocopy In Directory.EnumerateFiles(CONST_REPDATA & "Photos")
 
-                Form_VisuTelech.AddAction("Copie Fichier Photos\" & Path.GetFileName(Filetocopy))
-                My.Computer.FileSystem.CopyFile(Filetocopy, NomRep & "Photos\" & Path.GetFileName(Filetocopy), True)
+                Form_VisuTelech.AddAction("Copie Fichier Photos/" & Path.GetFileName(Filetocopy))
+                My.Computer.FileSystem.CopyFile(Filetocopy, NomRep & "Photos/" & Path.GetFileName(Filetocopy), True)
 
             Next
         Catch ex As Exception

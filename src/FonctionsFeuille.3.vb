@@ -1,6 +1,6 @@
 Imports System.IO
 Imports vb = Microsoft.VisualBasic
-Imports System.Data.OleDb
+Imports OleDb
 Imports SaisieFeuilleHand.selrivan
 
 Partial Module FonctionsFeuille

@@ -1,5 +1,5 @@
 Imports FonctionsVB6
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.IO
 Imports System.IO.Directory
 Imports System.IO.File

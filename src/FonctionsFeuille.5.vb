@@ -5,7 +5,7 @@ Imports System.IO
 Imports System.Security.AccessControl
 Imports System.Runtime.InteropServices
 Imports System.Drawing.Imaging
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.IO.Packaging
 Imports System.Runtime.Serialization.Formatters
 Imports MigraDoc.RtfRendering
@@ -80,7 +80,7 @@ Partial Module FonctionsFeuille
             ' The schema resource is written next to the data files on every start. Jet's text
             ' driver reads schema.ini from the folder of the text files it imports. A failure here
             ' is reported but does not stop initialisation.
-            Dim sw As StreamWriter = File.CreateText(CONST_REPDATA + "\schema.ini")
+            Dim sw As StreamWriter = File.CreateText(CONST_REPDATA + "/schema.ini")
             sw.Write(My.Resources.schema)
             sw.Close()
         Catch exfc As Exception
@@ -175,7 +175,7 @@ Partial Module FonctionsFeuille
 
             ' listestructures is loaded only once the structures table is filled, and before the
             ' full data import.
-            listestructures.init()
+            Data.listestructures.init()
 
             ImportData_Complete()
             ' The data now lives in the standard file, so every later ConnecteBase uses that name.

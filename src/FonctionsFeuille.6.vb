@@ -1,5 +1,5 @@
 Imports System.IO
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Runtime.InteropServices
 Imports System.Xml.Serialization
 Imports System.Security.Cryptography
@@ -60,7 +60,7 @@ Partial Module FonctionsFeuille
         Try
             ' schema.ini in CONST_REPDATA describes the CSV columns for the Jet text driver used
             ' by replace_table; it is rewritten on every call.
-            Dim schema As IO.StreamWriter = File.CreateText(CONST_REPDATA & "\schema.ini")
+            Dim schema As IO.StreamWriter = File.CreateText(CONST_REPDATA & "/schema.ini")
             schema.Write(My.Resources.schema)
             schema.Close()
         Catch exp As Exception
@@ -231,7 +231,7 @@ Partial Module FonctionsFeuille
             File.Copy(CONST_REPDATA & NomBase, CONST_REPDATA & CONST_NOMFICHSVE, True)
         End If
 
-        NomBakFich = Path.GetDirectoryName(NomBase) & "\" &
+        NomBakFich = Path.GetDirectoryName(NomBase) & "/" &
             Path.GetFileNameWithoutExtension(NomBase)
 
         'Supprime la copie 9
@@ -260,9 +260,9 @@ Partial Module FonctionsFeuille
             'le téléchargement vient d'avoir lieu sur le disque dur, inutile de réimporter
             SetNomBase(STR_NUM)
         Else
-            If File.Exists(DiskPath & "\" & CONST_NOMREPSAUVE & STR_NUM & "_datImp.mdb") Then
+            If File.Exists(DiskPath & "/" & CONST_NOMREPSAUVE & STR_NUM & "_datImp.mdb") Then
                 'le téléchargement s'est fait en ccache et la base est dans le CD
-                File.Copy(DiskPath & "\" & CONST_NOMREPSAUVE & STR_NUM & "_datImp.mdb",
+                File.Copy(DiskPath & "/" & CONST_NOMREPSAUVE & STR_NUM & "_datImp.mdb",
                                  CONST_REPDATA & STR_NUM & "_dat.mdb", True)
                 SetNomBase(STR_NUM)
             Else
@@ -637,24 +637,24 @@ Partial Module FonctionsFeuille
 
         Try
             rep_commondoc = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
-            ' CONST_NOMREPFEUILLES must be set before this call. All folder paths end with "\" so
+            ' CONST_NOMREPFEUILLES must be set before this call. All folder paths end with "/" so
             ' file names can be appended directly.
             CONST_REPDATA = My.Computer.FileSystem.CombinePath(rep_commondoc,
-                            "SaisieFeuilleSelrivan") & "\"
+                            "SaisieFeuilleSelrivan") & "/"
 
             If Not Directory.Exists(CONST_REPDATA) Then Directory.CreateDirectory(CONST_REPDATA)
 
             CONST_REPFEUILLES = My.Computer.FileSystem.CombinePath(rep_commondoc,
-                            CONST_NOMREPFEUILLES) & "\"
+                            CONST_NOMREPFEUILLES) & "/"
             If Not Directory.Exists(CONST_REPFEUILLES) Then Directory.CreateDirectory(CONST_REPFEUILLES)
 
-            If Not Directory.Exists(CONST_REPDATA & "Pubs\") Then Directory.CreateDirectory(CONST_REPDATA & "Pubs\")
-            If Not Directory.Exists(CONST_REPDATA & "LogosComp\") Then Directory.CreateDirectory(CONST_REPDATA & "LogosComp\")
-            If Not Directory.Exists(CONST_REPFEUILLES & "Pdf\") Then Directory.CreateDirectory(CONST_REPFEUILLES & "Pdf\")
-            If Not Directory.Exists(CONST_REPFEUILLES & "Tables\") Then Directory.CreateDirectory(CONST_REPFEUILLES & "Tables\")
-            If Not Directory.Exists(CONST_REPDATA & "Photos\") Then Directory.CreateDirectory(CONST_REPDATA & "Photos\")
-            If Not Directory.Exists(CONST_REPDATA & "Photos\Temp\") Then Directory.CreateDirectory(CONST_REPDATA & "Photos\Temp\")
-            CONST_TEMPDIR = CONST_REPDATA & "temp\"
+            If Not Directory.Exists(CONST_REPDATA & "Pubs/") Then Directory.CreateDirectory(CONST_REPDATA & "Pubs/")
+            If Not Directory.Exists(CONST_REPDATA & "LogosComp/") Then Directory.CreateDirectory(CONST_REPDATA & "LogosComp/")
+            If Not Directory.Exists(CONST_REPFEUILLES & "Pdf/") Then Directory.CreateDirectory(CONST_REPFEUILLES & "Pdf/")
+            If Not Directory.Exists(CONST_REPFEUILLES & "Tables/") Then Directory.CreateDirectory(CONST_REPFEUILLES & "Tables/")
+            If Not Directory.Exists(CONST_REPDATA & "Photos/") Then Directory.CreateDirectory(CONST_REPDATA & "Photos/")
+            If Not Directory.Exists(CONST_REPDATA & "Photos/Temp/") Then Directory.CreateDirectory(CONST_REPDATA & "Photos/Temp/")
+            CONST_TEMPDIR = CONST_REPDATA & "temp/"
             If Not Directory.Exists(CONST_TEMPDIR) Then Directory.CreateDirectory(CONST_TEMPDIR)
             Cursor.Current = Cursors.Default
 

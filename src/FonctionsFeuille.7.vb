@@ -1,5 +1,5 @@
 Imports System
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.IO
 Imports System.Net
 Imports System.Net.Mail

@@ -19,7 +19,7 @@ Imports System.Windows.Interop
 Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
 Imports System.Reflection
-Imports System.Data.OleDb
+Imports OleDb
 
 Partial Module FonctionsFeuille
     ''' <summary>

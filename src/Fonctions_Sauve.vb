@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Imports MigraDoc.Rendering
 Imports MigraDoc.DocumentObjectModel
 Imports System.Xml

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Imports MigraDoc.DocumentObjectModel
 Imports MigraDoc.Rendering
 Imports MigraDoc.DocumentObjectModel.Tables
@@ -292,24 +292,24 @@ Partial Module Fonctions_pdf
     ''' no Try block, so an exception from one Save leaves the symbols after it unwritten.
     ''' </summary>
     Public Sub InitSymboles()
-        My.Resources.ACTION_1.Save(CONST_TEMPDIR & "\ACTION_1.gif")
-        My.Resources.ACTION_2.Save(CONST_TEMPDIR & "\ACTION_2.gif")
-        My.Resources.ACTION_3.Save(CONST_TEMPDIR & "\ACTION_3.gif")
-        My.Resources.ACTION_4.Save(CONST_TEMPDIR & "\ACTION_4.gif")
-        My.Resources.ACTION_5.Save(CONST_TEMPDIR & "\ACTION_5.gif")
-        My.Resources.ACTION_6.Save(CONST_TEMPDIR & "\ACTION_6.gif")
-        My.Resources.ACTION_7.Save(CONST_TEMPDIR & "\ACTION_7.gif")
-        My.Resources.ACTION_8.Save(CONST_TEMPDIR & "\ACTION_8.gif")
-        My.Resources.ACTION_9.Save(CONST_TEMPDIR & "\ACTION_9.gif")
-        My.Resources.ACTION_12.Save(CONST_TEMPDIR & "\ACTION_12.gif")
-        My.Resources.ACTION_13.Save(CONST_TEMPDIR & "\ACTION_13.gif")
-        My.Resources.ACTION_14.Save(CONST_TEMPDIR & "\ACTION_14.gif")
-        My.Resources.ACTION_17.Save(CONST_TEMPDIR & "\ACTION_17.gif")
-        My.Resources.ACTION_18.Save(CONST_TEMPDIR & "\ACTION_18.gif")
-        My.Resources.ACTION_19.Save(CONST_TEMPDIR & "\ACTION_19.gif")
-        My.Resources.ACTION_20.Save(CONST_TEMPDIR & "\ACTION_20.gif")
-        My.Resources.ACTION_21.Save(CONST_TEMPDIR & "\ACTION_21.gif")
-        My.Resources.ACTION_22.Save(CONST_TEMPDIR & "\ACTION_22.gif")
+        My.Resources.ACTION_1.Save(CONST_TEMPDIR & "/ACTION_1.gif")
+        My.Resources.ACTION_2.Save(CONST_TEMPDIR & "/ACTION_2.gif")
+        My.Resources.ACTION_3.Save(CONST_TEMPDIR & "/ACTION_3.gif")
+        My.Resources.ACTION_4.Save(CONST_TEMPDIR & "/ACTION_4.gif")
+        My.Resources.ACTION_5.Save(CONST_TEMPDIR & "/ACTION_5.gif")
+        My.Resources.ACTION_6.Save(CONST_TEMPDIR & "/ACTION_6.gif")
+        My.Resources.ACTION_7.Save(CONST_TEMPDIR & "/ACTION_7.gif")
+        My.Resources.ACTION_8.Save(CONST_TEMPDIR & "/ACTION_8.gif")
+        My.Resources.ACTION_9.Save(CONST_TEMPDIR & "/ACTION_9.gif")
+        My.Resources.ACTION_12.Save(CONST_TEMPDIR & "/ACTION_12.gif")
+        My.Resources.ACTION_13.Save(CONST_TEMPDIR & "/ACTION_13.gif")
+        My.Resources.ACTION_14.Save(CONST_TEMPDIR & "/ACTION_14.gif")
+        My.Resources.ACTION_17.Save(CONST_TEMPDIR & "/ACTION_17.gif")
+        My.Resources.ACTION_18.Save(CONST_TEMPDIR & "/ACTION_18.gif")
+        My.Resources.ACTION_19.Save(CONST_TEMPDIR & "/ACTION_19.gif")
+        My.Resources.ACTION_20.Save(CONST_TEMPDIR & "/ACTION_20.gif")
+        My.Resources.ACTION_21.Save(CONST_TEMPDIR & "/ACTION_21.gif")
+        My.Resources.ACTION_22.Save(CONST_TEMPDIR & "/ACTION_22.gif")
     End Sub
 
 #End Region

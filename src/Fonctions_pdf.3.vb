@@ -3,7 +3,7 @@ Imports MigraDoc.DocumentObjectModel.Tables
 Imports MigraDoc.Rendering
 Imports System.IO
 
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Text.RegularExpressions
 Imports System.Math
 Imports System.Drawing.Printing
@@ -90,8 +90,8 @@ Partial Module Fonctions_pdf
                         FichPubImg = nouvligne("NomFichPub")
                         Lien = nouvligne("LinkPub")
                         BonFich = False
-                        If Not File.Exists(CONST_REPDATA & "Pubs\" & FichPubImg) Then
-                            BonFich = DownloadFileOk(CONST_REPDATA & "Pubs\" & FichPubImg, CONST_URLPUBS & FichPubImg, 1, tab_pw, "")
+                        If Not File.Exists(CONST_REPDATA & "Pubs/" & FichPubImg) Then
+                            BonFich = DownloadFileOk(CONST_REPDATA & "Pubs/" & FichPubImg, CONST_URLPUBS & FichPubImg, 1, tab_pw, "")
                         Else
                             BonFich = True
                         End If
@@ -125,16 +125,16 @@ Partial Module Fonctions_pdf
             End If
             ' Writing the embedded default image when it is missing ensures the image path below
             ' always exists on disk.
-            If Not File.Exists(CONST_REPDATA & "Pubs\" & FichPubImg) Then
-                My.Resources.DeFaultPub.Save(CONST_REPDATA & "Pubs\" & FichPubImg)
+            If Not File.Exists(CONST_REPDATA & "Pubs/" & FichPubImg) Then
+                My.Resources.DeFaultPub.Save(CONST_REPDATA & "Pubs/" & FichPubImg)
             End If
 
             Dim img As Shapes.Image
             Dim par = SectionDoc.AddParagraph()
             If Lien <> "" Then
-                img = par.AddHyperlink(Lien, HyperlinkType.Web).AddImage(CONST_REPDATA & "Pubs\" & FichPubImg)
+                img = par.AddHyperlink(Lien, HyperlinkType.Web).AddImage(CONST_REPDATA & "Pubs/" & FichPubImg)
             Else
-                img = par.AddImage(CONST_REPDATA & "Pubs\" & FichPubImg)
+                img = par.AddImage(CONST_REPDATA & "Pubs/" & FichPubImg)
             End If
             ' 20.8 cm is the A4 portrait width, 21 cm, minus the two 0.1 cm margins set in
             ' DefinitStyles.
@@ -203,7 +203,7 @@ Partial Module Fonctions_pdf
 
     'Cree une table vide
     Private Function Cree_Table(ByRef SectionDoc As Section,
-                                    ByVal larg_cols() As Single) As Table
+                                    ByVal ParamArray larg_cols() As Single) As Table
         'Declare un objet table
         Dim tableau As Table
 
@@ -314,7 +314,7 @@ Partial Module Fonctions_pdf
             traiterreur(False, "Erreur sur le fichier Pdf action " & ex.Message & vbCrLf & ex.StackTrace, True)
         End Try
     End Sub
-    Private Sub FormateCell(ByRef cellule As Cell, ByVal valeur As Object,
+    Private Sub FormateCell(ByRef cellule As Cell, Optional ByVal valeur As Object = Nothing,
                             Optional ByVal fontloc As String = "Arial Narrow",
                             Optional ByVal font_Style As FontStyle = FontStyle.Regular,
                             Optional ByVal font_Size As Integer = 6,

@@ -1,3 +1,4 @@
+Imports System
 Imports System.IO
 Imports MigraDoc.DocumentObjectModel
 Imports MigraDoc.DocumentObjectModel.Tables
@@ -92,9 +93,9 @@ Partial Module Fonctions_pdf
 
         ' AddImage takes a file path, so the bitmap is first written to the temp folder as
         ' Nomfich.png.
-        img.Save(FonctionsFeuille.CONST_TEMPDIR & "\" & Nomfich & ".png")
+        img.Save(FonctionsFeuille.CONST_TEMPDIR & "/" & Nomfich & ".png")
         Dim para As New Paragraph
-        Dim image As MigraDoc.DocumentObjectModel.Shapes.Image = para.AddImage(FonctionsFeuille.CONST_TEMPDIR & "\" & Nomfich & ".png")
+        Dim image As MigraDoc.DocumentObjectModel.Shapes.Image = para.AddImage(FonctionsFeuille.CONST_TEMPDIR & "/" & Nomfich & ".png")
 
         If Not IsNothing(largeur) Then image.Width = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(largeur)
         If Not IsNothing(hauteur) Then image.Height = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(hauteur)
@@ -146,10 +147,10 @@ Partial Module Fonctions_pdf
         ' An empty name uses the default logo. A download is tried only when the file is missing
         ' locally, and if it throws, the default logo is used instead.
         If nomlogo = "" Then nomlogo = "logoTALREVIO.png"
-        If Not IO.File.Exists(FonctionsFeuille.CONST_REPDATA & "LogosComp\" & nomlogo) Then
+        If Not IO.File.Exists(FonctionsFeuille.CONST_REPDATA & "LogosComp/" & nomlogo) Then
 
             Try
-                Call FonctionsFeuille.DownloadFileOk(FonctionsFeuille.CONST_REPDATA & "LogosComp\" & nomlogo, FonctionsFeuille.CONST_URLLOGOS & nomlogo, 1, FonctionsFeuille.tab_pw, "")
+                Call FonctionsFeuille.DownloadFileOk(FonctionsFeuille.CONST_REPDATA & "LogosComp/" & nomlogo, FonctionsFeuille.CONST_URLLOGOS & nomlogo, 1, FonctionsFeuille.tab_pw, "")
             Catch ex As Exception
                 nomlogo = "logoTALREVIO.png"
             End Try
@@ -158,7 +159,7 @@ Partial Module Fonctions_pdf
         End If
 
         Dim para As New Paragraph
-        Dim image As MigraDoc.DocumentObjectModel.Shapes.Image = para.AddImage(FonctionsFeuille.CONST_REPDATA & "LogosComp\" & nomlogo)
+        Dim image As MigraDoc.DocumentObjectModel.Shapes.Image = para.AddImage(FonctionsFeuille.CONST_REPDATA & "LogosComp/" & nomlogo)
         If Not IsNothing(largeur) Then image.Width = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(largeur)
         If Not IsNothing(hauteur) Then image.Height = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(hauteur)
         Return para

@@ -1,3 +1,4 @@
+Imports System
 #Region "Imports"
 
 Imports System.Security.Permissions

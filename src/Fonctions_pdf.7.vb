@@ -42,7 +42,7 @@ Partial Module Fonctions_pdf
             Dim sizetext As XSize
             ' 15 selects PDF version 1.5.
             DocPdf.Version = 15
-            fontwatermark = New XFont("Arial Narrow", 50, XFontStyle.Italic)
+            fontwatermark = New XFont("Arial Narrow", 50, XFontStyleEx.Italic)
             ' Pages(1) is the second page, because PdfPages is indexed from zero. With fewer
             ' than two pages this throws, and the Catch below handles it. Prepend draws
             ' beneath the existing content, so the watermark stays behind the text.
@@ -57,7 +57,7 @@ Partial Module Fonctions_pdf
             format.LineAlignment = XLineAlignment.Near
 
             Dim path As XGraphicsPath = New XGraphicsPath
-            path.AddString("test", fontwatermark.FontFamily, XFontStyle.BoldItalic, 150, New XPoint((page1.Width.Point - sizetext.Width) / 2, (page1.Height.Point - sizetext.Height) / 2), format)
+            path.AddString("test", fontwatermark.FontFamily, XFontStyleEx.BoldItalic, 150, New XPoint((page1.Width.Point - sizetext.Width) / 2, (page1.Height.Point - sizetext.Height) / 2), format)
             Dim pen As XPen = New XPen(XColor.FromArgb(50, 75, 0, 130), 3)
 
             gfx.DrawPath(pen, brush, path)
@@ -98,7 +98,6 @@ Partial Module Fonctions_pdf
             ' changed. Otherwise the owner password is set with no user password: the file
             ' opens without a prompt, but only printing stays allowed.
             If modifiable Then
-                .PermitAccessibilityExtractContent = True
                 .PermitAnnotations = True
                 .PermitAssembleDocument = True
                 .PermitExtractContent = True
@@ -108,7 +107,6 @@ Partial Module Fonctions_pdf
                 .PermitPrint = True
             Else
                 .OwnerPassword = MotdePasse
-                .PermitAccessibilityExtractContent = False
                 .PermitAnnotations = False
                 .PermitAssembleDocument = False
                 .PermitExtractContent = False

@@ -168,7 +168,6 @@ Public Class Form_ChercheFeuille
         Dim CodeRencFich As String
         Dim Repertoire As String
         Dim strClubVis As String
-        Dim joueur As selrivan.Joueur
         Dim xmlSave As New XMLFeuille
         Dim MsgRetour As String
         Dim Cde As Integer
@@ -210,14 +209,14 @@ Public Class Form_ChercheFeuille
             .joueurs_vis.tri("Nom", True)
             NomFichier = .GenereNomFich
             ' With an empty name the single-sided PDF is skipped, but the recto-verso one is still
-            ' built as "pdf\_RV.pdf".
+            ' built as "pdf/_RV.pdf".
             If NomFichier <> "" Then
-                ficPdf = CONST_REPFEUILLES + "pdf\" + NomFichier + ".pdf"
+                ficPdf = CONST_REPFEUILLES + "pdf/" + NomFichier + ".pdf"
                 .GenerePdf(ficPdf, False)
             Else
                 ficPdf = ""
             End If
-            ficPdfRectoVerso = CONST_REPFEUILLES + "pdf\" + NomFichier + "_RV.pdf"
+            ficPdfRectoVerso = CONST_REPFEUILLES + "pdf/" + NomFichier + "_RV.pdf"
             .GenerePdf(ficPdfRectoVerso, True)
             ' The XML is written first because the gz file is compressed from it, and the gz is
             ' what gets uploaded.
@@ -328,8 +327,8 @@ Public Class Form_ChercheFeuille
 
                     ' Only missing pub files are downloaded. Existing ones are listed as present
                     ' and are not refreshed.
-                    If Not File.Exists(CONST_REPDATA + "Pubs\" + NomFichPub) Then
-                        If DownloadFileOk(CONST_REPDATA + "Pubs\" + NomFichPub,
+                    If Not File.Exists(CONST_REPDATA + "Pubs/" + NomFichPub) Then
+                        If DownloadFileOk(CONST_REPDATA + "Pubs/" + NomFichPub,
                                CONST_URLCACHE + "Pubs/" + NomFichPub) Then
                             ListBox_ns222842.Items.Add(Rw.Item("FiltreId") & "->Fichier telechargé:" & NomFichPub)
                         End If

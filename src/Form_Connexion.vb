@@ -1,5 +1,5 @@
 Imports System.Windows.Forms
-Imports System.Data.OleDb
+Imports OleDb
 
 
 Public Class Form_Connexion

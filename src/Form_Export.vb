@@ -1,7 +1,7 @@
 Imports System.Text
 Imports System.IO
 Imports ICSharpCode.SharpZipLib.GZip
-Imports System.Data.OleDb
+Imports OleDb
 
 
 ''' <summary>
@@ -237,7 +237,7 @@ Public Class Form_Export
             End If
         Next
         If SauvPlus_Grande <> "" Then
-            Dim NewName As String = Path.GetDirectoryName(SauvPlus_Grande) & "\" & Path.GetFileNameWithoutExtension(SauvPlus_Grande) & ".fdme"
+            Dim NewName As String = Path.GetDirectoryName(SauvPlus_Grande) & "/" & Path.GetFileNameWithoutExtension(SauvPlus_Grande) & ".fdme"
             Rename(SauvPlus_Grande, NewName)
             Fichz = New FileInfo(NewName)
             Reinit_derniere_sauvegarde = New selrivan.DetFich(Fichz)
@@ -588,8 +588,8 @@ Public Class Form_Export
         Etat.anomalie = ""
 
         ' The path must contain ".fdme" in any case, or Substring fails. For example,
-        ' "C:\F\ABC1234_dupont.fdme" gives nomfichier "ABC1234_dupont" and CodeRenc "ABC1234".
-        t_file = fichierFdme.Split("\")
+        ' "C:/F/ABC1234_dupont.fdme" gives nomfichier "ABC1234_dupont" and CodeRenc "ABC1234".
+        t_file = fichierFdme.Split("/")
         nomfichier = t_file(t_file.Count - 1)
         Pos = nomfichier.ToLower.IndexOf(".fdme")
         nomfichier = nomfichier.Substring(0, Pos)
@@ -645,7 +645,7 @@ Public Class Form_Export
 
             Dim s As String = Cla1.DecrypteKey(z)
             If s = "" Then
-                ArchiveFile(Path.GetDirectoryName(fichierFdme) & "\" & Path.GetFileNameWithoutExtension(fichierFdme), ".fdme")
+                ArchiveFile(Path.GetDirectoryName(fichierFdme) & "/" & Path.GetFileNameWithoutExtension(fichierFdme), ".fdme")
                 Etat.anomalie = "Format de Feuille incorrect pour CodeRenc=" & CodeRenc & CHR(13) & CHR(10) & "La feuille de match n'a pas été exportée"
                 Etat.etat = 0
                 Return Etat

@@ -61,7 +61,7 @@ Partial Public Class Form_FeuilleTable
                 Dim Clef1 As New Cryptage.Clef
                 ' The removable-storage copy is tried first; an empty read or XML that fails to
                 ' parse leaves DataXMLue at Nothing so the local copy is tried next.
-                str2 = Lit_FichUSB(CONST_NOMREPFEUILLES & "\Tables\" & coderenc & ".tfdme")
+                str2 = Lit_FichUSB(CONST_NOMREPFEUILLES & "/Tables/" & coderenc & ".tfdme")
                 If str2 <> "" Then
                     str1 = Clef1.DecrypteKey(str2)
                     XML.DataXMLue = New Xml.XmlDocument
@@ -76,14 +76,14 @@ Partial Public Class Form_FeuilleTable
 
                 ' Local fallback: once it parses, it is written back to removable storage so both
                 ' copies match.
-                If IsNothing(XML.DataXMLue) AndAlso IO.File.Exists(CONST_REPFEUILLES & "Tables\" & coderenc & ".tfdme") Then 'existe aussi en local
-                    str2 = IO.File.ReadAllText(CONST_REPFEUILLES & "Tables\" & coderenc & ".tfdme")
+                If IsNothing(XML.DataXMLue) AndAlso IO.File.Exists(CONST_REPFEUILLES & "Tables/" & coderenc & ".tfdme") Then 'existe aussi en local
+                    str2 = IO.File.ReadAllText(CONST_REPFEUILLES & "Tables/" & coderenc & ".tfdme")
                     str1 = Clef1.DecrypteKey(str2)
                     XML.DataXMLue = New Xml.XmlDocument
                     Try
                         XML.DataXMLue.LoadXml(str1)
                         'on recopie en USB
-                        XML.EcritFichUSB(coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+                        XML.EcritFichUSB(coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
                     Catch ex As Exception
                         XML.DataXMLue = Nothing
                     End Try
@@ -175,11 +175,11 @@ Partial Public Class Form_FeuilleTable
 
             'Fichier xml**************************************/
 
-            Dim fichXML As String = CONST_REPFEUILLES & "Tables\" & Me.FeuilleTable.conclusion.coderenc & ".tfdme"
+            Dim fichXML As String = CONST_REPFEUILLES & "Tables/" & Me.FeuilleTable.conclusion.coderenc & ".tfdme"
             Dim reboucle As Boolean = True
             ' Previous files are archived before the new backup is made.
-            ArchiveFile(CONST_REPFEUILLES & "Tables\" & Me.FeuilleTable.conclusion.coderenc, ".tfdme")
-            ArchiveFileUSB(CONST_NOMREPFEUILLES & "\Tables\" & Me.FeuilleTable.conclusion.coderenc, ".tfdme")
+            ArchiveFile(CONST_REPFEUILLES & "Tables/" & Me.FeuilleTable.conclusion.coderenc, ".tfdme")
+            ArchiveFileUSB(CONST_NOMREPFEUILLES & "/Tables/" & Me.FeuilleTable.conclusion.coderenc, ".tfdme")
 
             ' This repeats until the local file exists: it writes local and removable copies, then
             ' copies the local file to a backup, e.g. X.tfdme becomes X_fdme.bak.
@@ -188,8 +188,8 @@ Partial Public Class Form_FeuilleTable
                     IO.File.Copy(fichXML, Replace(fichXML, ".tfdme", "_fdme.bak"), True)
                     reboucle = False
                 Else
-                    XML.EcritFich(Me.FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-                    XML.EcritFichUSB(Me.FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+                    XML.EcritFich(Me.FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+                    XML.EcritFichUSB(Me.FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
                 End If
             End While
         End If

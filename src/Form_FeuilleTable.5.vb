@@ -137,8 +137,8 @@ Partial Public Class Form_FeuilleTable
             ' Each write goes to the local folder and to the USB copy.
             XML.MajEquipes(FeuilleTable)
             XML.AddAction(NewRow, BoutonJoueur)
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
             If VueEnDirect Then ViewLive.AddAction(NewRow)
 
         Catch ex As Exception

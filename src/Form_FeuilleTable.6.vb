@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 
 Imports System.Windows.Forms
 Imports System.Data
@@ -170,8 +170,8 @@ Partial Public Class Form_FeuilleTable
             ' The new row goes into the XML only once all its fields are set. The sheet is then
             ' saved as coderenc + ".tfdme" both locally and on USB.
             XML.AddAction(nvlleligne, BoutJoueur)
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
             If VueEnDirect Then ViewLive.AddAction(nvlleligne)
 
         Catch ex As Exception
@@ -233,8 +233,8 @@ Partial Public Class Form_FeuilleTable
             ajuste_resize()
 
             XML.CreeXML()
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
         Catch ex As Exception
             traiterreur(False, "erreur REPLACE Action" & ex.StackTrace & " " & ex.Message, True)
         End Try

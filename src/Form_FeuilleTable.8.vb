@@ -75,8 +75,8 @@ Partial Public Class Form_FeuilleTable
             If (MsgBox("Toutes les données de la feuille de Table vont être éffacées, confirmez-vous la suppression?", MsgBoxStyle.YesNo)) = MsgBoxResult.Yes Then
 
                 ' effacement de la feuille
-                ArchiveFile(CONST_REPFEUILLES & "Tables\" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
-                ArchiveFileUSB(CONST_NOMREPFEUILLES & "\Tables\" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
+                ArchiveFile(CONST_REPFEUILLES & "Tables/" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
+                ArchiveFileUSB(CONST_NOMREPFEUILLES & "/Tables/" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
                 FeuilleTable.Raz_Table()
                 ' REMET LA FENTRE COMME AU DEPART
 
@@ -114,9 +114,9 @@ Partial Public Class Form_FeuilleTable
 
                 ' The third argument is True on both writes, so disk and USB copies are written
                 ' the same way.
-                XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
+                XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
 
-                XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+                XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
                 Me.BringToFront()
                 ' Fresh one-second timers replace the previous instances. Both start disabled and,
@@ -251,9 +251,9 @@ Partial Public Class Form_FeuilleTable
         End If
 
         ' The sheet is saved to disk and USB after every addition.
-        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
+        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
 
-        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
         ajuste_resize()
     End Sub
     Private Sub AjouterOfficielToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AjouterOfficielToolStripMenuItem.Click
@@ -284,9 +284,9 @@ Partial Public Class Form_FeuilleTable
             PictureBoxSens.Image = My.Resources.flecheDown
         End If
 
-        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
+        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
 
-        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
         ajuste_resize()
     End Sub
 

@@ -47,7 +47,7 @@ Partial Public Class Form_FeuilleTable2
             Dim resxml As String = ""
             Dim refichier As String = ""
             Dim kle As New Cryptage.Clef
-            refichier = FonctionsFeuille.Lit_FichUSB(CONST_NOMREPFEUILLES & "\Tables\" & coderenc & ".tfdme")
+            refichier = FonctionsFeuille.Lit_FichUSB(CONST_NOMREPFEUILLES & "/Tables/" & coderenc & ".tfdme")
             ' The USB key copy is tried first. An empty read or an unparsable decrypted text falls
             ' through to the local folder.
             If refichier <> "" Then
@@ -63,15 +63,15 @@ Partial Public Class Form_FeuilleTable2
             End If
 
             If IsNothing(XML.DataXMLue) Then
-                If File.Exists(CONST_REPFEUILLES & "Tables\" & coderenc & ".tfdme") Then
-                    refichier = IO.File.ReadAllText(CONST_REPFEUILLES & "Tables\" & coderenc & ".tfdme")
+                If File.Exists(CONST_REPFEUILLES & "Tables/" & coderenc & ".tfdme") Then
+                    refichier = IO.File.ReadAllText(CONST_REPFEUILLES & "Tables/" & coderenc & ".tfdme")
                     resxml = kle.DecrypteKey(refichier)
                     XML.DataXMLue = New XmlDocument
                     Try
                         XML.DataXMLue.LoadXml(resxml)
                         ' Once the local copy parses, it is written back to the USB key so the key
                         ' holds the sheet for later openings.
-                        XML.EcritFichUSB(coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+                        XML.EcritFichUSB(coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
                     Catch ex As Exception
                         XML.DataXMLue = Nothing
                     End Try
@@ -160,10 +160,10 @@ Partial Public Class Form_FeuilleTable2
             If DataSetAction.Tables(0).Rows(DataSetAction.Tables(0).Rows.Count - 1)("CodeAction") <> 11 Then
                 Add_Action(Nothing, 11)
             End If
-            nomfich = CONST_REPFEUILLES & "Tables\" & FeuilleTable.conclusion.coderenc & ".tfdme"
+            nomfich = CONST_REPFEUILLES & "Tables/" & FeuilleTable.conclusion.coderenc & ".tfdme"
             boucle = True
-            ArchiveFile(CONST_REPFEUILLES & "Tables\" & FeuilleTable.conclusion.coderenc, ".tfdme")
-            ArchiveFileUSB(CONST_NOMREPFEUILLES & "\Tables\" & FeuilleTable.conclusion.coderenc, ".tfdme")
+            ArchiveFile(CONST_REPFEUILLES & "Tables/" & FeuilleTable.conclusion.coderenc, ".tfdme")
+            ArchiveFileUSB(CONST_NOMREPFEUILLES & "/Tables/" & FeuilleTable.conclusion.coderenc, ".tfdme")
             ' The loop ends only when the local file exists. Until then the sheet is written
             ' locally and to the USB key, and the file is checked again. The existing file is then
             ' copied over any earlier backup, e.g. M01.tfdme becomes M01_fdme.bak.
@@ -172,8 +172,8 @@ Partial Public Class Form_FeuilleTable2
                     File.Copy(nomfich, Replace(nomfich, ".tfdme", "_fdme.bak"), True)
                     boucle = False
                 Else
-                    XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-                    XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+                    XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+                    XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
                 End If
             End While
         End If

@@ -220,8 +220,8 @@ Partial Public Class Form_FeuilleTable2
 
             ' The sheet is written locally and to USB after every action, so both copies always
             ' include the latest event.
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
             ' VueEnDirect is untyped, so this test is evaluated at run time.
             If VueEnDirect Then

@@ -172,8 +172,8 @@ Partial Public Class Form_FeuilleTable2
 
             ' The sheet is saved under the match code with the .tfdme extension, both locally and
             ' on USB, after every cancellation.
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
             If VueEnDirect Then
                 ViewLive.AddAction(newAction)
             End If
@@ -237,8 +237,8 @@ Partial Public Class Form_FeuilleTable2
             ' The XML is regenerated before both files are written.
             XML.CreeXML()
 
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
         Catch ex As Exception
             traiterreur(False, "erreur REPLACE Action" & ex.StackTrace & " " & ex.Message, True)

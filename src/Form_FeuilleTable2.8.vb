@@ -74,8 +74,8 @@ Partial Public Class Form_FeuilleTable2
 
                 ' Archiving comes before Raz_Table, so the saved file still holds the old actions
                 ' under the current coderenc.
-                ArchiveFile(CONST_REPFEUILLES & "Tables\" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
-                ArchiveFileUSB(CONST_NOMREPFEUILLES & "\Tables\" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
+                ArchiveFile(CONST_REPFEUILLES & "Tables/" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
+                ArchiveFileUSB(CONST_NOMREPFEUILLES & "/Tables/" & FeuilleTable.conclusion.coderenc & ".tfdme", ".tfdme")
 
                 FeuilleTable.Raz_Table()
                 DataSetAction.Clear()
@@ -110,8 +110,8 @@ Partial Public Class Form_FeuilleTable2
                 XML.CreeXML()
                 XML.MajParam()
 
-                XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-                XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+                XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+                XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
                 BringToFront()
                 ' Both timers are recreated stopped. System.Timers.Timer raises Elapsed on a
@@ -282,8 +282,8 @@ Partial Public Class Form_FeuilleTable2
             PictureBoxSens.Image = My.Resources.flecheDown
         End If
 
-        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
         ajuste_resize()
     End Sub
@@ -329,8 +329,8 @@ Partial Public Class Form_FeuilleTable2
             PictureBoxSens.Image = My.Resources.flecheDown
         End If
 
-        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+        XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
         ajuste_resize()
     End Sub

@@ -44,7 +44,7 @@ Partial Public Class Form_FeuilleTableBeach
             Dim XMLtxt As String = ""
             Dim XMLtxtEnc As String = ""
             Dim Cle As New SaisieFeuilleHand.Cryptage.Clef
-            XMLtxtEnc = FonctionsFeuille.Lit_FichUSB(FonctionsFeuille.CONST_NOMREPFEUILLES & "\Tables\" & coderenc & ".tfdme")
+            XMLtxtEnc = FonctionsFeuille.Lit_FichUSB(FonctionsFeuille.CONST_NOMREPFEUILLES & "/Tables/" & coderenc & ".tfdme")
             ' An empty read from the USB key, or a decrypt or parse failure, leaves the document
             ' Nothing so the local folder is tried next.
             If XMLtxtEnc <> "" Then
@@ -60,15 +60,15 @@ Partial Public Class Form_FeuilleTableBeach
             End If
             'depuis fichier si lecture dans usb impossible.
             If IsNothing(XML.DataXMLue) Then
-                If System.IO.File.Exists(FonctionsFeuille.CONST_REPFEUILLES & "Tables\" & coderenc & ".tfdme") Then
-                    XMLtxtEnc = System.IO.File.ReadAllText(FonctionsFeuille.CONST_REPFEUILLES & "Tables\" & coderenc & ".tfdme")
+                If System.IO.File.Exists(FonctionsFeuille.CONST_REPFEUILLES & "Tables/" & coderenc & ".tfdme") Then
+                    XMLtxtEnc = System.IO.File.ReadAllText(FonctionsFeuille.CONST_REPFEUILLES & "Tables/" & coderenc & ".tfdme")
                     XMLtxt = Cle.DecrypteKey(XMLtxtEnc)
                     XML.DataXMLue = New Xml.XmlDocument
                     Try
                         XML.DataXMLue.LoadXml(XMLtxt)
                         ' A sheet read from the local folder is written back to the USB key, so
                         ' the key holds the sheet again.
-                        XML.EcritFichUSB(coderenc & ".tfdme", FonctionsFeuille.CONST_NOMREPFEUILLES & "\Tables\", True)
+                        XML.EcritFichUSB(coderenc & ".tfdme", FonctionsFeuille.CONST_NOMREPFEUILLES & "/Tables/", True)
                     Catch ex As Exception
                         XML.DataXMLue = Nothing
                     End Try
@@ -144,20 +144,20 @@ Partial Public Class Form_FeuilleTableBeach
                 Dim action As ButtonFeuille = Nothing
                 Add_Action(action, 11)
             End If
-            Dim FicXMLp As String = FonctionsFeuille.CONST_REPFEUILLES & "Tables\" & FeuilleTable.conclusion.coderenc & ".tfdme"
+            Dim FicXMLp As String = FonctionsFeuille.CONST_REPFEUILLES & "Tables/" & FeuilleTable.conclusion.coderenc & ".tfdme"
             Dim traite_suivant As Boolean = True
             ' ecriture sur fichier local
-            FonctionsFeuille.ArchiveFile(FonctionsFeuille.CONST_REPFEUILLES & "Tables\" & FeuilleTable.conclusion.coderenc, ".tfdme")
+            FonctionsFeuille.ArchiveFile(FonctionsFeuille.CONST_REPFEUILLES & "Tables/" & FeuilleTable.conclusion.coderenc, ".tfdme")
             'sauvegarde de la version precedente sur le Usb
-            FonctionsFeuille.ArchiveFileUSB(FonctionsFeuille.CONST_NOMREPFEUILLES & "\Tables\" & FeuilleTable.conclusion.coderenc, ".tfdme")
+            FonctionsFeuille.ArchiveFileUSB(FonctionsFeuille.CONST_NOMREPFEUILLES & "/Tables/" & FeuilleTable.conclusion.coderenc, ".tfdme")
             ' Loops until the local sheet exists: a pass that doesn't find it writes the sheet
             ' locally and to the USB key, and the pass that finds it copies it to the "_fdme.bak"
-            ' backup (for example "Tables\X.tfdme" becomes "Tables\X_fdme.bak"), overwriting any
+            ' backup (for example "Tables/X.tfdme" becomes "Tables/X_fdme.bak"), overwriting any
             ' earlier backup.
             While traite_suivant
                 If Not System.IO.File.Exists(FicXMLp) Then
-                    XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", FonctionsFeuille.CONST_REPFEUILLES & "Tables\", True)
-                    XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", FonctionsFeuille.CONST_NOMREPFEUILLES & "\Tables\", True)
+                    XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", FonctionsFeuille.CONST_REPFEUILLES & "Tables/", True)
+                    XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", FonctionsFeuille.CONST_NOMREPFEUILLES & "/Tables/", True)
                 Else
                     System.IO.File.Copy(FicXMLp, Replace(FicXMLp, ".tfdme", "_fdme.bak"), True)
                     traite_suivant = False

@@ -126,8 +126,8 @@ Partial Public Class Form_FeuilleTableBeach
             XML.AddAction(dr, BoutonJoueur)
             ' The whole sheet is rewritten after every action, to disk and then to USB, under the
             ' match code.
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
             If VueEnDirect Then ViewLive.AddAction(dr)
         Catch ex As Exception
             ' Logged, not rethrown, so the caller cannot tell that the action failed.

@@ -210,8 +210,8 @@ Partial Public Class Form_FeuilleTableBeach
             ' The reversing row is appended to the XML, then the file named after coderenc with
             ' .tfdme is written locally and to USB.
             XML.AddAction(Rligne, BoutonJoueur)
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
             If VueEnDirect Then ViewLive.AddAction(Rligne)
         Catch ex As Exception
             traiterreur(False, "erreur Raz Action" & ex.StackTrace & " " & ex.Message, True)
@@ -269,8 +269,8 @@ Partial Public Class Form_FeuilleTableBeach
             ajuste_resize()
             ' The XML is rebuilt before both files are written.
             XML.CreeXML()
-            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+            XML.EcritFich(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+            XML.EcritFichUSB(FeuilleTable.conclusion.coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
         Catch ex As Exception
             traiterreur(False, "erreur REPLACE Action" & ex.StackTrace & " " & ex.Message, True)

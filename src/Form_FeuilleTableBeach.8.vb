@@ -184,8 +184,8 @@ Partial Public Class Form_FeuilleTableBeach
             PictureBoxSens.Image = My.Resources.flecheDown
         End If
         ' Saved both to the local tables folder and to the USB copy after every addition.
-        XML.EcritFich(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_REPFEUILLES + "Tables\", True)
-        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_NOMREPFEUILLES + "\Tables\", True)
+        XML.EcritFich(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_REPFEUILLES + "Tables/", True)
+        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_NOMREPFEUILLES + "/Tables/", True)
         ajuste_resize()
     End Sub
     Private Sub AjouterOfficielToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AjouterOfficielToolStripMenuItem.Click
@@ -213,8 +213,8 @@ Partial Public Class Form_FeuilleTableBeach
         Else
             PictureBoxSens.Image = My.Resources.flecheDown
         End If
-        XML.EcritFich(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_REPFEUILLES + "Tables\", True)
-        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_NOMREPFEUILLES + "\Tables\", True)
+        XML.EcritFich(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_REPFEUILLES + "Tables/", True)
+        XML.EcritFichUSB(FeuilleTable.conclusion.coderenc + ".tfdme", CONST_NOMREPFEUILLES + "/Tables/", True)
         ajuste_resize()
     End Sub
     ''' <summary>

@@ -70,8 +70,8 @@ Partial Public Class Form_FeuilleTableBeach
             If dr = MsgBoxResult.Yes Then
                 ' Archiving must happen before the writes below, which reuse the same file name
                 ' and would otherwise replace the old sheet without keeping a copy.
-                ArchiveFile(CONST_REPFEUILLES & "Tables\" & FeuilleTable.conclusion.Coderenc & ".tfdme", ".tfdme")
-                ArchiveFileUSB(CONST_NOMREPFEUILLES & "\Tables\" & FeuilleTable.conclusion.Coderenc & ".tfdme", ".tfdme")
+                ArchiveFile(CONST_REPFEUILLES & "Tables/" & FeuilleTable.conclusion.Coderenc & ".tfdme", ".tfdme")
+                ArchiveFileUSB(CONST_NOMREPFEUILLES & "/Tables/" & FeuilleTable.conclusion.Coderenc & ".tfdme", ".tfdme")
                 FeuilleTable.Raz_Table()
                 DataSetAction.Clear()
                 LabelCodeRenc.Text = FeuilleTable.conclusion.Coderenc
@@ -98,8 +98,8 @@ Partial Public Class Form_FeuilleTableBeach
                 XML.feuille = FeuilleTable
                 XML.CreeXML()
                 XML.MajParam()
-                XML.EcritFich(FeuilleTable.conclusion.Coderenc & ".tfdme", CONST_REPFEUILLES & "Tables\", True)
-                XML.EcritFichUSB(FeuilleTable.conclusion.Coderenc & ".tfdme", CONST_NOMREPFEUILLES & "\Tables\", True)
+                XML.EcritFich(FeuilleTable.conclusion.Coderenc & ".tfdme", CONST_REPFEUILLES & "Tables/", True)
+                XML.EcritFichUSB(FeuilleTable.conclusion.Coderenc & ".tfdme", CONST_NOMREPFEUILLES & "/Tables/", True)
 
                 BringToFront()
                 ' cré un timer pour l affichage du temps qui tourne

@@ -3,7 +3,7 @@ Imports System.Drawing.Imaging
 Imports ICSharpCode.SharpZipLib.Zip
 Imports ICSharpCode.SharpZipLib.Core
 Imports SaisieFeuilleHand.selrivan
-Imports System.Data.OleDb
+Imports OleDb
 
 Public Class Form_Importe_Photo
     ''' <summary>
@@ -72,7 +72,7 @@ Public Class Form_Importe_Photo
                         nomfich = licid & ".zip"
                         ' File.Create truncates a file of the same name left by an earlier
                         ' attempt; the StreamWriter only serves to reach its stream.
-                        fichiertemp = New StreamWriter(File.Create(CONST_REPDATA & "Photos\Temp\" & nomfich)).BaseStream
+                        fichiertemp = New StreamWriter(File.Create(CONST_REPDATA & "Photos/Temp/" & nomfich)).BaseStream
                         Const Max As Integer = 4096
                         ' VB array bounds are inclusive: Max = 4096 gives a 4097-byte buffer.
                         Dim srcbuf(Max) As Byte
@@ -85,7 +85,7 @@ Public Class Form_Importe_Photo
                         Form_VisuTelech.AddAction("Fin téléchargement " & nomfich)
                         ' Returns True when the file is absent, else the extraction result; a
                         ' failed extraction leads to a new download while attempts remain.
-                        If Importe_PhotosBaseLic(CONST_REPDATA & "Photos\Temp\", nomfich, licid, NbEnr, IndLigne) Then
+                        If Importe_PhotosBaseLic(CONST_REPDATA & "Photos/Temp/", nomfich, licid, NbEnr, IndLigne) Then
                             ind = 10
                             Return True
                         End If
@@ -162,7 +162,7 @@ Public Class Form_Importe_Photo
                         ' ExtraitZipPhoto opens it by that name and reads it as a zip whatever the
                         ' name.
                         nomfich = strid
-                        fichiertemp = New StreamWriter(File.Create(CONST_REPDATA & "Photos\Temp\" & nomfich)).BaseStream
+                        fichiertemp = New StreamWriter(File.Create(CONST_REPDATA & "Photos/Temp/" & nomfich)).BaseStream
                         Const Max As Integer = 4096
                         Dim srcbuf(Max) As Byte
                         ICSharpCode.SharpZipLib.Core.StreamUtils.Copy(stream.BaseStream, fichiertemp, srcbuf)
@@ -174,7 +174,7 @@ Public Class Form_Importe_Photo
                         Form_VisuTelech.AddAction("Fin téléchargement " & nomfich)
                         ' Importe_PhotosBase always returns True, so a completed download ends the
                         ' retries whatever the extraction gave.
-                        If Importe_PhotosBase(CONST_REPDATA & "Photos\Temp\", nomfich, NbEnr, IndLigne) Then
+                        If Importe_PhotosBase(CONST_REPDATA & "Photos/Temp/", nomfich, NbEnr, IndLigne) Then
                             Return True
                         End If
                         ind += 1
@@ -333,10 +333,10 @@ Public Class Form_Importe_Photo
         Dim nbtot As Integer = 0
 
         Try
-            If IO.Directory.Exists(CONST_REPDATA & "Photos\Temp") Then
-                IO.Directory.Delete(CONST_REPDATA & "Photos\Temp", True)
+            If IO.Directory.Exists(CONST_REPDATA & "Photos/Temp") Then
+                IO.Directory.Delete(CONST_REPDATA & "Photos/Temp", True)
             End If
-            IO.Directory.CreateDirectory(CONST_REPDATA & "Photos\Temp")
+            IO.Directory.CreateDirectory(CONST_REPDATA & "Photos/Temp")
         Catch ex As Exception
         End Try
 

@@ -526,11 +526,11 @@ Partial Class Form_SaisieBeach
         Me.Controls.Add(Me.MenuStripFeuille)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Lab_Org)
-        Me.Controls.Add(Me.LogoTALREVIO)
+        Me.Controls.Add(Me.LogoFFHB)
         Me.MaximumSize = New System.Drawing.Size(1500, 1080)
         Me.Name = "Form_SaisieBeach"
         Me.Text = "Form_SaisieBeach"
-        CType(Me.LogoTALREVIO, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.LogoFFHB, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabPageRes.ResumeLayout(False)
         Me.TabPageRes.PerformLayout()
         Me.TableScoreLettre.ResumeLayout(False)

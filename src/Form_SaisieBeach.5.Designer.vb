@@ -3,7 +3,7 @@ Partial Class Form_SaisieBeach
 
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Lab_Org As System.Windows.Forms.Label
-    Friend WithEvents LogoTALREVIO As System.Windows.Forms.PictureBox
+    Friend WithEvents LogoFFHB As System.Windows.Forms.PictureBox
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
     Friend WithEvents MenuStripFeuille As System.Windows.Forms.MenuStrip
     Friend WithEvents SauvegargeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

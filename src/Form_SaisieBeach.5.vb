@@ -438,7 +438,7 @@ Partial Public Class Form_SaisieBeach
                         ListeChamp(0).Enabled = True
                     Else
                         ListeChamp(0).Enabled = False
-                        ListeChamp(0).BackColor = Color.Cyan
+                        ListeChamp(0).BackColor = System.Drawing.Color.Cyan
                     End If
                 Else
                     ListeChamp(0).Enabled = True

@@ -5,7 +5,7 @@ Imports MigraDoc.Rendering
 Imports MigraDoc.DocumentObjectModel.Styles
 Imports MigraDoc.DocumentObjectModel.Tables
 Imports System.Data
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Drawing.Printing
 
 Partial Public Class Form_SaisieBeach
@@ -538,9 +538,9 @@ Partial Public Class Form_SaisieBeach
         FormEvol.Refresh()
         ' Two PDFs are produced per sheet: GenereNomFich.pdf with False, and GenereNomFich_RV.pdf
         ' with True.
-        Dim T_nom_pdf As String = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich & ".pdf"
+        Dim T_nom_pdf As String = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich & ".pdf"
         FeuilleEdite.GenerePdf(T_nom_pdf, False)
-        T_nom_pdf = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich & "_RV" & ".pdf"
+        T_nom_pdf = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich & "_RV" & ".pdf"
         FeuilleEdite.GenerePdf(T_nom_pdf, True)
         FormEvol.Text = "Sauvegarde Feuille en Cours -usb"
         FormEvol.ProgressBar.PerformStep()
@@ -576,9 +576,9 @@ Partial Public Class Form_SaisieBeach
         Cursor.Current = Cursors.WaitCursor
         ' The PDFs are regenerated so the USB copy reflects the current entries. The mdb and XML
         ' files are not rewritten here.
-        Dim T_nom_pdf As String = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich & ".pdf"
+        Dim T_nom_pdf As String = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich & ".pdf"
         FeuilleEdite.GenerePdf(T_nom_pdf, False)
-        T_nom_pdf = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich & "_RV" & ".pdf"
+        T_nom_pdf = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich & "_RV" & ".pdf"
         FeuilleEdite.GenerePdf(T_nom_pdf, True)
         Form_SauveUsb.feuille = FeuilleEdite
         Form_SauveUsb.DialogUsb = True

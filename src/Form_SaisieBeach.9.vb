@@ -175,7 +175,7 @@ Partial Class Form_SaisieBeach
 
     End Sub
 
-    Private Sub LogoTALREVIO_Click(sender As Object, e As EventArgs) Handles LogoTALREVIO.Click
+    Private Sub LogoTALREVIO_Click(sender As Object, e As EventArgs) Handles LogoFFHB.Click
         ReLectureFeuille()
     End Sub
 

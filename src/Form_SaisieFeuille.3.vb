@@ -3,7 +3,6 @@ Imports SaisieFeuilleHand.selrivan
 Imports MigraDoc.DocumentObjectModel
 Imports MigraDoc.Rendering
 Imports MigraDoc.DocumentObjectModel.Tables
-Imports MigraDoc.DocumentObjectModel.Styles
 
 Partial Public Class Form_SaisieFeuille
     Inherits System.Windows.Forms.Form

@@ -387,11 +387,11 @@ Partial Public Class Form_SaisieFeuille
         FormEvol.ProgressBar.PerformStep()
         FormEvol.Refresh()
 
-        loc_name = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich() & ".pdf"
+        loc_name = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich() & ".pdf"
         FeuilleEdite.GenerePdf(loc_name, False)
 
         'sauvegarde pdf detaillé
-        loc_name = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich() & "_RV.pdf"
+        loc_name = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich() & "_RV.pdf"
         ' The detailed copy takes the same base name with the _RV suffix and the True flag.
         FeuilleEdite.GenerePdf(loc_name, True)
         FormEvol.Text = "Sauvegarde Feuille en Cours -usb"
@@ -435,11 +435,11 @@ Partial Public Class Form_SaisieFeuille
 
         'sauvegarde du fichier pdf sur le repertoire usb
 
-        Dim loc_name As String = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich() & ".pdf"
+        Dim loc_name As String = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich() & ".pdf"
         FeuilleEdite.GenerePdf(loc_name, False)
 
         'sauvegarde pdf detaillé
-        loc_name = CONST_REPFEUILLES & "Pdf\" & FeuilleEdite.GenereNomFich() & "_RV.pdf"
+        loc_name = CONST_REPFEUILLES & "Pdf/" & FeuilleEdite.GenereNomFich() & "_RV.pdf"
 
         FeuilleEdite.GenerePdf(loc_name, True)
 

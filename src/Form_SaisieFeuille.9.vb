@@ -304,9 +304,9 @@ Partial Public Class Form_SaisieFeuille
             Log_Action("Demande Importation Feuille de Table " & Coderenc)
             ' The local Tables folder is tried first. A missing file or XML that will not parse
             ' leaves DataXMLue at Nothing, and that falls through to the USB copy below.
-            If File.Exists(CONST_REPFEUILLES & "Tables\" & FeuilleEdite.conclusion.coderenc & ".tfdme") Then
+            If File.Exists(CONST_REPFEUILLES & "Tables/" & FeuilleEdite.conclusion.coderenc & ".tfdme") Then
 
-                Xml64Table = File.ReadAllText(CONST_REPFEUILLES & "Tables\" & FeuilleEdite.conclusion.coderenc & ".tfdme")
+                Xml64Table = File.ReadAllText(CONST_REPFEUILLES & "Tables/" & FeuilleEdite.conclusion.coderenc & ".tfdme")
                 XMLTable = Cle.DecrypteKey(Xml64Table)
                 Mdata.DataXMLue = New System.Xml.XmlDocument
                 Try
@@ -318,7 +318,7 @@ Partial Public Class Form_SaisieFeuille
                 Log_Action("acces impossible au fichier " & Coderenc & ".tfdme")
             End If
             If IsNothing(Mdata.DataXMLue) Then
-                Xml64Table = Lit_FichUSB(CONST_NOMREPFEUILLES & "\Tables\" & FeuilleEdite.conclusion.coderenc & ".tfdme")
+                Xml64Table = Lit_FichUSB(CONST_NOMREPFEUILLES & "/Tables/" & FeuilleEdite.conclusion.coderenc & ".tfdme")
                 ' An empty USB read means no table sheet is available from either source.
                 If Xml64Table <> "" Then
                     XMLTable = Cle.DecrypteKey(Xml64Table)

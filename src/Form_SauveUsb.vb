@@ -115,7 +115,7 @@ Public Class Form_SauveUsb
             Dim x As New XMLFeuille
             Dim cheminSource = ""
             cheminSource = CONST_REPFEUILLES & feuille.CreeNomFich(".fdme")
-            Dim cheminDestination = My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "\" & feuille.CreeNomFich(".fdme")
+            Dim cheminDestination = My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "/" & feuille.CreeNomFich(".fdme")
             If Not System.IO.Directory.Exists(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES)) Then
                 System.IO.Directory.CreateDirectory(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES))
             End If
@@ -126,22 +126,22 @@ Public Class Form_SauveUsb
                 traiterreur(False, "Erreur sauvegarde  feuille sur USB / Feuille " & cheminSource & " absente " & vbCrLf, True)
             End If
 
-            cheminSource = CONST_REPFEUILLES & "Pdf\" & feuille.GenereNomFich() & ".pdf"
+            cheminSource = CONST_REPFEUILLES & "Pdf/" & feuille.GenereNomFich() & ".pdf"
             ' The PDFs are optional. A missing one is skipped without any message.
             If System.IO.File.Exists(cheminSource) Then
-                If Not System.IO.Directory.Exists(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "\pdf\") Then
-                    System.IO.Directory.CreateDirectory(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "\pdf\")
+                If Not System.IO.Directory.Exists(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "/pdf/") Then
+                    System.IO.Directory.CreateDirectory(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "/pdf/")
                 End If
-                cheminDestination = My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "\pdf\" & feuille.GenereNomFich() & ".pdf"
+                cheminDestination = My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "/pdf/" & feuille.GenereNomFich() & ".pdf"
                 System.IO.File.Copy(cheminSource, cheminDestination, True)
             End If
             ' The _RV export goes into Pdf_Confidentiels, kept apart from the public PDFs.
-            cheminSource = CONST_REPFEUILLES & "Pdf\" & feuille.GenereNomFich() & "_RV.pdf"
+            cheminSource = CONST_REPFEUILLES & "Pdf/" & feuille.GenereNomFich() & "_RV.pdf"
             If System.IO.File.Exists(cheminSource) Then
-                If Not System.IO.Directory.Exists(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "\Pdf_Confidentiels\") Then
-                    System.IO.Directory.CreateDirectory(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "\Pdf_Confidentiels\")
+                If Not System.IO.Directory.Exists(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "/Pdf_Confidentiels/") Then
+                    System.IO.Directory.CreateDirectory(My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "/Pdf_Confidentiels/")
                 End If
-                cheminDestination = My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "\Pdf_Confidentiels\" & feuille.GenereNomFich() & "_RV.pdf"
+                cheminDestination = My.Computer.FileSystem.CombinePath(drivelu.path, CONST_NOMREPFEUILLES) & "/Pdf_Confidentiels/" & feuille.GenereNomFich() & "_RV.pdf"
                 System.IO.File.Copy(cheminSource, cheminDestination, True)
             End If
         Catch ex As Exception

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Imports SaisieFeuilleHand.selrivan
 ''' <summary>
 ''' Selection screen that narrows league, committee and club according to the type of the user's own

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Imports SaisieFeuilleHand.Cryptage
 Imports SaisieFeuilleHand.selrivan
 

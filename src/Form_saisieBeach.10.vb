@@ -27,8 +27,8 @@ Partial Public Class Form_SaisieBeach
 
             ' The table file is named after the match code (coderenc) with extension .tfdme, in
             ' the Tables subfolder of the sheets folder.
-            If System.IO.File.Exists(fonctionsfeuille.CONST_REPFEUILLES & "Tables\" & FeuilleEdite.conclusion.coderenc & ".tfdme") Then
-                C = System.IO.File.ReadAllText(fonctionsfeuille.CONST_REPFEUILLES & "Tables\" & FeuilleEdite.conclusion.coderenc & ".tfdme")
+            If System.IO.File.Exists(fonctionsfeuille.CONST_REPFEUILLES & "Tables/" & FeuilleEdite.conclusion.coderenc & ".tfdme") Then
+                C = System.IO.File.ReadAllText(fonctionsfeuille.CONST_REPFEUILLES & "Tables/" & FeuilleEdite.conclusion.coderenc & ".tfdme")
                 strData = KeyCrypt.DecrypteKey(C)
                 DataXml.DataXMLue = New Xml.XmlDocument
                 ' Text that decrypts but is not valid XML leaves DataXMLue as Nothing, so the USB
@@ -45,7 +45,7 @@ Partial Public Class Form_SaisieBeach
 
             ' Falls back to the USB copy when the disk file is missing or did not parse.
             If IsNothing(DataXml.DataXMLue) Then
-                C = fonctionsfeuille.Lit_FichUSB(fonctionsfeuille.CONST_NOMREPFEUILLES & "\Tables\" & FeuilleEdite.conclusion.coderenc & ".tfdme")
+                C = fonctionsfeuille.Lit_FichUSB(fonctionsfeuille.CONST_NOMREPFEUILLES & "/Tables/" & FeuilleEdite.conclusion.coderenc & ".tfdme")
                 ' An empty string from Lit_FichUSB means no USB file was read.
                 If C <> "" Then
                     strData = KeyCrypt.DecrypteKey(C)

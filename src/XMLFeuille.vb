@@ -115,16 +115,16 @@ Public Class XMLFeuille
 
                 ' Drive.Path has no trailing backslash, for example E:, so the separator is added
                 ' here.
-                If Not OverWrite AndAlso File.Exists(valclef.path & "\" & RepFich & "\" & NomFich) Then
+                If Not OverWrite AndAlso File.Exists(valclef.path & "/" & RepFich & "/" & NomFich) Then
                     writeOK = False
                 End If
                 If writeOK Then
-                    If Not Directory.Exists(valclef.path & "\" & RepFich) Then
-                        Directory.CreateDirectory(valclef.path & "\" & RepFich)
+                    If Not Directory.Exists(valclef.path & "/" & RepFich) Then
+                        Directory.CreateDirectory(valclef.path & "/" & RepFich)
                     End If
 
                     If Not CONST_MODEESSAI Then
-                        Dim FichFeuille As StreamWriter = New StreamWriter(valclef.path & "\" & RepFich & "\" & NomFich, False, Encoding.UTF8)
+                        Dim FichFeuille As StreamWriter = New StreamWriter(valclef.path & "/" & RepFich & "/" & NomFich, False, Encoding.UTF8)
                         FichFeuille.WriteLine(cryptage.EncrypteKey(Me.DataXMLue.OuterXml))
                         FichFeuille.Close()
                     End If
@@ -880,7 +880,7 @@ Public Class XMLFeuille
     ''' name. A missing step leaves Nothing, and the next step throws on it and is caught, so the
     ''' result is an empty string rather than an error. Never returns Nothing.
     ''' </summary>
-    Public Function ValeurXML(ByRef BaliseRacine As XmlNode, ByVal NomsClefs() As String) As String
+    Public Function ValeurXML(ByRef BaliseRacine As XmlNode, ByVal ParamArray NomsClefs() As String) As String
         Dim indexclef As Integer = 0
         Dim nomclef As String
         ' One slot for the root plus one per name.
@@ -911,7 +911,7 @@ Public Class XMLFeuille
     ''' Same walk as ValeurXML. Missing or non-numeric text gives 0, and fractional text is rounded
     ''' by CInt. A value outside the Integer range throws OverflowException to the caller.
     ''' </summary>
-    Public Function ValeurXML_int(ByRef BaliseRacine As XmlNode, ByVal NomsClefs() As String) As Integer
+    Public Function ValeurXML_int(ByRef BaliseRacine As XmlNode, ByVal ParamArray NomsClefs() As String) As Integer
         Dim indexclef As Integer = 0
         Dim nomclef As String
         Dim BaliseTempo(NomsClefs.Count) As XmlNode
@@ -975,7 +975,7 @@ Public Class XMLFeuille
     ''' Missing or unparsable text gives Nothing, that is Date.MinValue. Parsing follows the current
     ''' culture.
     ''' </summary>
-    Public Function ValeurXML_Date(ByRef BaliseRacine As XmlNode, ByVal NomsClefs() As String) As Date
+    Public Function ValeurXML_Date(ByRef BaliseRacine As XmlNode, ByVal ParamArray NomsClefs() As String) As Date
         Dim indexclef As Integer = 0
         Dim nomclef As String
         Dim BaliseTempo(NomsClefs.Count) As XmlNode

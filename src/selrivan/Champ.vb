@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Imports SaisieFeuilleHand.Selrivan
 Namespace selrivan
 Public Class Champ
@@ -300,8 +300,8 @@ Public Class Champ
             ' The doctor is read from the slot just after the officials, index NB_off + 1 (5 with
             ' the default of 4 officials); the check fails if that slot is empty or has no
             ' licence.
-            If IsNothing(lst_jou.listeJou.Item(NB_off + 1)) = True Then Return False
-            If IsNothing(lst_jou.listeJou.Item(NB_off + 1).lic) = True Then Return False
+            If IsNothing(lst_jou.listeJou(NB_off + 1)) = True Then Return False
+            If IsNothing(lst_jou.listeJou(NB_off + 1).lic) = True Then Return False
 
             Return True
         Else
@@ -314,16 +314,16 @@ Public Class Champ
         ' doctor slot (NB_off + 1) is enough, and Vis passes the check even when both are empty.
         If niveau = 210 And Not (Equ.Est_VAP(niveau)) Then
             Dim b As Boolean = False
-            If Not IsNothing(lst_jou.listeJou.Item(NB_off)) Then
-                b = Not IsNothing(lst_jou.listeJou.Item(NB_off).lic)
+            If Not IsNothing(lst_jou.listeJou(NB_off)) Then
+                b = Not IsNothing(lst_jou.listeJou(NB_off).lic)
             End If
-            If b = False And Not IsNothing(lst_jou.listeJou.Item(NB_off + 1)) Then
-                b = Not IsNothing(lst_jou.listeJou.Item(NB_off + 1).lic)
+            If b = False And Not IsNothing(lst_jou.listeJou(NB_off + 1)) Then
+                b = Not IsNothing(lst_jou.listeJou(NB_off + 1).lic)
             End If
             Return b Or Vis
         ElseIf niveau < 140 Or (niveau = 210 And Equ.Est_VAP(niveau)) Then
-            If IsNothing(lst_jou.listeJou.Item(NB_off)) = True Then Return False
-            If IsNothing(lst_jou.listeJou.Item(NB_off).lic) = True Then Return False
+            If IsNothing(lst_jou.listeJou(NB_off)) = True Then Return False
+            If IsNothing(lst_jou.listeJou(NB_off).lic) = True Then Return False
 
             Return True
         Else

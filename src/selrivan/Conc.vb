@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 Namespace selrivan
 Public Class conc
     Public CON_ID As Integer

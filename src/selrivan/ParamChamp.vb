@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports System.Windows.Forms
-Imports System.Data.OleDb
+Imports OleDb
 Namespace selrivan
 ''' <summary>
 ''' Competition settings. The field values here are the defaults kept when neither database supplies

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports System.Data.OleDb
+Imports OleDb
 
 Namespace selrivan
 Public Class equipe

@@ -1,7 +1,7 @@
 Imports SaisieFeuilleHand.Cryptage
 Imports ZXing
 Imports Newtonsoft.Json
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Drawing.Imaging
 Imports System.IO
 Imports System.Drawing.Drawing2D
@@ -1350,8 +1350,8 @@ Public Class lic
             Dim strimage As String = PhotoCode
             If IsNothing(strimage) Then strimage = ""
             ' When the stored path no longer exists, the part from "Photos" on is rebased under
-            ' CONST_REPDATA. Example: "D:\Old\Photos\12\345.pfdme" becomes CONST_REPDATA &
-            ' "Photos\12\345.pfdme". A path starting with "Photos" is left as it is.
+            ' CONST_REPDATA. Example: "D:/Old/Photos/12/345.pfdme" becomes CONST_REPDATA &
+            ' "Photos/12/345.pfdme". A path starting with "Photos" is left as it is.
             If Not File.Exists(strimage) Then
                 Dim p As Integer = strimage.IndexOf("Photos")
                 If p > 0 Then
@@ -1417,13 +1417,13 @@ Public Class lic
             DateHMaj = CDate(Adp.SelectCommand.ExecuteScalar)
             If IsDBNull(DateHMaj) Then DateHMaj = Nothing
             ' CreateDirectory does nothing when the folder already exists.
-            Directory.CreateDirectory(CONST_REPDATA & "Photos" & "\" & structlic.STR_ID)
+            Directory.CreateDirectory(CONST_REPDATA & "Photos" & "/" & structlic.STR_ID)
 
             If IsNothing(PhotoCode) Then
-                strimage = CONST_REPDATA & "Photos" & "\" & structlic.STR_ID & "\" & IND_ID & ".jpg"
+                strimage = CONST_REPDATA & "Photos" & "/" & structlic.STR_ID & "/" & IND_ID & ".jpg"
                 PicSave.Save(strimage)
             Else
-                strimage = CONST_REPDATA & "Photos" & "\" & structlic.STR_ID & "\" & IND_ID & ".pfdme"
+                strimage = CONST_REPDATA & "Photos" & "/" & structlic.STR_ID & "/" & IND_ID & ".pfdme"
                 File.WriteAllText(strimage, PhotoCode)
             End If
 

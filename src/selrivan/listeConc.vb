@@ -1,8 +1,7 @@
-Imports Interop
 
 Imports System.Linq
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.ToolBar
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Exception
 Imports Newtonsoft
 

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports System.Data.OleDb
+Imports OleDb
 Namespace selrivan
 ''' <summary>
 ''' Cache of teams by GEQ_ID. listeid and listeEqu are parallel: the same index holds the id and its

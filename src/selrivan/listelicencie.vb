@@ -1,4 +1,4 @@
-Imports System.Data.OleDb.OleDbConnection
+Imports OleDb.OleDbConnection
 Namespace selrivan
 ''' <summary>
 ''' In-memory list of lic records with a parallel index array: listeid(i) belongs to listeLic(i), so
@@ -1438,7 +1438,7 @@ Public Class listelicencie
         ReDim listeid(LstClubs.listeid.Count - 1)
         ReDim listeLic(LstClubs.listeid.Count - 1)
         Dim i As Integer = 0
-        For Each str In LstClubs.bk
+        For Each str As Object In LstClubs.bk
             listeid(i) = LstClubs.listeid(i)
             listeLic(i) = New lic
             With listeLic(i)
