@@ -132,6 +132,7 @@ Partial Module FonctionsFeuille
                         Case 2
                             MsgBox("Version de la base de donnée incorrecte , téléchargement requis")
                             Application.Exit()
+                            Return False
                         Case 3
                             MsgBox("Attention les données ont été téléchargées  depuis plus de 7 jours , téléchargement requis")
                             Return True
@@ -143,6 +144,7 @@ Partial Module FonctionsFeuille
                 Else
                     MsgBox("Pas de base enregistrée, une connexion selrivan est nécessaire pour télécharger les données")
                     Application.Exit()
+                    Return False
                 End If
             End If
 
@@ -152,6 +154,7 @@ Partial Module FonctionsFeuille
             If Not SaisieFeuilles.util_en_cours.OkSelrivan Then
                 MsgBox("Pas de base enregistrée, une connexion selrivan est nécessaire pour télécharger les données")
                 Application.Exit()
+                Return False
             End If
 
             ' Structures are recounted after the import. Still under 100 means the download did
@@ -171,6 +174,7 @@ Partial Module FonctionsFeuille
             If newbase Then
                 MsgBox("Problème téléchargement structures Selrivan , poursuite impossible")
                 SaisieFeuilles.Close()
+                Return False
             End If
 
             ' listestructures is loaded only once the structures table is filled, and before the

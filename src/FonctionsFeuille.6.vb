@@ -123,11 +123,13 @@ Partial Module FonctionsFeuille
             If Not Ok_Telech(SaisieFeuilles.util_en_cours, True) Then
                 MsgBox("Pas de base enregistrée, une connexion selrivan est nécessaire pour télécharger les données")
                 Application.Exit()
+                Exit Function
             End If
             TestConnexion(SaisieFeuilles.util_en_cours.login, SaisieFeuilles.util_en_cours.password)
             If Not SaisieFeuilles.util_en_cours.OkSelrivan Then
                 MsgBox("Pas de base enregistrée, une connexion selrivan est nécessaire pour télécharger les données")
                 Application.Exit()
+                Exit Function
             End If
 
             Importe_Structures()

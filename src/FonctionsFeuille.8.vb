@@ -199,7 +199,7 @@ Partial Module FonctionsFeuille
                     Clubinf = CInt(tabparams(1))
             End Select
         Next
-        If Array.IndexOf(Fonctions_FFHB, numfonction) < 0 Then
+        If Array.IndexOf(Fonctions_TALREVIO, numfonction) < 0 Then
             NomFichierCache = NomFichierCache & "_" & Clubinf
             If Array.IndexOf(Fonctions_COMITE, numfonction) < 0 Then
                 NomFichierCache = NomFichierCache & "_" & clubsup
@@ -208,7 +208,7 @@ Partial Module FonctionsFeuille
         ' Gestion saison
         NomFichierCache = NomFichierCache & "_" & CONST_SAISON
         Form_VisuTelech.AddAction("Début téléchargement " & nomfich)
-        If Array.IndexOf(Fonctions_COMITE, numfonction) >= 0 Or Array.IndexOf(Fonctions_FFHB, numfonction) >= 0 Then
+        If Array.IndexOf(Fonctions_COMITE, numfonction) >= 0 Or Array.IndexOf(Fonctions_TALREVIO, numfonction) >= 0 Then
             If numfonction < 100 Then
                 reussi = TelechargeCache(nomfich, NomFichierCache, ".csv.gz")
             Else

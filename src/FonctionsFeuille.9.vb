@@ -963,13 +963,13 @@ Partial Friend Module FonctionsFeuille
                 data_loaded = True
             Else
                 ' ind counts passes. A failed pass 1 sets ind to 2 and retries. A failed pass 2
-                ' sets ind to 3 and deletes the working file, with InitBase(""), before the last
+                ' sets ind to 3 and deletes and recreates the working file before the last
                 ' pass. A failed pass 3 sets ind to 4, which uploads the error file and asks the
                 ' application to exit.
                 ind = ind + 1
                 If ind = 3 Then
                     File.Delete(CONST_REPDATA & nomFich)
-                    InitBase("")
+                    CreeBase(nomFich)
                 End If
                 ' Application.Exit returns to this method. The While condition then fails on ind
                 ' 4, data_loaded is False, and only the cursor reset and window close below still
