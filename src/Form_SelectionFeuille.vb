@@ -396,7 +396,7 @@ Public Class Form_SelectionFeuille
         ' Nothing, the sheet is created below.
         Dim feuil As feuille = Data.listefeuille.chercheID(idconc, True)
         Dim Formfeu
-        If feuil.EstBeach Then
+        If If(IsNothing(feuil), Data.listeRencontre.chercheID(idconc).champ.COMP_TYPE_ID = CONST_TYPE_BEACH, feuil.EstBeach) Then
             Formfeu = New Form_SaisieBeach()
         Else
             Formfeu = New Form_SaisieFeuille()
@@ -417,7 +417,7 @@ Public Class Form_SelectionFeuille
             Log_Action("creation feuille con_id=" & idconc)
             Formfeu.FeuilleEdite = New feuille(idconc)
             Form_Evolution.ProgressBar.PerformStep()
-            Formfeu.FeuilleEdite.conclusion.InitConc(Formfeu.FeuilleEdite.conclusion)
+            Formfeu.FeuilleEdite.InitConc(Formfeu.FeuilleEdite.conclusion)
             Dim NomFichier As String = Formfeu.FeuilleEdite.NomFichSveExistant
             ' A saved file is reloaded only when the match date it holds equals the current match
             ' date, so a file from another date is ignored.
