@@ -119,7 +119,7 @@ Namespace Pabo.Calendar
                 Return m_owner.Font
             End Get
             Set(ByVal value As Font)
-                If Not IsNothing(value) Then m_owner.Font = value
+                If Not IsNothing(value) Then m_owner.Font = MonthCalendar.PoliceJours(value)
             End Set
         End Property
 
@@ -159,7 +159,14 @@ Namespace Pabo.Calendar
             Weekdays = New PartProperties(Me, "Weekdays")
             Weeknumbers = New PartProperties(Me, "Weeknumbers")
             MaxSelectionCount = 1
+            Font = PoliceJours(Font)
         End Sub
+
+        ' Mono's MonthCalendar clips the day numbers and names away below about 10.5 pt
+        Friend Shared Function PoliceJours(ByVal police As Font) As Font
+            If police.SizeInPoints >= 11 Then Return police
+            Return New Font(police.FontFamily, 11, police.Style)
+        End Function
 
         Public ReadOnly Property Dates As DateItemCollection
         Public ReadOnly Property ActiveMonth As ActiveMonthProperties
