@@ -30,6 +30,7 @@ Public Class Form_EnvoiMail
         Try
             Using Message As New MailMessage(Expe, Desti)
                 Message.Subject = "Feuilles de match du " & Now.ToString("dd/MM/yyyy HH:mm")
+                Message.BodyEncoding = System.Text.Encoding.UTF8
                 Dim Corps As New System.Text.StringBuilder
                 For Each ligne In ListBoxFeuille.Items
                     Corps.AppendLine(ligne.ToString)

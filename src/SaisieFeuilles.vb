@@ -30,6 +30,7 @@ Public Class SaisieFeuilles
         InitSymboles()
 
         SelectionneBaseTravail()
+        DeconnecteBase()
         InitBaseParam()
         CreeBasePhoto()
         If Not InitBase(CONST_NOMFICHDATA) Then
