@@ -799,7 +799,7 @@ Namespace selrivan
         ''' </summary>
         Private Sub maj_pos_joueur(ByRef feuilleimp As feuille, ByVal STR_XML_JOUEUR As String)
             Dim Xml_joueurs As New XMLFeuille
-            Dim OBJ_champ As Xml.XmlNode
+            Dim OBJ_champ As System.Xml.XmlNode
             Dim num As Integer
             Dim fonction As String
             Dim liste_cible As listejoueurs = Nothing
