@@ -37,7 +37,7 @@ Public Class Form_EnvoiMail
                 Next
                 Message.Body = Corps.ToString
                 Message.Attachments.Add(New Attachment(nomfichmail))
-                Dim Serveur As New SmtpClient(Desti.Substring(Desti.LastIndexOf("@") + 1), 25)
+                Dim Serveur As New SmtpClient()
                 Serveur.Send(Message)
             End Using
             CONST_STRMAILEXPE = Expe
