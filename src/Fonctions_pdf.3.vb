@@ -164,12 +164,14 @@ Partial Module Fonctions_pdf
 
         '-- Format de la page
         '-------------------------------------------------
-        Doc.DefaultPageSetup.PageFormat = PageFormat.A4
-        Doc.DefaultPageSetup.Orientation = Orientation.Portrait
-        Doc.DefaultPageSetup.TopMargin = "0.1cm"
-        Doc.DefaultPageSetup.LeftMargin = "0.1cm"
-        Doc.DefaultPageSetup.BottomMargin = "0.1cm"
-        Doc.DefaultPageSetup.RightMargin = "0.1cm"
+        ' MigraDoc 6 forbids changing DefaultPageSetup, so the page is set on the section, which
+        ' the caller adds first.
+        Doc.LastSection.PageSetup.PageFormat = PageFormat.A4
+        Doc.LastSection.PageSetup.Orientation = Orientation.Portrait
+        Doc.LastSection.PageSetup.TopMargin = "0.1cm"
+        Doc.LastSection.PageSetup.LeftMargin = "0.1cm"
+        Doc.LastSection.PageSetup.BottomMargin = "0.1cm"
+        Doc.LastSection.PageSetup.RightMargin = "0.1cm"
         '-------------------------------------------------
 
     End Sub
@@ -191,12 +193,12 @@ Partial Module Fonctions_pdf
 
         '-- Format de la page
         '-------------------------------------------------
-        Doc.DefaultPageSetup.PageFormat = PageFormat.A4
-        Doc.DefaultPageSetup.Orientation = Orientation.Landscape
-        Doc.DefaultPageSetup.TopMargin = "0.1cm"
-        Doc.DefaultPageSetup.LeftMargin = "0.1cm"
-        Doc.DefaultPageSetup.BottomMargin = "0.1cm"
-        Doc.DefaultPageSetup.RightMargin = "0.1cm"
+        Doc.LastSection.PageSetup.PageFormat = PageFormat.A4
+        Doc.LastSection.PageSetup.Orientation = Orientation.Landscape
+        Doc.LastSection.PageSetup.TopMargin = "0.1cm"
+        Doc.LastSection.PageSetup.LeftMargin = "0.1cm"
+        Doc.LastSection.PageSetup.BottomMargin = "0.1cm"
+        Doc.LastSection.PageSetup.RightMargin = "0.1cm"
         '-------------------------------------------------
 
     End Sub

@@ -106,7 +106,7 @@ Partial Module Fonctions_pdf
 
     Public Sub FormateImageAction(ByRef cellule As Cell, CodeAction As Integer)
         ' When no icon file exists for CodeAction, the cell keeps only an empty paragraph.
-        Dim image_fich = FonctionsFeuille.CONST_TEMPDIR & "ACTION_" & CodeAction & ".gif"
+        Dim image_fich = FonctionsFeuille.CONST_TEMPDIR & "ACTION_" & CodeAction & ".png"
         Dim paraImg = cellule.AddParagraph()
         If IO.File.Exists(image_fich) Then
             Dim image As MigraDoc.DocumentObjectModel.Shapes.Image = paraImg.AddImage(image_fich)

@@ -75,9 +75,9 @@ Partial Module Fonctions_pdf
 			End If
 
 
-			DefinitStyles(document)
-
 			Dim section As Section = document.AddSection()
+
+			DefinitStyles(document)
 
 			' ============================================
 			section.Comment = "Banière Pub"

@@ -97,8 +97,8 @@ Partial Module Fonctions_pdf
                 Else
                     mondocumentpdf.Info.Keywords = "Feuille Beach Vierge Version Pdf : " & Application.ProductVersion
                 End If
-                DefinitStylesBeach(mondocumentpdf)
                 sectionpdf = mondocumentpdf.AddSection
+                DefinitStylesBeach(mondocumentpdf)
                 table = Cree_Table(sectionpdf, 208)
                 Dim ligne As Row
                 ligne = table.AddRow

@@ -56,11 +56,9 @@ Partial Module Fonctions_pdf
             format.Alignment = XStringAlignment.Near
             format.LineAlignment = XLineAlignment.Near
 
-            Dim path As XGraphicsPath = New XGraphicsPath
-            path.AddString("test", fontwatermark.FontFamily, XFontStyleEx.BoldItalic, 150, New XPoint((page1.Width.Point - sizetext.Width) / 2, (page1.Height.Point - sizetext.Height) / 2), format)
-            Dim pen As XPen = New XPen(XColor.FromArgb(50, 75, 0, 130), 3)
-
-            gfx.DrawPath(pen, brush, path)
+            ' The Core build of PDFsharp turns no text into a path, so the text is drawn directly
+            ' (filled, without the outline).
+            gfx.DrawString("test", New XFont(fontwatermark.FontFamily.Name, 150, XFontStyleEx.BoldItalic), brush, New XPoint((page1.Width.Point - sizetext.Width) / 2, (page1.Height.Point - sizetext.Height) / 2), format)
             sizetext = gfx.MeasureString(textwatermark, fontwatermark)
             ' Translating to the page centre, rotating and translating back tilts the text -30
             ' degrees around the centre instead of the top-left corner.
@@ -398,9 +396,9 @@ Partial Module Fonctions_pdf
             DocPdf.Info.Subject = "Liste Licences"
             DocPdf.Info.Author = "Ligue Sportive Exemple"
             DocPdf.Info.Title = "Liste Licences"
-            DefinitStyles(DocPdf)
             MotdePasse = MonCrypt.Encrypte("LICENCE_PASSWORD_PLACEHOLDER")
             SectionLic = DocPdf.AddSection()
+            DefinitStyles(DocPdf)
             SectionLic.Comment = "Licences"
 
             TableInt = Cree_Table(SectionLic, New Single() {90, 10, 90})
