@@ -316,7 +316,7 @@ Partial Module Fonctions_pdf
             traiterreur(False, "Erreur sur le fichier Pdf action " & ex.Message & vbCrLf & ex.StackTrace, True)
         End Try
     End Sub
-    Private Sub FormateCell(ByRef cellule As Cell, Optional ByVal valeur As Object = Nothing,
+    Private Sub FormateCell(ByRef cellule As Cell, Optional ByVal valeur As Object = "",
                             Optional ByVal fontloc As String = "Arial Narrow",
                             Optional ByVal font_Style As FontStyle = FontStyle.Regular,
                             Optional ByVal font_Size As Integer = 6,
