@@ -442,8 +442,6 @@ Partial Module Fonctions_pdf
             Protege_Fichier(pdfDocument)
             pdfRenderer.PdfDocument = pdfDocument
             pdfRenderer.PdfDocument.Save(nomfichpdf)
-            ' This opens the saved file with the viewer associated with .pdf.
-            Process.Start(nomfichpdf)
         Catch ex As Exception
             traiterreur(False, "Erreur sur le fichier Pdf" & ex.Message & vbCrLf & ex.StackTrace, True)
             'on supprime le fichier

@@ -224,8 +224,8 @@ Public Class Form_Importe_Photo
     End Function
 
     ''' <summary>
-    ''' The process-wide current directory is switched to baseDir so targetName resolves against it;
-    ''' any relative path used elsewhere afterwards resolves there too.
+    ''' The archive is read at baseDir &amp; targetName; the current directory is left as it is, since
+    ''' CONST_REPDATA, which the photos are saved under, may be relative to it.
     ''' </summary>
     Private Function ExtraitZipPhoto(baseDir As String, targetName As String, NbEnr As Integer, IndLigne As Integer) As Boolean
         Dim str_Last As String = ""
@@ -239,7 +239,7 @@ Public Class Form_Importe_Photo
         olddir = Directory.GetCurrentDirectory
         Try
             If Not StopImport Then
-                Directory.SetCurrentDirectory(baseDir)
+                targetName = baseDir & targetName
                 If Not File.Exists(targetName) Then
                     Log_Erreur("Erreur extraction zip Photo ,fichier :" & targetName & " non trouvé ")
                     Return False

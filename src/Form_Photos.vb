@@ -292,9 +292,13 @@ Public Class Form_Photos
             Fonctions_pdf.Imprime_licences(licsel, nameprint)
 
             ' The PDF is opened with its associated application only if the file was actually
-            ' written.
+            ' written. Where no application can be started, the file stays and its path is shown.
             If IO.File.Exists(nameprint) Then
-                Process.Start(nameprint)
+                Try
+                    Process.Start(nameprint)
+                Catch ex As Exception
+                    traiterreur(False, "Fichier " & nameprint & " créé, ouverture impossible : " & ex.Message, True)
+                End Try
             End If
 
         End If

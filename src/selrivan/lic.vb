@@ -1359,7 +1359,8 @@ Public Class lic
                 End If
             End If
             Try
-                PhotoCode = File.ReadAllText(strimage)
+                ' Without a PhotoLic row the licence has no photo: nothing is read or imported.
+                If strimage <> "" Then PhotoCode = File.ReadAllText(strimage)
             Catch ex As Exception
                 ' An unreadable file removes the PhotoLic row and starts a re-import; the path is
                 ' then read once more below.
@@ -1411,11 +1412,11 @@ Public Class lic
             PhotoCode = Clef.EncrypteImage(PicSave, Nothing)
 
             ' DATE_MAJ comes from Photos, a different table from PhotoLic, and is reused for the
-            ' new PhotoLic row.
+            ' new PhotoLic row. A photo the server does not list (no row or no date) is dated now.
             strsql = "select DATE_MAJ from Photos WHERE LIC_ID=" & LIC_ID
             Adp.SelectCommand = New OleDbCommand(strsql, connex)
-            DateHMaj = CDate(Adp.SelectCommand.ExecuteScalar)
-            If IsDBNull(DateHMaj) Then DateHMaj = Nothing
+            Dim DateLue As Object = Adp.SelectCommand.ExecuteScalar
+            If IsNothing(DateLue) OrElse IsDBNull(DateLue) Then DateHMaj = Now Else DateHMaj = CDate(DateLue)
             ' CreateDirectory does nothing when the folder already exists.
             Directory.CreateDirectory(CONST_REPDATA & "Photos" & "/" & structlic.STR_ID)
 
@@ -1426,8 +1427,6 @@ Public Class lic
                 strimage = CONST_REPDATA & "Photos" & "/" & structlic.STR_ID & "/" & IND_ID & ".pfdme"
                 File.WriteAllText(strimage, PhotoCode)
             End If
-
-            File.WriteAllText(strimage, PhotoCode)
 
             ' Delete then insert leaves one PhotoLic row per licence from this method. The row
             ' stores the file path, not the image.
