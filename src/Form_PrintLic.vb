@@ -75,22 +75,22 @@ Public Class Form_PrintLic
 
         PhotoLic = FonctionsFeuille.ResizeImage(LicSelect.LitPhoto(), 300, 400, 300)
 
-        PhotoLic.Save("D:/photo.jpg", Imaging.ImageFormat.Jpeg)
+        If Not IsNothing(PhotoLic) Then PhotoLic.Save(FonctionsFeuille.CONST_TEMPDIR & "photo.jpg", Imaging.ImageFormat.Jpeg)
 
 
         FontStr = New Font("Arial", 14, FontStyle.Italic, GraphicsUnit.Pixel)
         FontBold = New Font("Courrier", 14, FontStyle.Bold, GraphicsUnit.Pixel)
         FontIta = New Font("Arial", 14, FontStyle.Italic, GraphicsUnit.Pixel)
         BmpLic = My.Resources.Licence
-        ' DrawImage at a point scales each source image by its own DPI against this 150 dpi
-        ' canvas, so this value sets how large the photo and QR code come out.
+        ' On this 150 dpi canvas the 300×400 photo at 300 dpi measures 150×200; that size is given
+        ' below, as Mono's DrawImage at a point ignores the DPI.
         BmpLic.SetResolution(150, 150)
         PictureLic.Image = BmpLic
         grLic = System.Drawing.Graphics.FromImage(PictureLic.Image)
         grLic.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         ' Without a photo nothing is drawn, so the card keeps only its background template.
         If Not IsNothing(PhotoLic) Then
-            grLic.DrawImage(PhotoLic, New Point(0, 0))
+            grLic.DrawImage(PhotoLic, 0, 0, 150, 200)
 
 
             grLic.DrawString(LicSelect.structlic.STR_NOM, FontStr, Brushes.Black, 155, 10)
@@ -127,7 +127,7 @@ Public Class Form_PrintLic
 
             grLic.Save()
 
-            PictureLic.Image.Save("D:/test.jpg", Imaging.ImageFormat.Jpeg)
+            PictureLic.Image.Save(FonctionsFeuille.CONST_TEMPDIR & "test.jpg", Imaging.ImageFormat.Jpeg)
         End If
 
     End Sub

@@ -1489,7 +1489,9 @@ Public Class lic
         imaLic.SetResolution(150, 150)
         Trace = Graphics.FromImage(imaLic)
         Trace.SmoothingMode = SmoothingMode.HighQuality
-        If Not IsNothing(PicPhot) Then Trace.DrawImage(PicPhot, New System.Drawing.Point(0, 0))
+        ' On the 150 dpi card the 300×400 photo at 300 dpi measures 150×200; that size is given, as
+        ' Mono's DrawImage at a point ignores the DPI.
+        If Not IsNothing(PicPhot) Then Trace.DrawImage(PicPhot, 0, 0, 150, 200)
 
 
         Trace.DrawString(structlic.STR_NOM, Font1, System.Drawing.Brushes.Black, 155, 10)
