@@ -21,6 +21,7 @@ Public Class Form_Photos
 
         ListBoxAge.Items.Clear()
         ListBoxType.Items.Clear()
+        DataGridViewPhotos.Rows.Clear()
 
         Dim i As Integer = 0
         Dim row As DataGridViewRow

@@ -211,7 +211,7 @@ Public Class SaisieFeuilles
     End Sub
 
     Private Sub MenuImportePhoto_Click(sender As Object, e As EventArgs) Handles MenuImportePhoto.Click
-        Form_Importe_Photo.ShowDialog()
+        Call New Form_Importe_Photo().ShowDialog()
     End Sub
 
     Private Sub MenuPhotos_Click(sender As Object, e As EventArgs) Handles MenuPhotos.Click
