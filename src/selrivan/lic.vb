@@ -339,6 +339,8 @@ Public Class lic
                                 ' When several licences match, the user picks one in
                                 ' Form_SelectLic and its values are copied onto this instance.
                                 Form_SelectLic.ListeLic = licencies
+                                ' A window closed without a choice leaves Nothing, not the previous choice.
+                                Form_SelectLic.LicSelect = Nothing
                                 Form_SelectLic.ShowDialog()
                                 Me.Copy(Form_SelectLic.LicSelect)
                             Else
