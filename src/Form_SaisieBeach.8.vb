@@ -468,12 +468,12 @@ Partial Public Class Form_SaisieBeach
         Dim tableaunom As String()
         Dim T_Table As TableLayoutPanel
         ' Control names must be "prefix_number" with a numeric second part, or CDbl/CInt throws.
-        ' For the R and V prefixes the row is number+1; for other prefixes it is the number
+        ' For the R and V prefixes the row is number+2; for other prefixes it is the number
         ' itself.
         tableaunom = sender.Name.Split("_")
         T_Table = sender.parent
         If tableaunom(0) = "R" Or tableaunom(0) = "V" Then
-            T_Ind_Row = CDbl(tableaunom(1)) + 1
+            T_Ind_Row = CDbl(tableaunom(1)) + 2
         Else
             T_Ind_Row = CInt(tableaunom(1))
         End If
@@ -497,7 +497,7 @@ Partial Public Class Form_SaisieBeach
         tableaunom = sender.Name.Split("_")
         T_Table = sender.parent
         If tableaunom(0) = "R" Or tableaunom(0) = "V" Then
-            T_Ind_Row = CDbl(tableaunom(1)) + 1
+            T_Ind_Row = CDbl(tableaunom(1)) + 2
         Else
             T_Ind_Row = CInt(tableaunom(1))
         End If
