@@ -33,7 +33,7 @@ Partial Class Form_SaisieBeach
         '
         Me.Label42.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.Label42.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.Label42.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.Label42.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label42.Location = New System.Drawing.Point(24, 1)
         Me.Label42.Margin = New System.Windows.Forms.Padding(0)
         Me.Label42.Name = "Label42"
@@ -79,7 +79,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_2_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_2_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_2_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_2_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_2_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_2_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_2_Label.Name = "off_2_Label"
@@ -92,7 +92,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_1_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_1_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_1_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_1_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_1_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_1_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_1_Label.Name = "off_1_Label"
@@ -105,7 +105,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_3_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_3_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_3_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_3_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_3_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_3_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_3_Label.Name = "off_3_Label"
@@ -326,7 +326,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_4_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_4_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_4_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_4_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_4_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_4_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_4_Label.Name = "off_4_Label"
@@ -412,7 +412,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_5_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_5_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_5_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_5_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_5_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_5_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_5_Label.Name = "off_5_Label"
@@ -425,7 +425,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_6_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_6_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_6_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_6_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_6_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_6_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_6_Label.Name = "off_6_Label"
@@ -438,7 +438,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_7_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_7_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_7_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_7_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_7_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_7_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_7_Label.Name = "off_7_Label"
@@ -451,7 +451,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_8_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_8_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_8_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_8_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_8_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_8_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_8_Label.Name = "off_8_Label"
@@ -464,7 +464,7 @@ Partial Class Form_SaisieBeach
         '
         Me.off_9_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_9_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_9_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_9_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_9_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_9_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_9_Label.Name = "off_9_Label"
@@ -477,33 +477,33 @@ Partial Class Form_SaisieBeach
         '
         Me.off_10_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_10_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_10_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_10_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_10_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_10_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_10_Label.Name = "off_10_Label"
         Me.off_10_Label.Size = New System.Drawing.Size(90, 20)
         Me.off_10_Label.TabIndex = 20
-        Me.off_10_Label.Text = "Juge " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Accompagnateur"
+        Me.off_10_Label.Text = "Juge Accomp."
         Me.off_10_Label.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'off_11_Label
         '
         Me.off_11_Label.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.off_11_Label.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.off_11_Label.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.off_11_Label.ForeColor = System.Drawing.SystemColors.ControlText
         Me.off_11_Label.Location = New System.Drawing.Point(24, 50)
         Me.off_11_Label.Margin = New System.Windows.Forms.Padding(0)
         Me.off_11_Label.Name = "off_11_Label"
         Me.off_11_Label.Size = New System.Drawing.Size(90, 20)
         Me.off_11_Label.TabIndex = 21
-        Me.off_11_Label.Text = "Juge Accomp. EA" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Certifié"
+        Me.off_11_Label.Text = "Juge Accomp. EA"
         Me.off_11_Label.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Label48
         '
         Me.Label48.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.Label48.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.Label48.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.Label48.ForeColor = System.Drawing.SystemColors.ControlText
         Me.Label48.Location = New System.Drawing.Point(24, 50)
         Me.Label48.Margin = New System.Windows.Forms.Padding(0)
         Me.Label48.Name = "Label48"

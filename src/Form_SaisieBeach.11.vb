@@ -412,20 +412,15 @@ Partial Public Class Form_SaisieBeach
             If frais.Indkil + frais.Indfrais <> 0 Then TableOff.GetControlFromPosition(12, ligne).Text = Format(frais.Indkil + frais.Indfrais, "###.00 € ")
         End If
 
-        Select Case ligne
-            Case 1, 2, 3, 4, 5
-                For Each item As Integer In tabLib2
-                    CType(TableOff.GetControlFromPosition(item, ligne), TextSelectLic).init(Licencie_lig)
-                Next
-            Case 6, 7, 12
-                For Each item As Integer In tabLib2
-                    CType(TableOff.GetControlFromPosition(item, ligne), TextSelectLic).init(Licencie_sd)
-                Next
-            Case 8, 9, 10, 11
-                For Each item As Integer In tabLib2
-                    CType(TableOff.GetControlFromPosition(item, ligne), TextSelectLic).init(Licencie_arb)
-                Next
-        End Select
+        For Each item As Integer In tabLib2
+            Dim sel As TextSelectLic = CType(TableOff.GetControlFromPosition(item, ligne), TextSelectLic)
+            Select Case ligne
+                Case 1, 2, 3, 4, 5 : sel.init(Licencie_lig)
+                Case 6, 7, 12 : sel.init(Licencie_sd)
+                Case 8, 9, 10, 11 : sel.init(Licencie_arb)
+            End Select
+            sel.ListLic.Visible = False
+        Next
     End Sub
 
     ''' <summary>
@@ -474,6 +469,8 @@ Partial Public Class Form_SaisieBeach
             Next
             TextBoxArbTS.init(ListeJou)
             TextBoxArbNTS.init(ListeJou)
+            TextBoxArbTS.ListLic.Visible = False
+            TextBoxArbNTS.ListLic.Visible = False
         Else
             FeuilleEdite.joueur_non_tire_sort = Nothing
             Arb_TS = 0
@@ -558,6 +555,7 @@ Partial Public Class Form_SaisieBeach
             Dim sel As TextSelectLic = CType(Table.GetControlFromPosition(item, ligne), TextSelectLic)
             sel.licselect = licencie
             If Table Is TableRec Then sel.init(Licencie_rec) Else sel.init(Licencie_vis)
+            sel.ListLic.Visible = False
         Next
     End Sub
 

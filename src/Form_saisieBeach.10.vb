@@ -206,7 +206,8 @@ Partial Public Class Form_SaisieBeach
                             End If
                         Next
                     End If
-                Else
+                ElseIf srcProps(I).Name <> "WindowTarget" Then
+                    ' WindowTarget copied would send the clone's messages (painting) to the source
                     targetProps(srcProps(I).Name).SetValue(newInstance, srcProps(I).GetValue(sourceControl))
                 End If
             Next
