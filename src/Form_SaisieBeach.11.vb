@@ -472,6 +472,10 @@ Partial Public Class Form_SaisieBeach
             TextBoxArbTS.ListLic.Visible = False
             TextBoxArbNTS.ListLic.Visible = False
         Else
+            ' le joueur tiré au sort ne reste pas juge arbitre 1
+            If Arb_TS <> 0 AndAlso Not IsNothing(FeuilleEdite.arbitre1) AndAlso FeuilleEdite.arbitre1.LIC_ID = Arb_TS Then
+                delete_licoff(Me.Controls.Find("off_8_buttondel", True)(0), e)
+            End If
             FeuilleEdite.joueur_non_tire_sort = Nothing
             Arb_TS = 0
             Arb_NTS = 0
