@@ -251,7 +251,7 @@ Partial Public Class Form_SaisieFeuille
 
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
 
         OuvreFeuilleTable()
     End Sub
@@ -259,7 +259,7 @@ Partial Public Class Form_SaisieFeuille
     ''' <summary>
     ''' Combo index maps to status: 0 is "JOUE", 1 is "NON JOUE", 2 is "ARRETE".
     ''' </summary>
-    Private Sub Select_statut_match_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub Select_statut_match_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Select_statut_match.SelectedIndexChanged
 
         With FeuilleEdite
             Select Case Select_statut_match.SelectedIndex

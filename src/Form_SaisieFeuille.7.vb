@@ -313,7 +313,7 @@ Partial Public Class Form_SaisieFeuille
         End Try
     End Sub
 
-    Private Sub Button_Sig_RespSalle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button_Sig_RespSalle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Sig_RespSalle.Click
         Try
             If Alerte_Presence_INV() AndAlso Not Verrou_Feuille Then Exit Sub
             VerifAuto()
@@ -326,7 +326,7 @@ Partial Public Class Form_SaisieFeuille
             traiterreur(False, "Erreur signature " + Nom_RespSalle + ex.Message, True)
         End Try
     End Sub
-    Private Sub Button_Sig_DelOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button_Sig_DelOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Sig_DelOff.Click
         Try
             If Alerte_Presence_INV() AndAlso Not Verrou_Feuille Then
                 Exit Sub
@@ -408,7 +408,7 @@ Partial Public Class Form_SaisieFeuille
         FeuilleEdite.comm_rapport = Text_Rapport_Arb.Text
     End Sub
 
-    Private Sub Text_CommResultat_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub Text_CommResultat_TextChanged(sender As System.Object, e As System.EventArgs) Handles Text_CommResultat.TextChanged
         FeuilleEdite.Comm_Result = Text_CommResultat.Text
     End Sub
 
