@@ -441,8 +441,10 @@ Partial Public Class Form_SaisieFeuille
             Dim controlType As Type = sourceControl.GetType
             newControl = New Control
             newControl = Activator.CreateInstance(controlType)
-            childProperties = TypeDescriptor.GetProperties(sourceControl)
-            newProperties = TypeDescriptor.GetProperties(newControl)
+            ' Only the browsable properties: Parent, WindowTarget, Site... stay those of the new
+            ' control.
+            childProperties = TypeDescriptor.GetProperties(sourceControl, {BrowsableAttribute.Yes})
+            newProperties = TypeDescriptor.GetProperties(newControl, {BrowsableAttribute.Yes})
             For i = 0 To childProperties.Count - 1
                 ' Content-serialised properties, such as child control collections, are cloned
                 ' recursively and added to the new control's list. Every item must be a Control,
