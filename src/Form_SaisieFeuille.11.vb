@@ -439,6 +439,9 @@ Partial Public Class Form_SaisieFeuille
         End With
         Maj_Verrou_feuille()
         Maj_Score_Aff()
+        ' colonnes de périodes selon le nombre de périodes de la compétition
+        TableGroupPer2.Visible = (FeuilleEdite.sc_per_vis.Count > 2)
+        TableGroupPer3.Visible = (FeuilleEdite.sc_per_vis.Count > 3)
         Maj_Result()
         Init_Text_Blessures()
 

@@ -103,6 +103,7 @@ Public Class TextSelectLic
 
     Sub New()
         ListLic = New System.Windows.Forms.ListBox()
+        ListLic.Visible = False
         If z_ListeActive Then
             AddHandler Me.ListLic.Click, AddressOf SelectLic
         End If
@@ -125,9 +126,12 @@ Public Class TextSelectLic
             Else
                 ListLic.Width = Me.Width + 100
             End If
-            ' As written, OffsetX shifts the list vertically and OffsetY horizontally.
-            ListLic.Top = Me.Top + Me.Height + 10 + Offset_X
-            ListLic.Left = Me.Left + 10 + Offset_Y
+            ' As written, OffsetX shifts the list vertically and OffsetY horizontally. The list sits
+            ' on the form, under the box wherever the box's container is.
+            Dim PosBox As Point = Me.Location
+            If Not IsNothing(ListLic.Parent) AndAlso Not IsNothing(Me.Parent) Then PosBox = ListLic.Parent.PointToClient(Me.Parent.PointToScreen(Me.Location))
+            ListLic.Top = PosBox.Y + Me.Height + 10 + Offset_X
+            ListLic.Left = PosBox.X + 10 + Offset_Y
             ListLic.Name = "ListLic_" + Me.Name
             ' ListeActive must be set before init. Only then is the click handler attached and the
             ' list enabled, scrollable and uncapped.
