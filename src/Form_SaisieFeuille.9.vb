@@ -120,9 +120,17 @@ Partial Public Class Form_SaisieFeuille
         ' A locked sheet refuses a venue change unless unlocking has been forced.
         If Verrou_Feuille And Not Force_deverrouillage Then Exit Sub
         ' The dialog receives the current venue and the host club's structure to choose from.
-        My.Forms.Form_Selection_Salle.sallerencontre = FeuilleEdite.Salle
-        My.Forms.Form_Selection_Salle.club_hebergeur = FeuilleEdite.conclusion.EqHeb.struct
-        My.Forms.Form_Selection_Salle.ShowDialog()
+        Dim FormSalle As New Form_Selection_Salle
+        FormSalle.sallerencontre = FeuilleEdite.Salle
+        FormSalle.club_hebergeur = FeuilleEdite.conclusion.EqHeb.struct
+        FormSalle.ShowDialog()
+        ' la salle choisie devient celle de la rencontre
+        If Not IsNothing(FormSalle.sallerencontre) AndAlso Not FormSalle.sallerencontre Is FeuilleEdite.Salle Then
+            FeuilleEdite.Salle = FormSalle.sallerencontre
+            FeuilleEdite.conclusion.salle = FormSalle.sallerencontre
+            Aff_Salle()
+        End If
+        FormSalle.Dispose()
     End Sub
 #End Region
 

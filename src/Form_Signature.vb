@@ -178,4 +178,12 @@ Public Class Form_Signature
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Abandon du choix de clef : retour à la signature par mot de passe.
+    ''' </summary>
+    Private Sub ButtonClefAbandon_Click(sender As Object, e As EventArgs) Handles ButtonClefAbandon.Click
+        GroupBoxSelClef.Visible = False
+        GroupConnexion.Visible = True
+    End Sub
+
 End Class
