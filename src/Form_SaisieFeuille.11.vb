@@ -393,9 +393,13 @@ Partial Public Class Form_SaisieFeuille
             If joueurs.listeJou.Count < NBJOUEURS Then joueurs.Init(NBJOUEURS) Else joueurs.Init(joueurs.listeJou.Count)
             If officiels.listeJou.Count < nbOff Then officiels.Init(nbOff) Else officiels.Init(officiels.listeJou.Count)
             TableLic.SuspendLayout()
+            ' capitaine et responsable suivent la liste (triée ou non)
+            joueurs.IndexCapt = -1
+            officiels.IndexCapt = -1
             For i As Integer = 0 To NBJOUEURS - 1
                 CType(TableLic.GetControlFromPosition(2, i + 2), Button).Image = My.Resources.blessure
                 maj_jou_lic(TableLic, joueurs.listeJou(i), i + 2)
+                If joueurs.listeJou(i).capitaine And Not IsNothing(joueurs.listeJou(i).lic) Then joueurs.IndexCapt = i
             Next
             For k As Integer = 0 To nbOff - 1
                 CType(TableLic.GetControlFromPosition(2, NBJOUEURS + 2 + k), Button).Image = My.Resources.blessure
@@ -411,7 +415,7 @@ Partial Public Class Form_SaisieFeuille
                     End If
                 End If
                 maj_off_lic(TableLic, officiels.listeJou(k), NBJOUEURS + 2 + k)
-                If officiels.listeJou(k).responsable Then officiels.IndexCapt = k
+                If officiels.listeJou(k).responsable And Not IsNothing(officiels.listeJou(k).lic) Then officiels.IndexCapt = k
             Next
             TableLic.ResumeLayout()
         Finally
