@@ -26,13 +26,13 @@ Public Module AutoUpdate
             ' compare si les deux fichiers sont les mêmes pour eviter de les télecharger pour rien
 
             If Not File.Exists(FileDesti) Then
-                My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, True, 1000, True)
+                My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, False, 1000, True)
                 System.IO.File.SetCreationTime(FileDesti, ModifieTime)
                 System.IO.File.SetLastWriteTime(FileDesti, ModifieTime)
             Else
                 If ModifieTime > FichInfo.LastWriteTime Or ContentLength <> FichInfo.Length Then
                     File.Delete(FileDesti)
-                    My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, True, 1000, True)
+                    My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, False, 1000, True)
                     req.Abort()
                     System.IO.File.SetCreationTime(FileDesti, ModifieTime)
                     System.IO.File.SetLastWriteTime(FileDesti, ModifieTime)

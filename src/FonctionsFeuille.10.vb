@@ -541,18 +541,18 @@ Partial Module FonctionsFeuille
                                 NomPDF = fichFeuille.GenereNomFich
                                 dossierPdf = IO.Path.GetDirectoryName(FichUsb)
                                 If IO.File.Exists(dossierPdf & "/pdf/" & NomPDF & ".pdf") Then
-                                    If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
+                                    If IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomPDF & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomPDF)
                                     End If
-                                    File.Copy(dossierPdf & "/pdf/" & NomPDF & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf")
+                                    File.Copy(dossierPdf & "/pdf/" & NomPDF & ".pdf", CONST_REPFEUILLES & "/Pdf/" & NomPDF & ".pdf")
                                 Else
                                     'sauvegarde du fichier pdf si inexistant
-                                    If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
+                                    If IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomPDF & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomPDF)
                                     End If
                                     ' When the key has no PDF for this sheet, one is generated
                                     ' from the imported sheet instead.
-                                    fichFeuille.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomPDF & ".pdf", False)
+                                    fichFeuille.GenerePdf(CONST_REPFEUILLES & "Pdf/" & NomPDF & ".pdf", False)
 
                                 End If
                             End If
@@ -583,16 +583,16 @@ Partial Module FonctionsFeuille
                             NomPDF = fichFeuille.GenereNomFich
                             dossierPdf = IO.Path.GetDirectoryName(FichUsb)
                             If IO.File.Exists(dossierPdf & "/pdf/" & NomPDF & ".pdf") Then
-                                If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
-                                    ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
+                                If IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomPDF & ".pdf") Then
+                                    ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomPDF)
                                 End If
-                                File.Copy(dossierPdf & "/pdf/" & NomPDF & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf")
+                                File.Copy(dossierPdf & "/pdf/" & NomPDF & ".pdf", CONST_REPFEUILLES & "/Pdf/" & NomPDF & ".pdf")
                             Else
                                 'sauvegarde du fichier pdf si inexistant
-                                If IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomPDF & ".pdf") Then
-                                    ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomPDF)
+                                If IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomPDF & ".pdf") Then
+                                    ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomPDF)
                                 End If
-                                fichFeuille.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomPDF & ".pdf", False)
+                                fichFeuille.GenerePdf(CONST_REPFEUILLES & "Pdf/" & NomPDF & ".pdf", False)
 
                             End If
                         End If

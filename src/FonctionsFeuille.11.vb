@@ -152,7 +152,7 @@ Partial Module FonctionsFeuille
         Dim currentDir As String
 
         currentDir = IO.Directory.GetCurrentDirectory
-        IO.Directory.SetCurrentDirectory(baseDir)
+        targetName = IO.Path.Combine(baseDir, targetName)
         If Not IO.File.Exists(targetName) Then
             traiterreur(False, "Erreur extraction zip dir ,fichier :" & targetName & " non trouvé ", True)
             Return
@@ -227,17 +227,17 @@ Partial Module FonctionsFeuille
                                 NomReduit = Data.GenereNomFich
                                 Dim Repimp = IO.Path.GetDirectoryName(NomImp)
                                 If System.IO.File.Exists(Repimp & "/pdf/" & NomReduit & ".pdf") Then ' Le pdf est present ,copie dans repertoire local
-                                    If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
+                                    If System.IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomReduit & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomReduit)
                                     End If
-                                    System.IO.File.Copy(Repimp & "/pdf/" & NomReduit & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf")
+                                    System.IO.File.Copy(Repimp & "/pdf/" & NomReduit & ".pdf", CONST_REPFEUILLES & "/Pdf/" & NomReduit & ".pdf")
                                 Else
-                                    If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
-                                        ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
+                                    If System.IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomReduit & ".pdf") Then
+                                        ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomReduit)
                                     End If
                                     ' No PDF came with the import, so it is regenerated from the
                                     ' sheet data.
-                                    Data.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomReduit & ".pdf", False)
+                                    Data.GenerePdf(CONST_REPFEUILLES & "Pdf/" & NomReduit & ".pdf", False)
                                 End If
 
                             End If
@@ -260,15 +260,15 @@ Partial Module FonctionsFeuille
                         NomReduit = Data.GenereNomFich
                         Dim Repimp = IO.Path.GetDirectoryName(NomImp)
                         If System.IO.File.Exists(Repimp & "/pdf/" & NomReduit & ".pdf") Then ' Le pdf est present ,copie dans repertoire local
-                            If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
-                                ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
+                            If System.IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomReduit & ".pdf") Then
+                                ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomReduit)
                             End If
-                            System.IO.File.Copy(Repimp & "/pdf/" & NomReduit & ".pdf", CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf")
+                            System.IO.File.Copy(Repimp & "/pdf/" & NomReduit & ".pdf", CONST_REPFEUILLES & "/Pdf/" & NomReduit & ".pdf")
                         Else
-                            If System.IO.File.Exists(CONST_REPFEUILLES & "/pdf/" & NomReduit & ".pdf") Then
-                                ArchiveFilePdf(CONST_REPFEUILLES & "/pdf/" & NomReduit)
+                            If System.IO.File.Exists(CONST_REPFEUILLES & "/Pdf/" & NomReduit & ".pdf") Then
+                                ArchiveFilePdf(CONST_REPFEUILLES & "/Pdf/" & NomReduit)
                             End If
-                            Data.GenerePdf(CONST_REPFEUILLES & "pdf/" & NomReduit & ".pdf", False)
+                            Data.GenerePdf(CONST_REPFEUILLES & "Pdf/" & NomReduit & ".pdf", False)
                         End If
                     Catch ex As Exception
                         traiterreur(False, "Erreur traitement  fichier usb :" & NomImp & " format incorrect " & ex.Message & vbCrLf & ex.StackTrace, True)

@@ -292,6 +292,7 @@ Partial Module FonctionsFeuille
             Cursor.Current = CurrentCursor
             MsgBox("Les données ont été sauvegardée dans le répertoire " & NomRepUsb)
             Form_VisuTelech.Close()
+            Return True
 
         Catch ex As Exception
             Cursor.Current = CurrentCursor

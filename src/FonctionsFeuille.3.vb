@@ -280,7 +280,7 @@ Partial Module FonctionsFeuille
         Dim FichSvg As String = ""
         Dim DetCle As New Cryptage.Clef
         Dim sourceCursor As Cursor = Cursor.Current
-        Dim idDep As Integer
+        Dim idDep As String = ""
         ReDim listeBase(-1)
         While SauvSempah
             ' Only USB backups are listed here.

@@ -32,7 +32,7 @@ Partial Module FonctionsFeuille
         ' An empty name means the standard data file.
         If NomBase = "" Then NomBase = CONST_NOMFICHDATA
         ' A missing file is restored before the connection string is built.
-        If Not File.Exists(CONST_REPDATA & NomBase) Then RestaureBase(False, "")
+        If Not File.Exists(CONST_REPDATA & NomBase) AndAlso RestaureBase(False, "") Then NomBase = CONST_NOMFICHDATA
 
         Base_Locale = CONST_REPDATA & NomBase
 

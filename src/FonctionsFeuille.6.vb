@@ -262,9 +262,9 @@ Partial Module FonctionsFeuille
             'le téléchargement vient d'avoir lieu sur le disque dur, inutile de réimporter
             SetNomBase(STR_NUM)
         Else
-            If File.Exists(DiskPath & "/" & CONST_NOMREPSAUVE & STR_NUM & "_datImp.mdb") Then
+            If File.Exists(DiskPath & "/" & CONST_NOMREPSAUVE & "/" & STR_NUM & "_datImp.mdb") Then
                 'le téléchargement s'est fait en ccache et la base est dans le CD
-                File.Copy(DiskPath & "/" & CONST_NOMREPSAUVE & STR_NUM & "_datImp.mdb",
+                File.Copy(DiskPath & "/" & CONST_NOMREPSAUVE & "/" & STR_NUM & "_datImp.mdb",
                                  CONST_REPDATA & STR_NUM & "_dat.mdb", True)
                 SetNomBase(STR_NUM)
             Else

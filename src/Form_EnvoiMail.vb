@@ -2,8 +2,8 @@ Imports System.Net.Mail
 
 ''' <summary>
 ''' Envoi par mail du fichier zip des feuilles (nomfichmail) préparé par EnvoieDataMail. Les
-''' adresses viennent de CONST_STRMAILEXPE / CONST_STRMAILDESTI (My.Settings) ; le message est remis
-''' au serveur SMTP du domaine du destinataire (port 25).
+''' adresses viennent de CONST_STRMAILEXPE / CONST_STRMAILDESTI (My.Settings) ; le message part par
+''' le serveur SMTP de la configuration du programme (App.config, mailSettings).
 ''' </summary>
 Public Class Form_EnvoiMail
 
