@@ -75,6 +75,7 @@ Partial Module FonctionsFeuille
         ' stored by SauveBaseCourante.
         CONST_NOMFICHDATA = NomBaseCourante & "_dat.mdb"
         CONST_NOMFICHSVE = NomBaseCourante & "_datImp.mdb"
+        DeconnecteBase()
         SauveBaseCourante()
 
     End Sub
