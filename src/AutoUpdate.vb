@@ -348,7 +348,7 @@ Public Module AutoUpdate
             Form_VisuTelech.AddAction("Sauvegarde Fichier Installation install_feuille_de_match.exe")
             MiseAjourUpload("http://downloads.example/Outils/install_feuille_de_match.exe", CONST_REPDATA & "install_feuille_de_match.exe")
             Cursor.Current = Cursors.WaitCursor
-            If MajUsbFile(CONST_REPDATA & "install_feuille_de_match.exe", RepSauve & "install_feuille_de_match.exe") Then
+            If MajUsbFile(CONST_REPDATA & "install_feuille_de_match.exe", RepSauve & "install_feuille_de_match.exe") Or Not File.Exists(RepSauve & "VersionMaj.dat") Then
                 ' mise a jour du dat pour indiquer dans l'USB la derniere version charger sur le stick
                 Try
                     File.Delete(RepSauve & "VersionMaj.dat")
