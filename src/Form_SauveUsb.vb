@@ -108,7 +108,7 @@ Public Class Form_SauveUsb
     ''' <summary>
     ''' Copies the .fdme and then the PDFs into CONST_NOMREPFEUILLES on the key, overwriting any
     ''' file with the same name. Source paths join CONST_REPFEUILLES to a name with no separator, so
-    ''' it must end with a backslash.
+    ''' it must end with a separator.
     ''' </summary>
     Public Sub SauveUsb(ByRef drivelu As Object)
         Try
