@@ -1,0 +1,271 @@
+''' <summary>
+''' Bouton d'un joueur ou d'un officiel sur la feuille de table : nom JR/JV/OR/OV &amp; lic.ID, position
+''' li/co dans la grille de l'équipe, marques d'avertissement et de 2 minutes.
+''' </summary>
+Public Class ButtonFeuille
+    Inherits Button
+
+    Public Event ButtonSel(sender As ButtonFeuille, e As ButtonArgs)
+    Public Event ButtonSelDclick(sender As ButtonFeuille, e As ButtonArgs)
+    Public Event ButtonMouseOn(sender As ButtonFeuille, e As ButtonArgs)
+    Public Event ButtonMouseOff(sender As ButtonFeuille, e As ButtonArgs)
+
+    Public Joueur As selrivan.jou
+    Public li As Integer
+    Public co As Integer
+    ' seconde de match de la rentrée après exclusion, Nothing si aucune
+    Public Rentree2Mn As Integer?
+
+    Public Tps2mn As Label
+    Public mn1 As Label
+    Public mn2 As Label
+    Public mn3 As Label
+    Public Avt As Label
+
+    Private Selection As Boolean = False
+
+    Public Sub New()
+        ' pas de focus : la barre d'espace reste au chrono ; le double-clic doit être levé
+        SetStyle(ControlStyles.Selectable, False)
+        SetStyle(ControlStyles.StandardClick Or ControlStyles.StandardDoubleClick, True)
+        Margin = New Padding(1)
+        Dock = DockStyle.Fill
+        TextAlign = ContentAlignment.MiddleLeft
+        FlatStyle = FlatStyle.Flat
+        Font = New Font("Microsoft Sans Serif", 9.75!, FontStyle.Bold)
+
+        Avt = NewMarque(Color.Yellow, "A")
+        mn1 = NewMarque(Color.Orange, "2")
+        mn2 = NewMarque(Color.Orange, "2")
+        mn3 = NewMarque(Color.Cyan, "3")
+        Tps2mn = New Label
+        Tps2mn.AutoSize = True
+        Tps2mn.BackColor = Color.White
+        Tps2mn.ForeColor = Color.Red
+        Tps2mn.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Bold)
+        Tps2mn.Visible = False
+        Controls.Add(Tps2mn)
+        AddHandler Tps2mn.MouseDown, AddressOf Marque_MouseDown
+        AddHandler Tps2mn.MouseUp, AddressOf Marque_MouseUp
+        PlaceMarques()
+    End Sub
+
+    Private Function NewMarque(Couleur As Color, Texte As String) As Label
+        Dim L As New Label
+        L.Size = New Size(14, 14)
+        L.BackColor = Couleur
+        L.Text = Texte
+        L.TextAlign = ContentAlignment.MiddleCenter
+        L.Font = New Font("Microsoft Sans Serif", 7.0!, FontStyle.Bold)
+        L.Visible = False
+        Controls.Add(L)
+        AddHandler L.MouseDown, AddressOf Marque_MouseDown
+        AddHandler L.MouseUp, AddressOf Marque_MouseUp
+        Return L
+    End Function
+
+    Private Sub PlaceMarques()
+        If IsNothing(mn3) Then Exit Sub
+        Dim x As Integer = Width - 16
+        mn3.Location = New Point(x, 2)
+        mn2.Location = New Point(x - 16, 2)
+        mn1.Location = New Point(x - 32, 2)
+        Avt.Location = New Point(x - 48, 2)
+        Tps2mn.Location = New Point(Width - Tps2mn.Width - 2, Height - Tps2mn.Height - 2)
+    End Sub
+
+    Protected Overrides Sub OnResize(e As EventArgs)
+        MyBase.OnResize(e)
+        PlaceMarques()
+    End Sub
+
+    ''' <summary>
+    ''' Libellé "numéro NOM Prénom" du joueur (lettre de l'officiel), repris dans les descriptions
+    ''' des actions.
+    ''' </summary>
+    Public Function DesJou() As String
+        If IsNothing(Joueur) OrElse IsNothing(Joueur.lic) Then Return Name
+        Dim Num As String
+        If Name.StartsWith("O") Then
+            Num = Joueur.typeJou
+            If Joueur.pos > 0 AndAlso Joueur.pos <= 26 Then Num = Chr(64 + Joueur.pos)
+        Else
+            Num = CStr(Joueur.numero)
+        End If
+        Return Num & " " & Joueur.lic.nom.Trim.ToUpper & " " & Joueur.lic.prenom.Trim
+    End Function
+
+    ''' <summary>
+    ''' Réaffiche le bouton à partir du joueur : libellé, couleur (en jeu, gardien, officiel) et
+    ''' marques.
+    ''' </summary>
+    Public Sub RefreshAff()
+        If IsNothing(Joueur) Then Exit Sub
+        Text = DesJou()
+        If Not IsNothing(Joueur.lic) AndAlso Joueur.TpsJeu > 0 AndAlso Not Name.StartsWith("O") Then
+            Text &= vbCrLf & Joueur.AffTpsJeu()
+        End If
+        Avt.Visible = Joueur.avert
+        Aff2Mn(-1)
+        Couleur()
+    End Sub
+
+    Private Sub Couleur()
+        If Selection Then
+            BackColor = Color.Yellow
+            ForeColor = Color.Black
+        ElseIf Name.StartsWith("O") Then
+            BackColor = Color.BlanchedAlmond
+            ForeColor = Color.Black
+        ElseIf Joueur.EnJeu Then
+            If Joueur.gardien Then
+                BackColor = Color.DeepSkyBlue
+            Else
+                BackColor = Color.LightGreen
+            End If
+            ForeColor = Color.Black
+        Else
+            If Joueur.gardien Then
+                BackColor = Color.LightCyan
+            Else
+                BackColor = Color.White
+            End If
+            ForeColor = Color.DimGray
+        End If
+    End Sub
+
+    Public Sub SetSel()
+        Selection = True
+        Couleur()
+    End Sub
+
+    Public Sub RazSel()
+        Selection = False
+        If Not IsNothing(Joueur) Then Couleur()
+    End Sub
+
+    ''' <summary>
+    ''' Affiche les marques de 2 minutes pour n exclusions (n négatif : celles du joueur). Un
+    ''' officiel n'a pas de deuxième marque ; une disqualification garde sa marque mn3.
+    ''' </summary>
+    Public Sub Aff2Mn(n As Integer)
+        If IsNothing(Joueur) Then Exit Sub
+        If n < 0 Then n = Joueur.nb_2mn
+        Dim Officiel As Boolean = Name.StartsWith("O")
+        Dim Complet As Boolean
+        mn1.Visible = n >= 1
+        If Officiel Then
+            mn2.Visible = False
+            Complet = n >= 2
+        Else
+            mn2.Visible = n >= 2
+            Complet = n >= 3
+        End If
+        If Joueur.disqal Then
+            mn3.Visible = True
+        Else
+            mn3.Visible = Complet
+            If Complet Then mn3.BackColor = Color.Cyan
+        End If
+        Enabled = Not Complet And Not Joueur.disqal
+    End Sub
+
+    ''' <summary>
+    ''' Début (ou prolongation si elle court encore) de l'exclusion au temps de match de la feuille.
+    ''' </summary>
+    Public Sub Tps2mnInit(feuille As selrivan.feuille)
+        Dim TpsMatch As Integer = feuille.DataReel.TempsMatch
+        Dim Duree As Integer = feuille.conclusion.champ.Param.Duree_exclusion
+        If Rentree2Mn.HasValue AndAlso Rentree2Mn.Value > TpsMatch Then
+            Rentree2Mn += Duree
+        Else
+            Rentree2Mn = TpsMatch + Duree
+        End If
+        ' heure de rentrée dans la période en cours
+        Dim Rentree As Integer = Rentree2Mn.Value - (feuille.DataReel.periode - 1) * feuille.conclusion.champ.Param.Duree_periode * 60
+        If Rentree < 0 Then Rentree = Rentree2Mn.Value
+        Tps2mn.Text = Format(Rentree \ 60, "00") & ":" & Format(Rentree Mod 60, "00")
+        Tps2mn.Visible = True
+        PlaceMarques()
+        Tps2mn.BringToFront()
+    End Sub
+
+    Public Sub AddBut()
+        Joueur.buts += 1
+    End Sub
+
+    Public Sub AddBut7m()
+        Joueur.buts += 1
+        Joueur._7m += 1
+    End Sub
+
+    Public Sub SuppBut()
+        Joueur.buts -= 1
+    End Sub
+
+    Public Sub SuppBut7m()
+        Joueur.buts -= 1
+    End Sub
+
+#Region "Souris"
+
+    Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+        MyBase.OnMouseDown(e)
+        If e.Button = MouseButtons.Left Then RaiseEvent ButtonMouseOn(Me, New ButtonArgs)
+    End Sub
+
+    Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+        MyBase.OnMouseUp(e)
+        If e.Button = MouseButtons.Left Then LacheSur()
+    End Sub
+
+    ''' <summary>
+    ''' Le bouton source garde la souris pendant le glisser : le lâcher est signalé par le bouton
+    ''' sous le curseur, s'il y en a un.
+    ''' </summary>
+    Private Sub LacheSur()
+        Dim Cible As ButtonFeuille = Nothing
+        Dim Fen As Form = FindForm()
+        If IsNothing(Fen) Then Exit Sub
+        Dim Ctrl As Control = Fen
+        Dim Pt As Point = Fen.PointToClient(Control.MousePosition)
+        Do
+            Dim Enfant As Control = Ctrl.GetChildAtPoint(Pt, GetChildAtPointSkip.Invisible)
+            If IsNothing(Enfant) Then Exit Do
+            If TypeOf Enfant Is ButtonFeuille Then
+                Cible = DirectCast(Enfant, ButtonFeuille)
+                Exit Do
+            End If
+            Pt = Enfant.PointToClient(Ctrl.PointToScreen(Pt))
+            Ctrl = Enfant
+        Loop
+        If Not IsNothing(Cible) Then Cible.SignaleLache()
+    End Sub
+
+    Private Sub SignaleLache()
+        RaiseEvent ButtonMouseOff(Me, New ButtonArgs)
+    End Sub
+
+    Protected Overrides Sub OnClick(e As EventArgs)
+        MyBase.OnClick(e)
+        RaiseEvent ButtonSel(Me, New ButtonArgs)
+    End Sub
+
+    Protected Overrides Sub OnDoubleClick(e As EventArgs)
+        MyBase.OnDoubleClick(e)
+        RaiseEvent ButtonSelDclick(Me, New ButtonArgs)
+    End Sub
+
+    ' les marques laissent passer les clics au bouton
+    Private Sub Marque_MouseDown(sender As Object, e As MouseEventArgs)
+        OnMouseDown(New MouseEventArgs(e.Button, e.Clicks, e.X + CType(sender, Control).Left, e.Y + CType(sender, Control).Top, e.Delta))
+    End Sub
+
+    Private Sub Marque_MouseUp(sender As Object, e As MouseEventArgs)
+        OnMouseUp(New MouseEventArgs(e.Button, e.Clicks, e.X + CType(sender, Control).Left, e.Y + CType(sender, Control).Top, e.Delta))
+        If e.Button = MouseButtons.Left AndAlso ClientRectangle.Contains(PointToClient(Control.MousePosition)) Then PerformClick()
+    End Sub
+
+#End Region
+
+End Class
