@@ -219,6 +219,8 @@ Partial Public Class Form_FeuilleTable
                 End If
             Case Keys.Delete
                 ButtonAnnul.PerformClick()
+            Case Keys.Space
+                e.Handled = True
         End Select
     End Sub
 
@@ -228,6 +230,7 @@ Partial Public Class Form_FeuilleTable
             ' Space is handled on release, so holding it down does not start and stop the clock
             ' repeatedly.
             Case Keys.Space
+                e.Handled = True
                 ButtonStart.PerformClick()
         End Select
         ' Releasing any key hides the extra text box and drops the pending action.

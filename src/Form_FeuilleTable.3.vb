@@ -256,9 +256,9 @@ Partial Public Class Form_FeuilleTable
             ' The key held at click time fires the matching action on the button just selected.
             If MemoTouche = Keys.A Or MemoTouche = Keys.W Then ButtonArret.PerformClick()
 
-            If MemoTouche = Keys.Tab Or MemoTouche = Keys.LShiftKey Or MemoTouche = Keys.T Then ButtonTir.PerformClick()
-            If MemoTouche = Keys.LControlKey Or MemoTouche = Keys.B Then ButtonBut.PerformClick()
-            If MemoTouche = Keys.Alt Or MemoTouche = Keys.P Or MemoTouche = Keys.D7 Then Button7m.PerformClick()
+            If MemoTouche = Keys.Tab Or MemoTouche = Keys.ShiftKey Or MemoTouche = Keys.T Then ButtonTir.PerformClick()
+            If MemoTouche = Keys.ControlKey Or MemoTouche = Keys.B Then ButtonBut.PerformClick()
+            If MemoTouche = Keys.Menu Or MemoTouche = Keys.P Or MemoTouche = Keys.D7 Then Button7m.PerformClick()
 
             If MemoTouche = Keys.R Then ButtonDi.PerformClick()
 
@@ -558,7 +558,7 @@ Partial Public Class Form_FeuilleTable
             If 1000 + MemoTpsMatch - Environment.TickCount > 0 Then
                 TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
             Else
-                TimerMatch.Interval = 0
+                TimerMatch.Interval = 1
             End If
             ButtonStart.Text = "START"
             ButtonStart.BackColor = Color.Green

@@ -292,7 +292,7 @@ Partial Public Class Form_FeuilleTable
                     ' On pause, the interval is set to what is left of the current second, so a
                     ' restart finishes that second instead of starting a new one. Example: paused
                     ' 400 ms after the last tick gives 600.
-                    TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                    TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                     ButtonStart.Text = "START"
                     ButtonStart.BackColor = Color.Green
                 End If
@@ -315,7 +315,7 @@ Partial Public Class Form_FeuilleTable
 
                 If TimerMatch.Enabled Then
                     TimerMatch.Enabled = False
-                    TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                    TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                     ButtonStart.Text = "START"
                     ButtonStart.BackColor = Color.Green
                 End If
@@ -346,7 +346,7 @@ Partial Public Class Form_FeuilleTable
 
                 If TimerMatch.Enabled Then
                     TimerMatch.Enabled = False
-                    TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                    TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                     ButtonStart.Text = "START"
                     ButtonStart.BackColor = Color.Green
                 End If

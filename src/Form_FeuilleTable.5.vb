@@ -258,9 +258,9 @@ Partial Public Class Form_FeuilleTable
                     .sc_Fi_vis = ScoreV
                     ' Here the slot comes from the current period counter, not from the event time
                     ' as in the loop above.
-                    If .sc_per_rec.Count >= .DataReel.periode + 1 Then
-                        .sc_per_rec(.DataReel.periode) = ScoreR
-                        .sc_per_vis(.DataReel.periode) = ScoreV
+                    If .sc_per_rec.Count >= .DataReel.periode Then
+                        .sc_per_rec(.DataReel.periode - 1) = ScoreR
+                        .sc_per_vis(.DataReel.periode - 1) = ScoreV
                     End If
 
                 End With

@@ -201,12 +201,15 @@ Partial Public Class Form_FeuilleTable2
             Case Keys.Delete
                 ButtonAnnul.PerformClick()
                 Exit Sub
+            Case Keys.Space
+                e.Handled = True
         End Select
     End Sub
 
     Private Sub Form_FeuilleTable_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         Select Case e.KeyCode
             Case Keys.Space
+                e.Handled = True
                 ButtonStart.PerformClick()
         End Select
         ' Any key release hides the supplementary text box and drops ActionSupp.
@@ -218,6 +221,8 @@ Partial Public Class Form_FeuilleTable2
 
     Private Sub Form_FeuilleTable_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
+            WidthInit = Width
+            HeightInit = Height
             For Each ctrl In Me.Controls
                 ' Grows the array by one slot per control, e.g. length 0 becomes 1 and index 0 is
                 ' filled. ListeControles must be an array, not Nothing, before this runs. Only the

@@ -195,7 +195,7 @@ Partial Public Class Form_FeuilleTable2
             If 1000 + MemoTpsMatch - Environment.TickCount > 0 Then
                 TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
             Else
-                TimerMatch.Interval = 0
+                TimerMatch.Interval = 1
             End If
             ButtonStart.Text = "START"
             ButtonStart.BackColor = Color.Green
@@ -529,7 +529,7 @@ Partial Public Class Form_FeuilleTable2
             ' button does.
             If TimerMatch.Enabled Then
                 TimerMatch.Enabled = False
-                TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                 ButtonStart.Text = "START"
                 ButtonStart.BackColor = Color.Green
             End If
@@ -554,7 +554,7 @@ Partial Public Class Form_FeuilleTable2
             If TimerTOut.Enabled Then Return
             If TimerMatch.Enabled Then
                 TimerMatch.Enabled = False
-                TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                 ButtonStart.Text = "START"
                 ButtonStart.BackColor = Color.Green
             End If
@@ -581,7 +581,7 @@ Partial Public Class Form_FeuilleTable2
             If TimerTOut.Enabled Then Return
             If TimerMatch.Enabled Then
                 TimerMatch.Enabled = False
-                TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                 ButtonStart.Text = "START"
                 ButtonStart.BackColor = Color.Green
             End If

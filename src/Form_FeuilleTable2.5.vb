@@ -331,9 +331,9 @@ Partial Public Class Form_FeuilleTable2
                 With FeuilleTable
                     .sc_Fi_rec = Scorer
                     .sc_Fi_vis = ScoreV
-                    If .sc_per_rec.Count >= .DataReel.periode + 1 Then
-                        .sc_per_rec(.DataReel.periode) = Scorer
-                        .sc_per_vis(.DataReel.periode) = ScoreV
+                    If .sc_per_rec.Count >= .DataReel.periode Then
+                        .sc_per_rec(.DataReel.periode - 1) = Scorer
+                        .sc_per_vis(.DataReel.periode - 1) = ScoreV
                     End If
                 End With
                 XML.MajScore()

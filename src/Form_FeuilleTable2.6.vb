@@ -39,13 +39,15 @@ Partial Public Class Form_FeuilleTable2
                 Dim JR As Boolean
                 Dim JV As Boolean
                 If Not IsDBNull(.Item("Typejoueur")) Then
-                    ' The second character of TypeJoueur picks the team grid, "R" or "V", and
-                    ' co/li locate the player button in it. TypeJoueur needs at least two
-                    ' characters.
+                    ' The second character of TypeJoueur picks the team, "R" or "V", and the
+                    ' player button is found by name on the court or, after a move, on the
+                    ' bench. TypeJoueur needs at least two characters.
                     JR = .Item("TypeJoueur").substring(1, 1).ToUpper = "R"
                     JV = .Item("TypeJoueur").substring(1, 1).ToUpper = "V"
-                    If JR Then ButJouNew = TableRec.GetControlFromPosition(.Item("co"), .Item("li"))
-                    If JV Then ButJouNew = TableVis.GetControlFromPosition(.Item("co"), .Item("li"))
+                    If JR Then ButJouNew = TableRec.Controls.Item(.Item("TypeJoueur"))
+                    If JR AndAlso IsNothing(ButJouNew) Then ButJouNew = TableBancRec.Controls.Item(.Item("TypeJoueur"))
+                    If JV Then ButJouNew = TableVis.Controls.Item(.Item("TypeJoueur"))
+                    If JV AndAlso IsNothing(ButJouNew) Then ButJouNew = TableBancVis.Controls.Item(.Item("TypeJoueur"))
                 Else
                     JR = .Item("CodeAction") = CodeAction.TPSm_R And .Item("CodeAction") = CodeAction.TPSR_R
                     JV = .Item("CodeAction") = CodeAction.TPSm_V
@@ -199,8 +201,10 @@ Partial Public Class Form_FeuilleTable2
                     ' the text replaced in the descriptions.
                     Dim JR As Boolean = .Item("TypeJoueur").substring(1, 1).ToUpper = "R"
                     Dim JV As Boolean = .Item("TypeJoueur").substring(1, 1).ToUpper = "V"
-                    If JR Then ButJouNew = TableRec.GetControlFromPosition(.Item("co"), .Item("li"))
-                    If JV Then ButJouNew = TableVis.GetControlFromPosition(.Item("co"), .Item("li"))
+                    If JR Then ButJouNew = TableRec.Controls.Item(.Item("TypeJoueur"))
+                    If JR AndAlso IsNothing(ButJouNew) Then ButJouNew = TableBancRec.Controls.Item(.Item("TypeJoueur"))
+                    If JV Then ButJouNew = TableVis.Controls.Item(.Item("TypeJoueur"))
+                    If JV AndAlso IsNothing(ButJouNew) Then ButJouNew = TableBancVis.Controls.Item(.Item("TypeJoueur"))
                 End If
                 .Item("co") = BoutJoueur.co
                 .Item("li") = BoutJoueur.li

@@ -122,7 +122,7 @@ Partial Public Class Form_FeuilleTable2
     Dim RowActionSupp As Integer
 
     Dim InversionEquipes As Boolean
-    Dim Verrou As Object
+    Dim Verrou As Object = New Object
 
     Dim ViewLive As Class_ViewLive
     ''' <summary>
@@ -131,10 +131,7 @@ Partial Public Class Form_FeuilleTable2
     ''' </summary>
     Dim VueEnDirect As Object
 
-    ''' <summary>
-    ''' Also Nothing until it is allocated, with the same rule as Lst2Mn_en_cours.
-    ''' </summary>
-    Dim ListeControles() As ControleSize
+    Dim ListeControles() As ControleSize = {}
     Dim WidthInit As Integer
     Dim HeightInit As Integer
 

@@ -172,6 +172,8 @@ Partial Public Class Form_FeuilleTableBeach
         Select Case e.KeyCode
             Case Keys.Delete  'supprime dernière action
                 ButtonAnnul.PerformClick()
+            Case Keys.Space
+                e.Handled = True
 
             Case Keys.Right, Keys.Up ' touche fleche droite modif heure depart
                 ' Arrow keys change the match time by one unit only while time setting is on, and
@@ -194,6 +196,7 @@ Partial Public Class Form_FeuilleTableBeach
             ' Handled on key release because KeyDown repeats while the key is held, which would
             ' press Start several times.
             Case Keys.Space
+                e.Handled = True
                 ButtonStart.PerformClick()
         End Select
         ' Releasing any key hides the deletion box and drops the pending deletion.
@@ -208,9 +211,9 @@ Partial Public Class Form_FeuilleTableBeach
             CellStyleOk = DataGridViewActions.Columns(0).DefaultCellStyle
             CellStyleSupp = DataGridViewActions.Columns(5).DefaultCellStyle
             DataGridViewActions.DataSource = DataSetAction
-            ' Sorts by column 11, descending, so row 0, selected below, is the first row in that
+            ' Sorts by column 12, descending, so row 0, selected below, is the first row in that
             ' order.
-            DataGridViewActions.Sort(DataGridViewActions.Columns(11), System.ComponentModel.ListSortDirection.Descending)
+            DataGridViewActions.Sort(DataGridViewActions.Columns(12), System.ComponentModel.ListSortDirection.Descending)
             Recalcule_Scores(DataGridViewActions.RowCount - 1, 0, 0)
 
             If DataGridViewActions.Rows.Count > 0 Then DataGridViewActions.Rows(0).Selected = True

@@ -420,6 +420,26 @@ Partial Public Class Form_FeuilleTableBeach
         End If
 
     End Sub
+    Private Sub ButtonBut2_Click(sender As Object, e As EventArgs) Handles ButtonBut2.Click
+        If Not IsNothing(memoJprec) Then
+            If memoJprec.Name.Substring(0, 1).ToUpper = "J" Then
+                memoJprec.AddBut()
+                Add_Action(memoJprec, 21)
+            End If
+            memoJprec.RazSel()
+            memoJprec = Nothing
+        End If
+    End Sub
+    Private Sub ButtonButOr_Click(sender As Object, e As EventArgs) Handles ButtonButOr.Click
+        If Not IsNothing(memoJprec) Then
+            If memoJprec.Name.Substring(0, 1).ToUpper = "J" Then
+                memoJprec.AddBut()
+                Add_Action(memoJprec, 22)
+            End If
+            memoJprec.RazSel()
+            memoJprec = Nothing
+        End If
+    End Sub
     Private Sub Button7m_Click(sender As Object, e As EventArgs) Handles Button7m.Click
         If Not IsNothing(memoJprec) Then
 
@@ -510,7 +530,7 @@ Partial Public Class Form_FeuilleTableBeach
             If 1000 + MemoTpsMatch - Environment.TickCount() > 0 Then
                 TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount()
             Else
-                TimerMatch.Interval = 0
+                TimerMatch.Interval = 1
             End If
             ButtonStart.Text = "START"
             ButtonStart.BackColor = Color.Green

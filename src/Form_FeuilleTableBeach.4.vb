@@ -273,7 +273,7 @@ Partial Public Class Form_FeuilleTableBeach
                     ' Keeps the unused part of the current second for the restart. If the last
                     ' tick was 400 ms ago, the next tick comes after 600 ms, so the running second
                     ' is not lost or counted twice.
-                    TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                    TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                     ButtonStart.Text = "START"
                     ButtonStart.BackColor = System.Drawing.Color.Green
                 End If
@@ -297,7 +297,7 @@ Partial Public Class Form_FeuilleTableBeach
             If TimerTOut.Enabled = False Then
                 If TimerMatch.Enabled Then
                     TimerMatch.Enabled = False
-                    TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                    TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                     ButtonStart.Text = "START"
                     ButtonStart.BackColor = System.Drawing.Color.Green
                 End If
@@ -325,7 +325,7 @@ Partial Public Class Form_FeuilleTableBeach
             If TimerTOut.Enabled = False Then
                 If TimerMatch.Enabled Then
                     TimerMatch.Enabled = False
-                    TimerMatch.Interval = 1000 + MemoTpsMatch - Environment.TickCount
+                    TimerMatch.Interval = Math.Max(1, 1000 + MemoTpsMatch - Environment.TickCount)
                     ButtonStart.Text = "START"
                     ButtonStart.BackColor = System.Drawing.Color.Green
                 End If

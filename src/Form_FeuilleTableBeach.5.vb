@@ -73,6 +73,12 @@ Partial Public Class Form_FeuilleTableBeach
                     Case 5  ' but sur 7 m
                         If BoutonJoueur.Name.Substring(1, 1).ToUpper = "R" Then .Item("Des_Act_R") = "But 7m " & BoutonJoueur.DesJou()
                         If BoutonJoueur.Name.Substring(1, 1).ToUpper = "V" Then .Item("Des_Act_V") = "But 7m " & BoutonJoueur.DesJou()
+                    Case 21  ' but double
+                        If BoutonJoueur.Name.Substring(1, 1).ToUpper = "R" Then .Item("Des_Act_R") = "But Double " & BoutonJoueur.DesJou()
+                        If BoutonJoueur.Name.Substring(1, 1).ToUpper = "V" Then .Item("Des_Act_V") = "But Double " & BoutonJoueur.DesJou()
+                    Case 22  ' but spécialiste
+                        If BoutonJoueur.Name.Substring(1, 1).ToUpper = "R" Then .Item("Des_Act_R") = "But Spécialiste " & BoutonJoueur.DesJou()
+                        If BoutonJoueur.Name.Substring(1, 1).ToUpper = "V" Then .Item("Des_Act_V") = "But Spécialiste " & BoutonJoueur.DesJou()
                     Case 6  ' Tir
                         If BoutonJoueur.Name.Substring(1, 1).ToUpper = "R" Then .Item("Des_Act_R") = "Tir " & BoutonJoueur.DesJou()
                         If BoutonJoueur.Name.Substring(1, 1).ToUpper = "V" Then .Item("Des_Act_V") = "Tir " & BoutonJoueur.DesJou()
@@ -208,8 +214,8 @@ Partial Public Class Form_FeuilleTableBeach
                     .sc_Fi_vis = Sv
                     ' The final totals also go to the current period, which is taken from
                     ' DataReel.periode, not from the match time.
-                    If .sc_per_rec.Count >= (.DataReel.periode + 1) Then .sc_per_rec(.DataReel.periode) = Sr
-                    If .sc_per_rec.Count >= (.DataReel.periode + 1) Then .sc_per_vis(.DataReel.periode) = Sv
+                    If .sc_per_rec.Count >= .DataReel.periode Then .sc_per_rec(.DataReel.periode - 1) = Sr
+                    If .sc_per_rec.Count >= .DataReel.periode Then .sc_per_vis(.DataReel.periode - 1) = Sv
                 End With
                 XML.MajScore()
             End If

@@ -201,8 +201,8 @@ Partial Public Class Form_FeuilleTableBeach
                 Rligne.Item("ScoreV") = .Item("ScoreV")
             End With
             DataGridViewActions.DataSource = DataSetAction
-            DataGridViewActions.Sort(DataGridViewActions.Columns(5), System.ComponentModel.ListSortDirection.Descending)
-            DataGridViewActions.Sort(DataGridViewActions.Columns(11), System.ComponentModel.ListSortDirection.Descending)
+            DataGridViewActions.Sort(DataGridViewActions.Columns(6), System.ComponentModel.ListSortDirection.Descending)
+            DataGridViewActions.Sort(DataGridViewActions.Columns(12), System.ComponentModel.ListSortDirection.Descending)
             ' The first grid row after sorting is selected.
             DataGridViewActions.Rows.Item(0).Cells.Item(1).Selected = True
             DataGridViewActions.Refresh()

@@ -194,6 +194,23 @@ Partial Public Class Form_FeuilleTableBeach
                                 memoJprec.SuppBut7m()
                             End If
                         End If
+                    Case 21, 22 ' but double, but spécialiste : 2 points
+                        Dim LibBut As String = If(code = 21, "But Double ", "But Spécialiste ")
+                        If memoJprec.Name.Substring(1, 1).ToUpper = "R" Then
+                            .Item("Des_Act_R") = LibBut & memoJprec.DesJou
+                            If .Item("Supp") = False Then Me.TextScoreRec.Text += 2
+                        End If
+                        If memoJprec.Name.Substring(1, 1).ToUpper = "V" Then
+                            .Item("Des_Act_V") = LibBut & memoJprec.DesJou
+                            If .Item("Supp") = False Then Me.TextScoreVis.Text += 2
+                        End If
+                        If .Item("Supp") = False Then
+                            If .Item("CodeAction") >= 0 Then
+                                memoJprec.AddBut()
+                            Else
+                                memoJprec.SuppBut()
+                            End If
+                        End If
                     Case ActionFeuille.Tir
                         If memoJprec.Name.Substring(1, 1).ToUpper = "R" Then
                             .Item("Des_Act_R") = "Tir " & memoJprec.DesJou

@@ -80,14 +80,7 @@ Partial Class Form_FeuilleTableBeach
     Private CellStyleOk As DataGridViewCellStyle, CellStyleSupp As DataGridViewCellStyle
     Private ActionSupp As DataRow, RowActionSupp As Integer
     Private InversionEquipes As Boolean
-    ''' <summary>
-    ''' Without an As clause this field is typed Object, which compiles only with Option Strict Off,
-    ''' so its uses are late-bound.
-    ''' </summary>
-    Public Verrou
-    ''' <summary>
-    ''' VueEnDirect has no As clause either, so it is an Object and late-bound like Verrou.
-    ''' </summary>
+    Public Verrou As Object = New Object
     Private ViewLive As Class_ViewLive
     Private MemoJouGliss As ButtonFeuille
 End Class
