@@ -38,45 +38,48 @@ Public Class ButtonFeuille
         mn1 = NewMarque(Color.Orange, "2")
         mn2 = NewMarque(Color.Orange, "2")
         mn3 = NewMarque(Color.Cyan, "3")
-        Tps2mn = New Label
-        Tps2mn.AutoSize = True
-        Tps2mn.BackColor = Color.White
-        Tps2mn.ForeColor = Color.Red
-        Tps2mn.Font = New Font("Microsoft Sans Serif", 8.25!, FontStyle.Bold)
-        Tps2mn.Visible = False
-        Controls.Add(Tps2mn)
-        AddHandler Tps2mn.MouseDown, AddressOf Marque_MouseDown
-        AddHandler Tps2mn.MouseUp, AddressOf Marque_MouseUp
-        PlaceMarques()
+        Tps2mn = NewMarque(Color.White, "")
     End Sub
 
+    ' les marques ne sont pas des contrôles enfants (elles ne prennent pas la souris) : le bouton
+    ' les dessine
     Private Function NewMarque(Couleur As Color, Texte As String) As Label
         Dim L As New Label
-        L.Size = New Size(14, 14)
         L.BackColor = Couleur
         L.Text = Texte
-        L.TextAlign = ContentAlignment.MiddleCenter
-        L.Font = New Font("Microsoft Sans Serif", 7.0!, FontStyle.Bold)
         L.Visible = False
-        Controls.Add(L)
-        AddHandler L.MouseDown, AddressOf Marque_MouseDown
-        AddHandler L.MouseUp, AddressOf Marque_MouseUp
+        AddHandler L.VisibleChanged, AddressOf Marque_Changed
+        AddHandler L.BackColorChanged, AddressOf Marque_Changed
+        AddHandler L.TextChanged, AddressOf Marque_Changed
         Return L
     End Function
 
-    Private Sub PlaceMarques()
-        If IsNothing(mn3) Then Exit Sub
-        Dim x As Integer = Width - 16
-        mn3.Location = New Point(x, 2)
-        mn2.Location = New Point(x - 16, 2)
-        mn1.Location = New Point(x - 32, 2)
-        Avt.Location = New Point(x - 48, 2)
-        Tps2mn.Location = New Point(Width - Tps2mn.Width - 2, Height - Tps2mn.Height - 2)
+    Private Sub Marque_Changed(sender As Object, e As EventArgs)
+        Invalidate()
     End Sub
 
-    Protected Overrides Sub OnResize(e As EventArgs)
-        MyBase.OnResize(e)
-        PlaceMarques()
+    Protected Overrides Sub OnPaint(e As PaintEventArgs)
+        MyBase.OnPaint(e)
+        Dim x As Integer = Width - 17
+        Using F As New Font("Microsoft Sans Serif", 7.0!, FontStyle.Bold)
+            For Each M As Label In {mn3, mn2, mn1, Avt}
+                If M.Visible Then
+                    Dim R As New Rectangle(x, 2, 14, 14)
+                    Using B As New SolidBrush(M.BackColor)
+                        e.Graphics.FillRectangle(B, R)
+                    End Using
+                    e.Graphics.DrawRectangle(Pens.Black, R)
+                    TextRenderer.DrawText(e.Graphics, M.Text, F, R, Color.Black, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+                End If
+                x -= 16
+            Next
+            If Tps2mn.Visible AndAlso Tps2mn.Text <> "" Then
+                Dim Taille As Size = TextRenderer.MeasureText(Tps2mn.Text, F)
+                Dim R As New Rectangle(Width - Taille.Width - 4, Height - Taille.Height - 3, Taille.Width + 2, Taille.Height)
+                e.Graphics.FillRectangle(Brushes.White, R)
+                TextRenderer.DrawText(e.Graphics, Tps2mn.Text, F, R, Color.Red, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+            End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -97,10 +100,11 @@ Public Class ButtonFeuille
 
     ''' <summary>
     ''' Réaffiche le bouton à partir du joueur : libellé, couleur (en jeu, gardien, officiel) et
-    ''' marques.
+    ''' marques ; la sélection est levée.
     ''' </summary>
     Public Sub RefreshAff()
         If IsNothing(Joueur) Then Exit Sub
+        Selection = False
         Text = DesJou()
         If Not IsNothing(Joueur.lic) AndAlso Joueur.TpsJeu > 0 AndAlso Not Name.StartsWith("O") Then
             Text &= vbCrLf & Joueur.AffTpsJeu()
@@ -186,8 +190,6 @@ Public Class ButtonFeuille
         If Rentree < 0 Then Rentree = Rentree2Mn.Value
         Tps2mn.Text = Format(Rentree \ 60, "00") & ":" & Format(Rentree Mod 60, "00")
         Tps2mn.Visible = True
-        PlaceMarques()
-        Tps2mn.BringToFront()
     End Sub
 
     Public Sub AddBut()
@@ -215,8 +217,8 @@ Public Class ButtonFeuille
     End Sub
 
     Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
-        MyBase.OnMouseUp(e)
         If e.Button = MouseButtons.Left Then LacheSur()
+        MyBase.OnMouseUp(e)
     End Sub
 
     ''' <summary>
@@ -230,7 +232,7 @@ Public Class ButtonFeuille
         Dim Ctrl As Control = Fen
         Dim Pt As Point = Fen.PointToClient(Control.MousePosition)
         Do
-            Dim Enfant As Control = Ctrl.GetChildAtPoint(Pt, GetChildAtPointSkip.Invisible)
+            Dim Enfant As Control = Ctrl.GetChildAtPoint(Pt, GetChildAtPointSkip.Invisible Or GetChildAtPointSkip.Disabled)
             If IsNothing(Enfant) Then Exit Do
             If TypeOf Enfant Is ButtonFeuille Then
                 Cible = DirectCast(Enfant, ButtonFeuille)
@@ -254,16 +256,6 @@ Public Class ButtonFeuille
     Protected Overrides Sub OnDoubleClick(e As EventArgs)
         MyBase.OnDoubleClick(e)
         RaiseEvent ButtonSelDclick(Me, New ButtonArgs)
-    End Sub
-
-    ' les marques laissent passer les clics au bouton
-    Private Sub Marque_MouseDown(sender As Object, e As MouseEventArgs)
-        OnMouseDown(New MouseEventArgs(e.Button, e.Clicks, e.X + CType(sender, Control).Left, e.Y + CType(sender, Control).Top, e.Delta))
-    End Sub
-
-    Private Sub Marque_MouseUp(sender As Object, e As MouseEventArgs)
-        OnMouseUp(New MouseEventArgs(e.Button, e.Clicks, e.X + CType(sender, Control).Left, e.Y + CType(sender, Control).Top, e.Delta))
-        If e.Button = MouseButtons.Left AndAlso ClientRectangle.Contains(PointToClient(Control.MousePosition)) Then PerformClick()
     End Sub
 
 #End Region

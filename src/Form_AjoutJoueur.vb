@@ -93,6 +93,7 @@ Public Class Form_AjoutJoueur
             Dim L As selrivan.lic = LicTrouvee
             If IsNothing(L) Then
                 L = New selrivan.lic
+                L.LIC_ID = Data.listelicencie.GenereID
                 L.nom = TextNom.Text.Trim
                 L.prenom = TextPrenom.Text.Trim
                 L.NumLicence = TextLicence.Text.Trim

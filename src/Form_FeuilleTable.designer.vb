@@ -485,7 +485,6 @@ Partial Class Form_FeuilleTable
         Me.DataGridViewActions.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridViewActions.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.StrTps_Match, Me.DesActRDataGridViewTextBoxColumn, Me.ScoreRDataGridViewTextBoxColumn, Me.ScoreVDataGridViewTextBoxColumn, Me.DesActVDataGridViewTextBoxColumn, Me.TempsReelDataGridViewTextBoxColumn, Me.TempsMatchDataGridViewTextBoxColumn, Me.TypeJoueurDataGridViewTextBoxColumn, Me.Col_CodeAction, Me.Col_ID, Me.Supp, Me.DataGridViewTextBoxColumn1})
         Me.DataGridViewActions.ContextMenuStrip = Me.ContextMenu_Action
-        Me.DataGridViewActions.DataMember = "Actions"
         Me.DataGridViewActions.Location = New System.Drawing.Point(42, 391)
         Me.DataGridViewActions.MultiSelect = False
         Me.DataGridViewActions.Name = "DataGridViewActions"
@@ -510,7 +509,7 @@ Partial Class Form_FeuilleTable
         Me.DesActRDataGridViewTextBoxColumn.HeaderText = "Recevant"
         Me.DesActRDataGridViewTextBoxColumn.Name = "DesActRDataGridViewTextBoxColumn"
         Me.DesActRDataGridViewTextBoxColumn.ReadOnly = True
-        Me.DesActRDataGridViewTextBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DesActRDataGridViewTextBoxColumn.Width = 400
         '
         'ScoreRDataGridViewTextBoxColumn
         '
@@ -534,7 +533,7 @@ Partial Class Form_FeuilleTable
         Me.DesActVDataGridViewTextBoxColumn.HeaderText = "Visiteur"
         Me.DesActVDataGridViewTextBoxColumn.Name = "DesActVDataGridViewTextBoxColumn"
         Me.DesActVDataGridViewTextBoxColumn.ReadOnly = True
-        Me.DesActVDataGridViewTextBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DesActVDataGridViewTextBoxColumn.Width = 400
         '
         'TempsReelDataGridViewTextBoxColumn
         '
@@ -623,11 +622,13 @@ Partial Class Form_FeuilleTable
         '
         Me.Score_R.ColumnName = "ScoreR"
         Me.Score_R.DataType = GetType(Integer)
+        Me.Score_R.DefaultValue = 0
         '
         'Score_V
         '
         Me.Score_V.ColumnName = "ScoreV"
         Me.Score_V.DataType = GetType(Integer)
+        Me.Score_V.DefaultValue = 0
         '
         'Design_Rec
         '
@@ -686,6 +687,8 @@ Partial Class Form_FeuilleTable
         Me.Actions.PrimaryKey = New System.Data.DataColumn() {Me.ID}
         Me.Actions.TableName = "Actions"
         Me.DataSetAction.Tables.Add(Me.Actions)
+        Me.DataGridViewActions.DataSource = Me.DataSetAction
+        Me.DataGridViewActions.DataMember = "Actions"
         '
         'MenuStrip_Table
         '

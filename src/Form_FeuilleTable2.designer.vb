@@ -355,9 +355,9 @@ Partial Class Form_FeuilleTable2
         Me.TableBancRec.RowCount = 8
         Me.TableBancRec.CellBorderStyle = System.Windows.Forms.TableLayoutPanelCellBorderStyle.Single
         Me.TableBancRec.BackColor = System.Drawing.Color.Gainsboro
-        Me.TableBancRec.Location = New System.Drawing.Point(4, 122)
+        Me.TableBancRec.Location = New System.Drawing.Point(2, 122)
         Me.TableBancRec.Name = "TableBancRec"
-        Me.TableBancRec.Size = New System.Drawing.Size(130, 283)
+        Me.TableBancRec.Size = New System.Drawing.Size(196, 283)
         Me.TableBancRec.TabIndex = 23
         Me.TableBancRec.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.00!))
         Me.TableBancRec.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.00!))
@@ -376,9 +376,9 @@ Partial Class Form_FeuilleTable2
         Me.TableRec.RowCount = 5
         Me.TableRec.CellBorderStyle = System.Windows.Forms.TableLayoutPanelCellBorderStyle.Single
         Me.TableRec.BackColor = System.Drawing.Color.Gainsboro
-        Me.TableRec.Location = New System.Drawing.Point(138, 122)
+        Me.TableRec.Location = New System.Drawing.Point(202, 122)
         Me.TableRec.Name = "TableRec"
-        Me.TableRec.Size = New System.Drawing.Size(450, 283)
+        Me.TableRec.Size = New System.Drawing.Size(386, 283)
         Me.TableRec.TabIndex = 24
         Me.TableRec.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.00!))
         Me.TableRec.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.00!))
@@ -398,7 +398,7 @@ Partial Class Form_FeuilleTable2
         Me.TableVis.BackColor = System.Drawing.Color.Gainsboro
         Me.TableVis.Location = New System.Drawing.Point(596, 122)
         Me.TableVis.Name = "TableVis"
-        Me.TableVis.Size = New System.Drawing.Size(450, 283)
+        Me.TableVis.Size = New System.Drawing.Size(386, 283)
         Me.TableVis.TabIndex = 25
         Me.TableVis.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.00!))
         Me.TableVis.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 25.00!))
@@ -416,9 +416,9 @@ Partial Class Form_FeuilleTable2
         Me.TableBancVis.RowCount = 8
         Me.TableBancVis.CellBorderStyle = System.Windows.Forms.TableLayoutPanelCellBorderStyle.Single
         Me.TableBancVis.BackColor = System.Drawing.Color.Gainsboro
-        Me.TableBancVis.Location = New System.Drawing.Point(1050, 122)
+        Me.TableBancVis.Location = New System.Drawing.Point(986, 122)
         Me.TableBancVis.Name = "TableBancVis"
-        Me.TableBancVis.Size = New System.Drawing.Size(130, 283)
+        Me.TableBancVis.Size = New System.Drawing.Size(196, 283)
         Me.TableBancVis.TabIndex = 26
         Me.TableBancVis.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.00!))
         Me.TableBancVis.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.00!))
@@ -530,7 +530,6 @@ Partial Class Form_FeuilleTable2
         Me.DataGridViewActions.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridViewActions.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.StrTps_Match, Me.DesActRDataGridViewTextBoxColumn, Me.ScoreRDataGridViewTextBoxColumn, Me.ScoreVDataGridViewTextBoxColumn, Me.DesActVDataGridViewTextBoxColumn, Me.TempsReelDataGridViewTextBoxColumn, Me.TempsMatchDataGridViewTextBoxColumn, Me.TypeJoueurDataGridViewTextBoxColumn, Me.Col_CodeAction, Me.Col_ID, Me.Supp, Me.DataGridViewTextBoxColumn1})
         Me.DataGridViewActions.ContextMenuStrip = Me.ContextMenu_Action
-        Me.DataGridViewActions.DataMember = "Actions"
         Me.DataGridViewActions.Location = New System.Drawing.Point(47, 444)
         Me.DataGridViewActions.MultiSelect = False
         Me.DataGridViewActions.Name = "DataGridViewActions"
@@ -555,7 +554,7 @@ Partial Class Form_FeuilleTable2
         Me.DesActRDataGridViewTextBoxColumn.HeaderText = "Recevant"
         Me.DesActRDataGridViewTextBoxColumn.Name = "DesActRDataGridViewTextBoxColumn"
         Me.DesActRDataGridViewTextBoxColumn.ReadOnly = True
-        Me.DesActRDataGridViewTextBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DesActRDataGridViewTextBoxColumn.Width = 400
         '
         'ScoreRDataGridViewTextBoxColumn
         '
@@ -579,7 +578,7 @@ Partial Class Form_FeuilleTable2
         Me.DesActVDataGridViewTextBoxColumn.HeaderText = "Visiteur"
         Me.DesActVDataGridViewTextBoxColumn.Name = "DesActVDataGridViewTextBoxColumn"
         Me.DesActVDataGridViewTextBoxColumn.ReadOnly = True
-        Me.DesActVDataGridViewTextBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DesActVDataGridViewTextBoxColumn.Width = 400
         '
         'TempsReelDataGridViewTextBoxColumn
         '
@@ -668,11 +667,13 @@ Partial Class Form_FeuilleTable2
         '
         Me.Score_R.ColumnName = "ScoreR"
         Me.Score_R.DataType = GetType(Integer)
+        Me.Score_R.DefaultValue = 0
         '
         'Score_V
         '
         Me.Score_V.ColumnName = "ScoreV"
         Me.Score_V.DataType = GetType(Integer)
+        Me.Score_V.DefaultValue = 0
         '
         'Design_Rec
         '
@@ -731,6 +732,8 @@ Partial Class Form_FeuilleTable2
         Me.Actions.PrimaryKey = New System.Data.DataColumn() {Me.ID}
         Me.Actions.TableName = "Actions"
         Me.DataSetAction.Tables.Add(Me.Actions)
+        Me.DataGridViewActions.DataSource = Me.DataSetAction
+        Me.DataGridViewActions.DataMember = "Actions"
         '
         'MenuStrip_Table
         '

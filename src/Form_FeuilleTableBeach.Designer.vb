@@ -476,7 +476,6 @@ Partial Class Form_FeuilleTableBeach
         Me.DataGridViewActions.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridViewActions.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.StrTps_Match, Me.DesActRDataGridViewTextBoxColumn, Me.ScoreRDataGridViewTextBoxColumn, Me.ScoreVDataGridViewTextBoxColumn, Me.DesActVDataGridViewTextBoxColumn, Me.Periode, Me.TempsReelDataGridViewTextBoxColumn, Me.TempsMatchDataGridViewTextBoxColumn, Me.TypeJoueurDataGridViewTextBoxColumn, Me.Col_CodeAction, Me.Col_ID, Me.Supp, Me.DataGridViewTextBoxColumn1})
         Me.DataGridViewActions.ContextMenuStrip = Me.ContextMenu_Action
-        Me.DataGridViewActions.DataMember = "Actions"
         Me.DataGridViewActions.Location = New System.Drawing.Point(42, 444)
         Me.DataGridViewActions.MultiSelect = False
         Me.DataGridViewActions.Name = "DataGridViewActions"
@@ -501,7 +500,7 @@ Partial Class Form_FeuilleTableBeach
         Me.DesActRDataGridViewTextBoxColumn.HeaderText = "Recevant"
         Me.DesActRDataGridViewTextBoxColumn.Name = "DesActRDataGridViewTextBoxColumn"
         Me.DesActRDataGridViewTextBoxColumn.ReadOnly = True
-        Me.DesActRDataGridViewTextBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DesActRDataGridViewTextBoxColumn.Width = 400
         '
         'ScoreRDataGridViewTextBoxColumn
         '
@@ -525,7 +524,7 @@ Partial Class Form_FeuilleTableBeach
         Me.DesActVDataGridViewTextBoxColumn.HeaderText = "Visiteur"
         Me.DesActVDataGridViewTextBoxColumn.Name = "DesActVDataGridViewTextBoxColumn"
         Me.DesActVDataGridViewTextBoxColumn.ReadOnly = True
-        Me.DesActVDataGridViewTextBoxColumn.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+        Me.DesActVDataGridViewTextBoxColumn.Width = 400
         '
         'Periode
         '
@@ -622,11 +621,13 @@ Partial Class Form_FeuilleTableBeach
         '
         Me.Score_R.ColumnName = "ScoreR"
         Me.Score_R.DataType = GetType(Integer)
+        Me.Score_R.DefaultValue = 0
         '
         'Score_V
         '
         Me.Score_V.ColumnName = "ScoreV"
         Me.Score_V.DataType = GetType(Integer)
+        Me.Score_V.DefaultValue = 0
         '
         'Design_Rec
         '
@@ -685,6 +686,8 @@ Partial Class Form_FeuilleTableBeach
         Me.Actions.PrimaryKey = New System.Data.DataColumn() {Me.ID}
         Me.Actions.TableName = "Actions"
         Me.DataSetAction.Tables.Add(Me.Actions)
+        Me.DataGridViewActions.DataSource = Me.DataSetAction
+        Me.DataGridViewActions.DataMember = "Actions"
         '
         'MenuStrip_Table
         '
