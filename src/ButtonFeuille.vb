@@ -23,11 +23,13 @@ Public Class ButtonFeuille
     Public Avt As Label
 
     Private Selection As Boolean = False
+    Private DoubleClic As Boolean = False
+    Private Shared DernierAppui As ButtonFeuille
+    Private Shared HeureAppui As Integer
 
     Public Sub New()
-        ' pas de focus : la barre d'espace reste au chrono ; le double-clic doit être levé
+        ' pas de focus : la barre d'espace reste au chrono
         SetStyle(ControlStyles.Selectable, False)
-        SetStyle(ControlStyles.StandardClick Or ControlStyles.StandardDoubleClick, True)
         Margin = New Padding(1)
         Dock = DockStyle.Fill
         TextAlign = ContentAlignment.MiddleLeft
@@ -211,9 +213,24 @@ Public Class ButtonFeuille
 
 #Region "Souris"
 
+    ' un Button ne lève pas DoubleClick : un second appui sur le même bouton dans le délai du
+    ' double-clic le remplace, et le clic qui le suit n'est pas signalé
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         MyBase.OnMouseDown(e)
-        If e.Button = MouseButtons.Left Then RaiseEvent ButtonMouseOn(Me, New ButtonArgs)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        Dim Maintenant As Integer = Environment.TickCount
+        DoubleClic = DernierAppui Is Me AndAlso Maintenant - HeureAppui <= SystemInformation.DoubleClickTime
+        If DoubleClic Then
+            DernierAppui = Nothing
+        Else
+            DernierAppui = Me
+            HeureAppui = Maintenant
+        End If
+        If DoubleClic Then
+            RaiseEvent ButtonSelDclick(Me, New ButtonArgs)
+        Else
+            RaiseEvent ButtonMouseOn(Me, New ButtonArgs)
+        End If
     End Sub
 
     Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
@@ -250,12 +267,11 @@ Public Class ButtonFeuille
 
     Protected Overrides Sub OnClick(e As EventArgs)
         MyBase.OnClick(e)
-        RaiseEvent ButtonSel(Me, New ButtonArgs)
-    End Sub
-
-    Protected Overrides Sub OnDoubleClick(e As EventArgs)
-        MyBase.OnDoubleClick(e)
-        RaiseEvent ButtonSelDclick(Me, New ButtonArgs)
+        If DoubleClic Then
+            DoubleClic = False
+        Else
+            RaiseEvent ButtonSel(Me, New ButtonArgs)
+        End If
     End Sub
 
 #End Region

@@ -1,7 +1,7 @@
 ' Stands in for WPF's System.Windows.Input.Keyboard.IsKeyDown and System.Windows.Input.Key
-' (PresentationCore), which Mono does not have. The state comes from the program's own windows:
-' Control.ModifierKeys for Shift, Ctrl and Alt, and for the other keys a table of the keys down,
-' kept by a message filter that watches the key messages of the WinForms message loop.
+' (PresentationCore), which Mono does not have. The state comes from the program's own windows: a
+' table of the keys down, kept by a message filter that watches the key messages of the WinForms
+' message loop, and Control.ModifierKeys for Shift, Ctrl and Alt.
 Namespace System.Windows.Input
 
     ''' <summary>
@@ -39,11 +39,11 @@ Namespace System.Windows.Input
         Public Shared Function IsKeyDown(ByVal k As Key) As Boolean
             Select Case k
                 Case Key.LeftShift
-                    Return (Control.ModifierKeys And Keys.Shift) = Keys.Shift
+                    Return (Control.ModifierKeys And Keys.Shift) = Keys.Shift OrElse Filtre.Enfoncee(Keys.ShiftKey) OrElse Filtre.Enfoncee(Keys.LShiftKey)
                 Case Key.LeftCtrl
-                    Return (Control.ModifierKeys And Keys.Control) = Keys.Control
+                    Return (Control.ModifierKeys And Keys.Control) = Keys.Control OrElse Filtre.Enfoncee(Keys.ControlKey) OrElse Filtre.Enfoncee(Keys.LControlKey)
                 Case Key.LeftAlt
-                    Return (Control.ModifierKeys And Keys.Alt) = Keys.Alt
+                    Return (Control.ModifierKeys And Keys.Alt) = Keys.Alt OrElse Filtre.Enfoncee(Keys.Menu) OrElse Filtre.Enfoncee(Keys.LMenu)
                 Case Key.None
                     Return False
                 Case Else
