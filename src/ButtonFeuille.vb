@@ -240,10 +240,11 @@ Public Class ButtonFeuille
 
     ''' <summary>
     ''' Le bouton source garde la souris pendant le glisser : le lâcher est signalé par le bouton
-    ''' sous le curseur, s'il y en a un.
+    ''' sous le curseur, s'il y en a un. Lâché sur une case vide d'une grille, c'est le survol de la
+    ''' grille qui termine le glisser (FeuilleTable2) : Mono ne le lève plus après un glisser, il
+    ''' est levé ici.
     ''' </summary>
     Private Sub LacheSur()
-        Dim Cible As ButtonFeuille = Nothing
         Dim Fen As Form = FindForm()
         If IsNothing(Fen) Then Exit Sub
         Dim Ctrl As Control = Fen
@@ -252,13 +253,15 @@ Public Class ButtonFeuille
             Dim Enfant As Control = Ctrl.GetChildAtPoint(Pt, GetChildAtPointSkip.Invisible Or GetChildAtPointSkip.Disabled)
             If IsNothing(Enfant) Then Exit Do
             If TypeOf Enfant Is ButtonFeuille Then
-                Cible = DirectCast(Enfant, ButtonFeuille)
-                Exit Do
+                DirectCast(Enfant, ButtonFeuille).SignaleLache()
+                Exit Sub
             End If
             Pt = Enfant.PointToClient(Ctrl.PointToScreen(Pt))
             Ctrl = Enfant
         Loop
-        If Not IsNothing(Cible) Then Cible.SignaleLache()
+        If TypeOf Ctrl Is TableLayoutPanel AndAlso Ctrl IsNot Parent Then
+            GetType(Control).GetMethod("OnMouseHover", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ctrl, {EventArgs.Empty})
+        End If
     End Sub
 
     Private Sub SignaleLache()

@@ -52,8 +52,8 @@ Partial Class Form_FeuilleTable
         Me.Col_ID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Supp = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.TextEquRec = New System.Windows.Forms.TextBox()
-        Me.TextEquVis = New System.Windows.Forms.TextBox()
+        Me.TextEquRec = New System.Windows.Forms.Label()
+        Me.TextEquVis = New System.Windows.Forms.Label()
         Me.LabelCodeRenc = New System.Windows.Forms.Label()
         Me.Nb_TTOR = New System.Windows.Forms.Label()
         Me.Nb_TTOV = New System.Windows.Forms.Label()
@@ -91,12 +91,11 @@ Partial Class Form_FeuilleTable
         '
         'TextEquRec
         '
-        Me.TextEquRec.ReadOnly = True
+        Me.TextEquRec.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.TextEquRec.Font = New System.Drawing.Font("Microsoft Sans Serif", 12!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TextEquRec.BackColor = System.Drawing.Color.LightBlue
-        Me.TextEquRec.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextEquRec.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.TextEquRec.ContextMenuStrip = Me.ContextMenu_Equ
-        Me.TextEquRec.TabStop = False
         Me.TextEquRec.Location = New System.Drawing.Point(82, 0)
         Me.TextEquRec.Name = "TextEquRec"
         Me.TextEquRec.Size = New System.Drawing.Size(400, 26)
@@ -104,12 +103,11 @@ Partial Class Form_FeuilleTable
         '
         'TextEquVis
         '
-        Me.TextEquVis.ReadOnly = True
+        Me.TextEquVis.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.TextEquVis.Font = New System.Drawing.Font("Microsoft Sans Serif", 12!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TextEquVis.BackColor = System.Drawing.Color.LightPink
-        Me.TextEquVis.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextEquVis.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.TextEquVis.ContextMenuStrip = Me.ContextMenu_Equ
-        Me.TextEquVis.TabStop = False
         Me.TextEquVis.Location = New System.Drawing.Point(494, 0)
         Me.TextEquVis.Name = "TextEquVis"
         Me.TextEquVis.Size = New System.Drawing.Size(400, 26)
@@ -842,8 +840,8 @@ Partial Class Form_FeuilleTable
     Friend WithEvents TableRec As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents TableVis As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents ButtonBut As System.Windows.Forms.Button
-    Friend WithEvents TextEquRec As System.Windows.Forms.TextBox
-    Friend WithEvents TextEquVis As System.Windows.Forms.TextBox
+    Friend WithEvents TextEquRec As System.Windows.Forms.Label
+    Friend WithEvents TextEquVis As System.Windows.Forms.Label
     Friend WithEvents Button7m As System.Windows.Forms.Button
     Friend WithEvents ButtonTir As System.Windows.Forms.Button
     Friend WithEvents ButtonAvt As System.Windows.Forms.Button

@@ -53,8 +53,8 @@ Partial Class Form_FeuilleTableBeach
         Me.Col_ID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Supp = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.TextEquRec = New System.Windows.Forms.TextBox()
-        Me.TextEquVis = New System.Windows.Forms.TextBox()
+        Me.TextEquRec = New System.Windows.Forms.Label()
+        Me.TextEquVis = New System.Windows.Forms.Label()
         Me.LabelCodeRenc = New System.Windows.Forms.Label()
         Me.Nb_TTOR = New System.Windows.Forms.Label()
         Me.Nb_TTOV = New System.Windows.Forms.Label()
@@ -91,12 +91,11 @@ Partial Class Form_FeuilleTableBeach
         '
         'TextEquRec
         '
-        Me.TextEquRec.ReadOnly = True
+        Me.TextEquRec.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.TextEquRec.Font = New System.Drawing.Font("Microsoft Sans Serif", 12!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TextEquRec.BackColor = System.Drawing.Color.LightBlue
-        Me.TextEquRec.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextEquRec.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.TextEquRec.ContextMenuStrip = Me.ContextMenu_Equ
-        Me.TextEquRec.TabStop = False
         Me.TextEquRec.Location = New System.Drawing.Point(82, 0)
         Me.TextEquRec.Name = "TextEquRec"
         Me.TextEquRec.Size = New System.Drawing.Size(400, 26)
@@ -104,12 +103,11 @@ Partial Class Form_FeuilleTableBeach
         '
         'TextEquVis
         '
-        Me.TextEquVis.ReadOnly = True
+        Me.TextEquVis.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.TextEquVis.Font = New System.Drawing.Font("Microsoft Sans Serif", 12!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TextEquVis.BackColor = System.Drawing.Color.LightPink
-        Me.TextEquVis.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.TextEquVis.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.TextEquVis.ContextMenuStrip = Me.ContextMenu_Equ
-        Me.TextEquVis.TabStop = False
         Me.TextEquVis.Location = New System.Drawing.Point(494, 0)
         Me.TextEquVis.Name = "TextEquVis"
         Me.TextEquVis.Size = New System.Drawing.Size(400, 26)
@@ -874,8 +872,8 @@ Partial Class Form_FeuilleTableBeach
     Friend WithEvents TextScoreVis As TextBox
     Friend WithEvents TextScoreRec As TextBox
     Friend WithEvents ButtonTTOR As Button
-    Friend WithEvents TextEquVis As TextBox
-    Friend WithEvents TextEquRec As TextBox
+    Friend WithEvents TextEquVis As Label
+    Friend WithEvents TextEquRec As Label
     Friend WithEvents TextMiTemps As TextBox
     Friend WithEvents Button_TMA As Button
     Friend WithEvents JoueurSuspVis As TextBox
