@@ -8,7 +8,6 @@ Namespace System.Windows.Input
     ''' The WPF keys the program queries, with their WPF values.
     ''' </summary>
     Public Enum Key
-        None = 0
         Tab = 3
         D2 = 36
         D7 = 41
@@ -44,15 +43,9 @@ Namespace System.Windows.Input
                     Return (Control.ModifierKeys And Keys.Control) = Keys.Control OrElse Filtre.Enfoncee(Keys.ControlKey) OrElse Filtre.Enfoncee(Keys.LControlKey)
                 Case Key.LeftAlt
                     Return (Control.ModifierKeys And Keys.Alt) = Keys.Alt OrElse Filtre.Enfoncee(Keys.Menu) OrElse Filtre.Enfoncee(Keys.LMenu)
-                Case Key.None
-                    Return False
                 Case Else
                     Return Filtre.Enfoncee(VersKeys(k))
             End Select
-        End Function
-
-        Public Shared Function IsKeyUp(ByVal k As Key) As Boolean
-            Return Not IsKeyDown(k)
         End Function
 
         Private Shared Function VersKeys(ByVal k As Key) As Keys
