@@ -108,9 +108,6 @@ Public Class ButtonFeuille
         If IsNothing(Joueur) Then Exit Sub
         Selection = False
         Text = DesJou()
-        If Not IsNothing(Joueur.lic) AndAlso Joueur.TpsJeu > 0 AndAlso Not Name.StartsWith("O") Then
-            Text &= vbCrLf & Joueur.AffTpsJeu()
-        End If
         Avt.Visible = Joueur.avert
         Aff2Mn(-1)
         Couleur()
