@@ -26,13 +26,13 @@ Public Module AutoUpdate
             ' compare si les deux fichiers sont les mêmes pour eviter de les télecharger pour rien
 
             If Not File.Exists(FileDesti) Then
-                My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, True, 1000, True)
+                My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, False, 1000, True)
                 System.IO.File.SetCreationTime(FileDesti, ModifieTime)
                 System.IO.File.SetLastWriteTime(FileDesti, ModifieTime)
             Else
                 If ModifieTime > FichInfo.LastWriteTime Or ContentLength <> FichInfo.Length Then
                     File.Delete(FileDesti)
-                    My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, True, 1000, True)
+                    My.Computer.Network.DownloadFile(UrlFile, FileDesti, LeUser, LePass, False, 1000, True)
                     req.Abort()
                     System.IO.File.SetCreationTime(FileDesti, ModifieTime)
                     System.IO.File.SetLastWriteTime(FileDesti, ModifieTime)
@@ -348,7 +348,7 @@ Public Module AutoUpdate
             Form_VisuTelech.AddAction("Sauvegarde Fichier Installation install_feuille_de_match.exe")
             MiseAjourUpload("http://downloads.example/Outils/install_feuille_de_match.exe", CONST_REPDATA & "install_feuille_de_match.exe")
             Cursor.Current = Cursors.WaitCursor
-            If MajUsbFile(CONST_REPDATA & "install_feuille_de_match.exe", RepSauve & "install_feuille_de_match.exe") Then
+            If MajUsbFile(CONST_REPDATA & "install_feuille_de_match.exe", RepSauve & "install_feuille_de_match.exe") Or Not File.Exists(RepSauve & "VersionMaj.dat") Then
                 ' mise a jour du dat pour indiquer dans l'USB la derniere version charger sur le stick
                 Try
                     File.Delete(RepSauve & "VersionMaj.dat")
