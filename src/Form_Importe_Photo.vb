@@ -550,7 +550,7 @@ Public Class Form_Importe_Photo
             traiterreur(True, "erreur ImportePhotos.Lance_import " & ex.Message & vbCrLf & ex.StackTrace, True)
         End Try
         DeconnecteBase()
-        ' Load starts the import only while this flag is False.
+        ' The Shown handler starts the import only while this flag is False.
         StopImport = True
         File.Delete(CONST_REPDATA & basephoto.Replace(".mdb", ".mdbsve"))
         ' File.Copy does not overwrite, hence the delete first; File.Delete does nothing when the
@@ -571,10 +571,11 @@ Public Class Form_Importe_Photo
     End Sub
 
     ''' <summary>
-    ''' The import runs synchronously inside Load; the form is shown and painted first, and the
-    ''' DoEvents calls inside the import keep the stop button responsive.
+    ''' The import runs synchronously once the form is shown (Mono maps a dialog only after Load);
+    ''' the form is painted first, and the DoEvents calls inside the import keep the stop button
+    ''' responsive.
     ''' </summary>
-    Private Sub Form_Importe_Photo_Load1(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form_Importe_Photo_Load1(sender As Object, e As EventArgs) Handles MyBase.Shown
         Me.Visible = True
         Me.Refresh()
         My.Application.DoEvents()
