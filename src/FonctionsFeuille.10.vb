@@ -370,10 +370,6 @@ Partial Module FonctionsFeuille
         Try
             Dim f1 As New IO.Compression.GZipStream(File.Create(NomFichDesti), IO.Compression.CompressionMode.Compress)
             Dim finput As FileStream = File.OpenRead(NomFichOri)
-            ' This changes the working directory for the whole process, so later relative paths
-            ' resolve in the source folder. NomFichDesti was already opened against the previous
-            ' directory.
-            Directory.SetCurrentDirectory(Path.GetDirectoryName(NomFichOri))
             ' In VB the bound is the last index, so this buffer holds 4097 bytes.
             Dim bufMer(4096) As Byte
             ' Closing the gzip stream writes its trailer. The .gz file is incomplete until then.

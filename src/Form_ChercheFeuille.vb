@@ -209,14 +209,14 @@ Public Class Form_ChercheFeuille
             .joueurs_vis.tri("Nom", True)
             NomFichier = .GenereNomFich
             ' With an empty name the single-sided PDF is skipped, but the recto-verso one is still
-            ' built as "pdf/_RV.pdf".
+            ' built as "Pdf/_RV.pdf".
             If NomFichier <> "" Then
-                ficPdf = CONST_REPFEUILLES + "pdf/" + NomFichier + ".pdf"
+                ficPdf = CONST_REPFEUILLES + "Pdf/" + NomFichier + ".pdf"
                 .GenerePdf(ficPdf, False)
             Else
                 ficPdf = ""
             End If
-            ficPdfRectoVerso = CONST_REPFEUILLES + "pdf/" + NomFichier + "_RV.pdf"
+            ficPdfRectoVerso = CONST_REPFEUILLES + "Pdf/" + NomFichier + "_RV.pdf"
             .GenerePdf(ficPdfRectoVerso, True)
             ' The XML is written first because the gz file is compressed from it, and the gz is
             ' what gets uploaded.

@@ -310,8 +310,8 @@ Public Class Form_Export
             End Try
         Next
         ' Shrinks both arrays to the J sheets kept.
-        If J > 0 Then ReDim Preserve ListeFichFdme(J - 1)
-        If J > 0 Then ReDim Preserve NomFichFdme(J - 1)
+        ReDim Preserve ListeFichFdme(J - 1)
+        ReDim Preserve NomFichFdme(J - 1)
     End Sub
 
     ''' <summary>
@@ -367,6 +367,16 @@ Public Class Form_Export
             FD.Text = "Exportation données vers selrivan - Lecture feuilles disque"
             FD.ProgressBar.PerformStep()
             FD.Refresh()
+            ' Lit_Feuille_Fdme compares each local sheet with the server's copy, so the server
+            ' folders of the local sheets are listed first.
+            For Each fichfdme As String In Directory.GetFiles(CONST_REPFEUILLES, "*.fdme")
+                KeyFeuille = Path.GetFileName(fichfdme).Split("_")(0)
+                If Array.IndexOf(listDir, KeyFeuille.Substring(0, 4)) < 0 Then
+                    CV_Liste(DirFichSSH(Genere_Repertoire(KeyFeuille), 1), ListeFichFTP, NomFichFTP)
+                    ReDim Preserve listDir(listDir.Length)
+                    listDir(listDir.Count - 1) = KeyFeuille.Substring(0, 4)
+                End If
+            Next
             Lit_Feuille_Fdme()
             ReDim ListeFichExport(-1)
             ' Built from the local sheet codes, for the second half of the query below.
@@ -707,8 +717,8 @@ Public Class Form_Export
     ''' <summary>
     ''' Takes each sheet path out of the bound FichFDME cell, stores it in ListeUrlExport and writes
     ''' "Force Export" in its place. This also overwrites FichFDME in the DataTable, so from here on
-    ''' the path lives only in ListeUrlExport. ListeUrlExport(i) belongs to grid row i in the order
-    ''' the rows have at this call.
+    ''' the path lives only in ListeUrlExport. ListeUrlExport(i) belongs to row i of the bound
+    ''' table, which is the grid's order at this call, before any sort.
     ''' </summary>
     Private Sub MajBoutons()
         Dim lig As Integer
@@ -746,6 +756,7 @@ Public Class Form_Export
         Dim Adresse_Export As String = ""
 
         If (RowIndex >= 0 And columnIndex >= 0) Then
+            If Not IsNothing(DataGridView_Feuilles.Rows(RowIndex).DataBoundItem) Then RowIndex = CType(DataGridView_Feuilles.DataSource, DataTable).Rows.IndexOf(CType(DataGridView_Feuilles.Rows(RowIndex).DataBoundItem, DataRowView).Row)
             If (DataGridView_Feuilles.Columns(columnIndex).HeaderText = "Export") Then
                 If (ListeUrlExport(RowIndex) <> "") Then
                     Adresse_Export = ListeUrlExport(RowIndex)
@@ -768,7 +779,7 @@ Public Class Form_Export
                                 ' Clearing the entry removes the button, so the same row cannot be
                                 ' forced twice.
                                 ListeUrlExport(RowIndex) = ""
-                                DataGridView_Feuilles.Rows(RowIndex).Cells(columnIndex).Value = ""
+                                DataGridView_Feuilles.Rows(e.RowIndex).Cells(columnIndex).Value = ""
                             Catch ex As Exception
                                 MsgBox(EtatRetour.anomalie)
 
