@@ -75,6 +75,7 @@ Partial Module FonctionsFeuille
         ' stored by SauveBaseCourante.
         CONST_NOMFICHDATA = NomBaseCourante & "_dat.mdb"
         CONST_NOMFICHSVE = NomBaseCourante & "_datImp.mdb"
+        DeconnecteBase()
         SauveBaseCourante()
 
     End Sub
@@ -292,6 +293,7 @@ Partial Module FonctionsFeuille
             Cursor.Current = CurrentCursor
             MsgBox("Les données ont été sauvegardée dans le répertoire " & NomRepUsb)
             Form_VisuTelech.Close()
+            Return True
 
         Catch ex As Exception
             Cursor.Current = CurrentCursor
