@@ -176,6 +176,8 @@ Public Class Form_SelectionFeuille
     End Sub
 
     Private Sub changeclub()
+        ' Entry 0 of a committee's club list is the committee itself, not a club to work for.
+        If list_club(ComboClub.SelectedIndex).STR_TYP <> 4 Then Exit Sub
         ' Choosing a club makes it the structure being worked on for the rest of the session.
         Util_en_cours.struct_simule = list_club(ComboClub.SelectedIndex)
         ' In trial mode the database is not switched to the club's base.

@@ -188,7 +188,14 @@ Public Class SaisieFeuilles
                 NomPdf = CONST_TEMPDIR & "FeuilleViergeBeach.pdf"
                 Genere_Pdf_Beach_vierge(NomPdf)
             End If
-            If IO.File.Exists(NomPdf) Then Process.Start(NomPdf)
+            If IO.File.Exists(NomPdf) Then
+                ' Where no application can open the file, it stays and its path is shown.
+                Try
+                    Process.Start(NomPdf)
+                Catch ex As Exception
+                    traiterreur(False, "Fichier " & NomPdf & " créé, ouverture impossible : " & ex.Message, True)
+                End Try
+            End If
         Catch ex As Exception
             traiterreur(False, "Erreur feuille vierge " & ex.Message, True)
         End Try
