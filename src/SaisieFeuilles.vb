@@ -47,7 +47,8 @@ Public Class SaisieFeuilles
             Case 3
                 MsgBox("Attention les données ont été téléchargées  depuis plus de 7 jours , téléchargement requis")
         End Select
-        initUtil()
+        ' Without a login during InitBase, the structure is the club of the base
+        If IsNothing(util_en_cours.struct) Then initUtil()
 
         ' liaison de la table des photos et configuration des pubs si elles manquent
         Dim Resultat As New OleDbCommand
