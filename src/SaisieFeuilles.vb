@@ -139,6 +139,8 @@ Public Class SaisieFeuilles
     End Sub
 
     Private Sub MenuSelClub_Click(sender As Object, e As EventArgs) Handles MenuSelClub.Click
+        ' Ok_Telech leaves the flag raised after a download: here the chosen club's base is opened
+        Form_SelStructSimule.ImportDataEnCours = False
         Form_SelStructSimule.ShowDialog()
         affmenu()
     End Sub
