@@ -639,6 +639,9 @@ Partial Module FonctionsFeuille
 
         Try
             rep_commondoc = Environment.GetFolderPath(Environment.SpecialFolder.CommonDocuments)
+            ' Mono has no common documents folder: the working folder at start, as a full path, so
+            ' that a later change of current directory leaves the data folders where they are.
+            If rep_commondoc = "" Then rep_commondoc = Directory.GetCurrentDirectory
             ' CONST_NOMREPFEUILLES must be set before this call. All folder paths end with "/" so
             ' file names can be appended directly.
             CONST_REPDATA = My.Computer.FileSystem.CombinePath(rep_commondoc,

@@ -47,8 +47,10 @@ Public Class SaisieFeuilles
             Case 3
                 MsgBox("Attention les données ont été téléchargées  depuis plus de 7 jours , téléchargement requis")
         End Select
-        ' Without a login during InitBase, the structure is the club of the base
-        If IsNothing(util_en_cours.struct) Then initUtil()
+        ' initUtil takes the structure from the base: a user who logged in during InitBase keeps his own
+        Dim structConnecte As selrivan.struct = util_en_cours.struct
+        initUtil()
+        If Not IsNothing(structConnecte) Then util_en_cours.struct = structConnecte
 
         ' liaison de la table des photos et configuration des pubs si elles manquent
         Dim Resultat As New OleDbCommand
