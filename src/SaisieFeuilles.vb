@@ -47,7 +47,10 @@ Public Class SaisieFeuilles
             Case 3
                 MsgBox("Attention les données ont été téléchargées  depuis plus de 7 jours , téléchargement requis")
         End Select
+        ' initUtil takes the structure from the base: a user who logged in during InitBase keeps his own
+        Dim structConnecte As selrivan.struct = util_en_cours.struct
         initUtil()
+        If Not IsNothing(structConnecte) Then util_en_cours.struct = structConnecte
 
         ' liaison de la table des photos et configuration des pubs si elles manquent
         Dim Resultat As New OleDbCommand
@@ -138,6 +141,8 @@ Public Class SaisieFeuilles
     End Sub
 
     Private Sub MenuSelClub_Click(sender As Object, e As EventArgs) Handles MenuSelClub.Click
+        ' Ok_Telech leaves the flag raised after a download: here the chosen club's base is opened
+        Form_SelStructSimule.ImportDataEnCours = False
         Form_SelStructSimule.ShowDialog()
         affmenu()
     End Sub
@@ -188,7 +193,14 @@ Public Class SaisieFeuilles
                 NomPdf = CONST_TEMPDIR & "FeuilleViergeBeach.pdf"
                 Genere_Pdf_Beach_vierge(NomPdf)
             End If
-            If IO.File.Exists(NomPdf) Then Process.Start(NomPdf)
+            If IO.File.Exists(NomPdf) Then
+                ' Where no application can open the file, it stays and its path is shown.
+                Try
+                    Process.Start(NomPdf)
+                Catch ex As Exception
+                    traiterreur(False, "Fichier " & NomPdf & " créé, ouverture impossible : " & ex.Message, True)
+                End Try
+            End If
         Catch ex As Exception
             traiterreur(False, "Erreur feuille vierge " & ex.Message, True)
         End Try
