@@ -10,6 +10,8 @@ if ! xdpyinfo >/dev/null 2>&1; then
     Xvfb "$DISPLAY" -screen 0 1600x1000x24 >/dev/null 2>&1 &
     sleep 1
 fi
+# A program killed earlier leaves its single-instance pipe behind, which Mono's next start trips on.
+pgrep -f SaisieFeuilleHand.exe >/dev/null || rm -f /tmp/CoreFxPipe_*
 mkdir -p run
 cd run
 LANG=fr_FR.UTF-8 LC_ALL=fr_FR.UTF-8 exec mono ../src/bin/Debug/net48/SaisieFeuilleHand.exe "$@"
