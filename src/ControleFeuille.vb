@@ -1307,13 +1307,13 @@ Public Class ControleFeuille
 
 
                 If .conclusion.champ.ControleOffAuto(.conclusion.EqRec) Then
-                    If Not .officiels_rec.Off_Responsable.Entraineur_Autorise Then
+                    If .officiels_rec.Off_Responsable IsNot Nothing AndAlso Not .officiels_rec.Off_Responsable.Entraineur_Autorise Then
                         Add_Anomalie("  -> Officiel Responsable non Autorisé  :" & .officiels_rec.Off_Responsable.AffNom_Club, 8388608)
                     End If
                 End If
 
                 If .conclusion.champ.ControleOffAuto(.conclusion.EqVis) Then
-                    If Not .officiels_vis.Off_Responsable.Entraineur_Autorise Then
+                    If .officiels_vis.Off_Responsable IsNot Nothing AndAlso Not .officiels_vis.Off_Responsable.Entraineur_Autorise Then
                         Add_Anomalie("  -> Officiel Responsable non Autorisé  :" & .officiels_vis.Off_Responsable.AffNom_Club, 8388608)
                     End If
                 End If

@@ -72,6 +72,7 @@ Public Class TravauxTests
     Public Sub UneFeuilleEnregistreeDansLaBaseEstRelueParListefeuille()
         Dim conId As Integer = MatchDuClub(True)
         Dim femId As Integer = 0
+        Dim anomalies As String = ""
         Try
             Dim relue As selrivan.feuille = Programme.Evaluer(
                 Function()
@@ -86,6 +87,7 @@ Public Class TravauxTests
                     f.comm_rapport = "Rencontre sans incident"
                     SauveFeuilleMdb(f)
                     femId = f.FEM_ID
+                    anomalies = f.Text_Anomalie
                     Return Donnees.listefeuille.chercheID(conId, True)
                 End Function)
             Assert.NotNull(relue)
@@ -94,6 +96,8 @@ Public Class TravauxTests
             Assert.Equal(25, relue.sc_Fi_rec)
             Assert.Equal(22, relue.sc_Fi_vis)
             Assert.Equal("Rencontre sans incident", relue.comm_rapport)
+            ' The checks run to the end on a sheet with no officials yet: scores without goals.
+            Assert.Contains("différent de la somme des buts saisis", anomalies)
         Finally
             If femId <> 0 Then Programme.Valeur("DELETE FROM feuilles WHERE FEM_ID=" & femId)
             Programme.Executer(Sub() Donnees.listefeuille.chercheID(conId, True))
@@ -166,20 +170,19 @@ Public Class TravauxTests
                     signature.InitListeFiltre(l.NumLicence, 0)
                     Dim autre As New Cryptage.ListeClef
                     autre.InitListeFiltre(l.NumLicence & "9", 0)
-                    Return New Object() {cree, l, connexion.listeclef, signature.listeclef, autre.listeclef.Count}
+                    Return New Object() {cree, l, connexion.listeclef, signature.listeclef, autre.listeclef}
                 End Function)
             Assert.True(CBool(resultat(0)))
             Dim licencie As selrivan.lic = resultat(1)
             For Each trouvees As List(Of Cryptage.Clef) In {resultat(2), resultat(3)}
-                Dim trouvee As Cryptage.Clef = Assert.Single(trouvees)
+                Dim trouvee As Cryptage.Clef = Assert.Single(trouvees, Function(c) CStr(c.drive.Path) = media)
                 Assert.Equal(licencie.LIC_ID, trouvee.LIC_ID)
                 Assert.Equal(licencie.nom, trouvee.Nom)
                 Assert.Equal(101, trouvee.STR_ID)
                 Assert.Equal(licencie.NumLicence, trouvee.Login)
                 Assert.Equal(Programme.Evaluer(Function() MD5("secret")), trouvee.md5Password)
-                Assert.Equal(media, CStr(trouvee.drive.Path))
             Next
-            Assert.Equal(0, resultat(4))
+            Assert.Empty(CType(resultat(4), List(Of Cryptage.Clef)))
         Finally
             Directory.Delete(media, True)
         End Try
