@@ -100,6 +100,7 @@ Public Class TravauxTests
             Assert.Contains("différent de la somme des buts saisis", anomalies)
         Finally
             If femId <> 0 Then Programme.Valeur("DELETE FROM feuilles WHERE FEM_ID=" & femId)
+            Programme.Valeur("DELETE FROM FEUILLE_EXT_FEX WHERE CON_ID=" & conId)
             Programme.Executer(Sub() Donnees.listefeuille.chercheID(conId, True))
         End Try
     End Sub
@@ -111,6 +112,7 @@ Public Class TravauxTests
         Dim base As String = Programme.Evaluer(Function() CONST_REPDATA & CONST_NOMFICHDATA)
         Try
             Programme.Executer(Sub() compacteBase())
+            Assert.True(File.Exists(base & ".bak"))
             Assert.True(File.Exists(base))
             Assert.Equal(structures, CInt(Programme.Valeur("SELECT count(*) FROM structures")))
             Assert.Equal(licences, CInt(Programme.Valeur("SELECT count(*) FROM licences")))
