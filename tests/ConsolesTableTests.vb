@@ -57,12 +57,14 @@ Public Class ConsolesTableTests
         Return New Cryptage.Clef().DecrypteKey(File.ReadAllText(FichierTable(coderenc)).Trim)
     End Function
 
+    ''' <summary>Le fichier de table et ses archives (.sve_nnn), ici et sur les clefs USB (dossiers sous /media).</summary>
     Private Shared Sub Efface(coderenc As String)
-        If File.Exists(FichierTable(coderenc)) Then File.Delete(FichierTable(coderenc))
-        ' la copie que la console écrit sur une clef USB (dossiers sous /media) serait relue la première
-        For Each clef As String In If(Directory.Exists("/media"), Directory.GetDirectories("/media"), {})
-            Dim copie As String = Path.Combine(clef, CONST_NOMREPFEUILLES, "Tables", coderenc & ".tfdme")
-            If File.Exists(copie) Then File.Delete(copie)
+        Dim dossiers As New List(Of String) From {CONST_REPFEUILLES & "Tables/"}
+        If Directory.Exists("/media") Then dossiers.AddRange(Directory.GetDirectories("/media").Select(Function(c) Path.Combine(c, CONST_NOMREPFEUILLES, "Tables")))
+        For Each dossier As String In dossiers.Where(Function(d) Directory.Exists(d))
+            For Each fichier As String In Directory.GetFiles(dossier, coderenc & ".*")
+                File.Delete(fichier)
+            Next
         Next
     End Sub
 
@@ -105,6 +107,124 @@ Public Class ConsolesTableTests
                                Finally
                                    If Console(code) IsNot Nothing Then Console(code).Close()
                                    feuille.Dispose() ' sans la fermer : sa fermeture l'enregistre et demande la clef USB
+                                   Efface(code)
+                               End Try
+                           End Sub)
+    End Sub
+
+    Private Shared Sub Appelle(cible As Object, methode As String, ParamArray args() As Object)
+        cible.GetType.GetMethod(methode, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(cible, args)
+    End Sub
+
+    <Fact>
+    Public Sub LaConsoleTpsMatchCompteLeTempsDeJeuDuJoueurEntre()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieFeuille = OuvreFeuille(CON_HAND)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem2.PerformClick()
+                                   Dim FT As Form_FeuilleTable2 = Console(code)
+                                   Dim j As ButtonFeuille = Joueurs(FT.TableBancRec).First(Function(b) Not b.Joueur.EnJeu)
+                                   Dim numero As Integer = j.Joueur.numero
+                                   Dim tps As Integer = j.Joueur.TpsJeu
+                                   ' glissé du banc sur le terrain
+                                   GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(j, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                                   GetType(Control).GetMethod("OnMouseHover", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(FT.TableRec, {EventArgs.Empty})
+                                   Dim entre As ButtonFeuille = Joueurs(FT.TableRec).First(Function(b) b.Joueur.numero = numero)
+                                   Assert.True(entre.Joueur.EnJeu)
+                                   Dim banc As ButtonFeuille = Joueurs(FT.TableBancRec).FirstOrDefault(Function(b) Not b.Joueur.EnJeu)
+                                   Dim tpsBanc As Integer = If(banc Is Nothing, 0, banc.Joueur.TpsJeu)
+                                   FT.ButtonStart.PerformClick()
+                                   ' deux secondes du chrono
+                                   Appelle(FT, "IntervalleTempo")
+                                   Appelle(FT, "IntervalleTempo")
+                                   Assert.Equal(tps + 2, entre.Joueur.TpsJeu)
+                                   If banc IsNot Nothing Then Assert.Equal(tpsBanc, banc.Joueur.TpsJeu)
+                                   FT.ButtonStart.PerformClick()
+                                   FT.Close()
+
+                                   feuille.ToolStripMenuItem2.PerformClick()
+                                   FT = Console(code)
+                                   Assert.Contains(Joueurs(FT.TableRec), Function(b) b.Joueur.numero = numero)
+                                   FT.Close()
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose()
+                                   Efface(code)
+                               End Try
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LaConsoleBeachCompteLeButDoubleEtLaFeuilleLImporte()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieBeach = OuvreFeuille(CON_BEACH)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   Dim FT As Form_FeuilleTableBeach = Console(code)
+                                   Dim j As ButtonFeuille = Joueurs(FT.TableRec)(0)
+                                   Dim numero As Integer = j.Joueur.numero
+                                   Dim buts As Integer = j.Joueur.buts
+                                   Dim score As Integer = CInt(FT.TextScoreRec.Text)
+                                   Clic(j)
+                                   FT.ButtonBut2.PerformClick()
+                                   Assert.Equal(score + 2, CInt(FT.TextScoreRec.Text))
+                                   Assert.Contains("<CODE_ACTION>21</CODE_ACTION>", Table(code))
+                                   FT.Close()
+
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   FT = Console(code)
+                                   Assert.Equal(score + 2, CInt(FT.TextScoreRec.Text))
+                                   FT.Close()
+
+                                   feuille.Verrou_Feuille = False
+                                   feuille.Button_ImportTable.PerformClick()
+                                   Dim importe As selrivan.jou = feuille.FeuilleEdite.joueurs_rec.listeJou.First(Function(x) x IsNot Nothing AndAlso x.numero = numero)
+                                   Assert.Equal(buts + 1, importe.buts)
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose()
+                                   Efface(code)
+                               End Try
+                           End Sub)
+    End Sub
+
+    ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action.</summary>
+    <Fact>
+    Public Sub LaTroisiemeExclusionDisqualifieEtAnnulDefaitLaDerniereAction()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieFeuille = OuvreFeuille(CON_HAND)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   Dim FT As Form_FeuilleTable = Console(code)
+                                   Dim j As ButtonFeuille = Joueurs(FT.TableVis)(1)
+                                   For i As Integer = 1 To 3
+                                       Assert.True(j.Enabled)
+                                       Clic(j)
+                                       FT.Button2mn.PerformClick()
+                                   Next
+                                   Assert.True(j.mn3.Visible)
+                                   Assert.False(j.Enabled)
+                                   FT.ButtonAnnul.PerformClick()
+                                   Assert.False(j.mn3.Visible)
+                                   Assert.True(j.Enabled)
+
+                                   Dim score As String = FT.TextScoreVis.Text
+                                   Dim buts As Integer = j.Joueur.buts
+                                   Clic(j)
+                                   FT.ButtonBut.PerformClick()
+                                   FT.ButtonAnnul.PerformClick()
+                                   Assert.Equal(score, FT.TextScoreVis.Text)
+                                   Assert.Equal(buts, j.Joueur.buts)
+                                   FT.Close()
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose()
                                    Efface(code)
                                End Try
                            End Sub)
