@@ -1,0 +1,232 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' Les consoles de table (issues 10 et 11) ouvertes depuis la feuille : actions sur les boutons
+''' des joueurs, fichier de table, relecture et import dans la feuille.
+''' </summary>
+<Collection("Programme")>
+Public Class ConsolesTableTests
+    Private ReadOnly Demarre As ProgrammeDemarre
+
+    Public Sub New(demarre As ProgrammeDemarre)
+        Me.Demarre = demarre
+    End Sub
+
+    ' RVMBAAG (80106, Valmont - Brenneville, joué) et DBFHAAB (80201, beach, joué)
+    Private Const CON_HAND As Integer = 80106
+    Private Const CON_BEACH As Integer = 80201
+
+    ''' <summary>La feuille ouverte comme Form_SelectionFeuille.ButtonSaisie_Click l'ouvre.</summary>
+    Private Shared Function OuvreFeuille(idconc As Integer) As Object
+        Dim feuil As selrivan.feuille = Data.listefeuille.chercheID(idconc, True)
+        Dim Formfeu
+        If If(IsNothing(feuil), Data.listeRencontre.chercheID(idconc).champ.COMP_TYPE_ID = CONST_TYPE_BEACH, feuil.EstBeach) Then
+            Formfeu = New Form_SaisieBeach()
+        Else
+            Formfeu = New Form_SaisieFeuille()
+        End If
+        Formfeu.FeuilleEdite = feuil
+        If IsNothing(Formfeu.FeuilleEdite) Then
+            Formfeu.FeuilleEdite = New selrivan.feuille(idconc)
+            Formfeu.FeuilleEdite.InitConc(Formfeu.FeuilleEdite.conclusion)
+        End If
+        Formfeu.Visible = False
+        Formfeu.Show()
+        Return Formfeu
+    End Function
+
+    Private Shared Function Console(coderenc As String) As Form
+        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Name = coderenc AndAlso Not f.IsDisposed)
+    End Function
+
+    Private Shared Function FichierTable(coderenc As String) As String
+        Return CONST_REPFEUILLES & "Tables/" & coderenc & ".tfdme"
+    End Function
+
+    ''' <summary>Un clic de souris sur le bouton d'un joueur (il ne prend pas le focus : pas de PerformClick).</summary>
+    Private Shared Sub Clic(b As ButtonFeuille)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function Joueurs(table As TableLayoutPanel) As List(Of ButtonFeuille)
+        Return table.Controls.OfType(Of ButtonFeuille).Where(Function(b) b.Name.StartsWith("J")).OrderBy(Function(b) b.Joueur.numero).ToList()
+    End Function
+
+    Private Shared Function Table(coderenc As String) As String
+        Return New Cryptage.Clef().DecrypteKey(File.ReadAllText(FichierTable(coderenc)).Trim)
+    End Function
+
+    ''' <summary>Le fichier de table et ses archives (.sve_nnn), ici et sur les clefs USB (dossiers sous /media).</summary>
+    Private Shared Sub Efface(coderenc As String)
+        Dim dossiers As New List(Of String) From {CONST_REPFEUILLES & "Tables/"}
+        If Directory.Exists("/media") Then dossiers.AddRange(Directory.GetDirectories("/media").Select(Function(c) Path.Combine(c, CONST_NOMREPFEUILLES, "Tables")))
+        For Each dossier As String In dossiers.Where(Function(d) Directory.Exists(d))
+            For Each fichier As String In Directory.GetFiles(dossier, coderenc & ".*")
+                File.Delete(fichier)
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LaConsoleEnregistreRelitEtLaFeuilleImporte()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieFeuille = OuvreFeuille(CON_HAND)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   Dim FT As Form_FeuilleTable = Console(code)
+                                   Assert.NotNull(FT)
+                                   Assert.True(File.Exists(FichierTable(code)))
+                                   Dim j As ButtonFeuille = Joueurs(FT.TableRec)(0)
+                                   Dim numero As Integer = j.Joueur.numero
+                                   Dim buts As Integer = j.Joueur.buts
+                                   Dim score As String = FT.TextScoreRec.Text
+                                   Clic(j)
+                                   FT.ButtonBut.PerformClick()
+                                   Clic(j)
+                                   FT.Button2mn.PerformClick()
+                                   Assert.Equal(CStr(CInt(score) + 1), FT.TextScoreRec.Text)
+                                   Assert.True(j.mn1.Visible)
+                                   Assert.Contains("<CODE_ACTION>2</CODE_ACTION>", Table(code))
+                                   FT.Close()
+
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   FT = Console(code)
+                                   Assert.Equal(CStr(CInt(score) + 1), FT.TextScoreRec.Text)
+                                   Assert.True(Joueurs(FT.TableRec).First(Function(b) b.Joueur.numero = numero).mn1.Visible)
+                                   FT.Close()
+
+                                   ' la feuille téléchargée d'un match joué est verrouillée ; celle qu'on remplit ne l'est pas
+                                   feuille.Verrou_Feuille = False
+                                   feuille.Button_ImportTable.PerformClick()
+                                   Dim importe As selrivan.jou = feuille.FeuilleEdite.joueurs_rec.listeJou.First(Function(x) x IsNot Nothing AndAlso x.numero = numero)
+                                   Assert.Equal(buts + 1, importe.buts)
+                                   Assert.Equal(1, importe.nb_2mn)
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose() ' sans la fermer : sa fermeture l'enregistre et demande la clef USB
+                                   Efface(code)
+                               End Try
+                           End Sub)
+    End Sub
+
+    Private Shared Sub Appelle(cible As Object, methode As String, ParamArray args() As Object)
+        cible.GetType.GetMethod(methode, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(cible, args)
+    End Sub
+
+    <Fact>
+    Public Sub LaConsoleTpsMatchCompteLeTempsDeJeuDuJoueurEntre()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieFeuille = OuvreFeuille(CON_HAND)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem2.PerformClick()
+                                   Dim FT As Form_FeuilleTable2 = Console(code)
+                                   Dim j As ButtonFeuille = Joueurs(FT.TableBancRec).First(Function(b) Not b.Joueur.EnJeu)
+                                   Dim numero As Integer = j.Joueur.numero
+                                   Dim tps As Integer = j.Joueur.TpsJeu
+                                   ' glissé du banc sur le terrain
+                                   GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(j, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                                   GetType(Control).GetMethod("OnMouseHover", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(FT.TableRec, {EventArgs.Empty})
+                                   Dim entre As ButtonFeuille = Joueurs(FT.TableRec).First(Function(b) b.Joueur.numero = numero)
+                                   Assert.True(entre.Joueur.EnJeu)
+                                   Dim banc As ButtonFeuille = Joueurs(FT.TableBancRec).FirstOrDefault(Function(b) Not b.Joueur.EnJeu)
+                                   Dim tpsBanc As Integer = If(banc Is Nothing, 0, banc.Joueur.TpsJeu)
+                                   FT.ButtonStart.PerformClick()
+                                   ' deux secondes du chrono
+                                   Appelle(FT, "IntervalleTempo")
+                                   Appelle(FT, "IntervalleTempo")
+                                   Assert.Equal(tps + 2, entre.Joueur.TpsJeu)
+                                   If banc IsNot Nothing Then Assert.Equal(tpsBanc, banc.Joueur.TpsJeu)
+                                   FT.ButtonStart.PerformClick()
+                                   FT.Close()
+
+                                   feuille.ToolStripMenuItem2.PerformClick()
+                                   FT = Console(code)
+                                   Assert.Contains(Joueurs(FT.TableRec), Function(b) b.Joueur.numero = numero)
+                                   FT.Close()
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose()
+                                   Efface(code)
+                               End Try
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LaConsoleBeachCompteLeButDoubleEtLaFeuilleLImporte()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieBeach = OuvreFeuille(CON_BEACH)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   Dim FT As Form_FeuilleTableBeach = Console(code)
+                                   Dim j As ButtonFeuille = Joueurs(FT.TableRec)(0)
+                                   Dim numero As Integer = j.Joueur.numero
+                                   Dim buts As Integer = j.Joueur.buts
+                                   Dim score As Integer = CInt(FT.TextScoreRec.Text)
+                                   Clic(j)
+                                   FT.ButtonBut2.PerformClick()
+                                   Assert.Equal(score + 2, CInt(FT.TextScoreRec.Text))
+                                   Assert.Contains("<CODE_ACTION>21</CODE_ACTION>", Table(code))
+                                   FT.Close()
+
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   FT = Console(code)
+                                   Assert.Equal(score + 2, CInt(FT.TextScoreRec.Text))
+                                   FT.Close()
+
+                                   feuille.Verrou_Feuille = False
+                                   feuille.Button_ImportTable.PerformClick()
+                                   Dim importe As selrivan.jou = feuille.FeuilleEdite.joueurs_rec.listeJou.First(Function(x) x IsNot Nothing AndAlso x.numero = numero)
+                                   Assert.Equal(buts + 1, importe.buts)
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose()
+                                   Efface(code)
+                               End Try
+                           End Sub)
+    End Sub
+
+    ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action.</summary>
+    <Fact>
+    Public Sub LaTroisiemeExclusionDisqualifieEtAnnulDefaitLaDerniereAction()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieFeuille = OuvreFeuille(CON_HAND)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   Dim FT As Form_FeuilleTable = Console(code)
+                                   Dim j As ButtonFeuille = Joueurs(FT.TableVis)(1)
+                                   For i As Integer = 1 To 3
+                                       Assert.True(j.Enabled)
+                                       Clic(j)
+                                       FT.Button2mn.PerformClick()
+                                   Next
+                                   Assert.True(j.mn3.Visible)
+                                   Assert.False(j.Enabled)
+                                   FT.ButtonAnnul.PerformClick()
+                                   Assert.False(j.mn3.Visible)
+                                   Assert.True(j.Enabled)
+
+                                   Dim score As String = FT.TextScoreVis.Text
+                                   Dim buts As Integer = j.Joueur.buts
+                                   Clic(j)
+                                   FT.ButtonBut.PerformClick()
+                                   FT.ButtonAnnul.PerformClick()
+                                   Assert.Equal(score, FT.TextScoreVis.Text)
+                                   Assert.Equal(buts, j.Joueur.buts)
+                                   FT.Close()
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose()
+                                   Efface(code)
+                               End Try
+                           End Sub)
+    End Sub
+End Class
