@@ -37,7 +37,7 @@ Public Class Form_Signature
         GroupBoxSelClef.Visible = False
         GroupConnexion.Visible = True
         util_en_cours = SaisieFeuilles.util_en_cours
-        detecte_usb(True)
+        BeginInvoke(New Action(Of Boolean)(AddressOf detecte_usb), True)
     End Sub
 
     Public Sub detecte_usb(Optional ModeAuto As Boolean = True)
