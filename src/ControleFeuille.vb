@@ -1306,13 +1306,13 @@ Public Class ControleFeuille
                 End If
 
 
-                If .conclusion.champ.ControleOffAuto(.conclusion.EqRec) Then
+                If .conclusion.champ.ControleOffAuto(.conclusion.EqRec) AndAlso .officiels_rec.Off_Responsable IsNot Nothing Then
                     If Not .officiels_rec.Off_Responsable.Entraineur_Autorise Then
                         Add_Anomalie("  -> Officiel Responsable non Autorisé  :" & .officiels_rec.Off_Responsable.AffNom_Club, 8388608)
                     End If
                 End If
 
-                If .conclusion.champ.ControleOffAuto(.conclusion.EqVis) Then
+                If .conclusion.champ.ControleOffAuto(.conclusion.EqVis) AndAlso .officiels_vis.Off_Responsable IsNot Nothing Then
                     If Not .officiels_vis.Off_Responsable.Entraineur_Autorise Then
                         Add_Anomalie("  -> Officiel Responsable non Autorisé  :" & .officiels_vis.Off_Responsable.AffNom_Club, 8388608)
                     End If

@@ -616,9 +616,14 @@ Partial Public Class Form_SaisieBeach
         FeuilleEdite.GenerePdf(contentforfich, True)
         Me.WindowState = FormWindowState.Minimized
         ' Process.Start opens the PDF with its associated application. The form is minimized first
-        ' so the viewer is not hidden behind it.
+        ' so the viewer is not hidden behind it. Where no application can be started, the file stays
+        ' and its path is shown.
         If System.IO.File.Exists(contentforfich) Then
-            Process.Start(contentforfich)
+            Try
+                Process.Start(contentforfich)
+            Catch ex As Exception
+                traiterreur(False, "Fichier " & contentforfich & " créé, ouverture impossible : " & ex.Message, True)
+            End Try
         End If
     End Sub
     Private Sub MenuFeuilleImprimeOrg_Click(sender As Object, e As EventArgs)
@@ -626,7 +631,11 @@ Partial Public Class Form_SaisieBeach
         FeuilleEdite.GenerePdf(contentforfich, True)
         Me.WindowState = FormWindowState.Minimized
         If System.IO.File.Exists(contentforfich) Then
-            Process.Start(contentforfich)
+            Try
+                Process.Start(contentforfich)
+            Catch ex As Exception
+                traiterreur(False, "Fichier " & contentforfich & " créé, ouverture impossible : " & ex.Message, True)
+            End Try
         End If
     End Sub
     Private Sub LabelNumRec_Click(sender As Object, e As EventArgs) Handles LabelNumRec.Click

@@ -493,8 +493,13 @@ Partial Public Class Form_SaisieFeuille
         ' File.Exists is False for an empty path, so nothing opens if no file was produced; the
         ' window is minimised either way.
         If Not File.Exists(loc_name) Then Exit Sub
-        ' Opens the PDF in the application associated with it.
-        System.Diagnostics.Process.Start(loc_name)
+        ' Opens the PDF in the application associated with it; where none can be started, the file
+        ' stays and its path is shown.
+        Try
+            System.Diagnostics.Process.Start(loc_name)
+        Catch ex As Exception
+            traiterreur(False, "Fichier " & loc_name & " créé, ouverture impossible : " & ex.Message, True)
+        End Try
 
     End Sub
 
@@ -508,7 +513,11 @@ Partial Public Class Form_SaisieFeuille
         Me.WindowState = FormWindowState.Minimized
 
         If Not File.Exists(loc_name) Then Exit Sub
-        System.Diagnostics.Process.Start(loc_name)
+        Try
+            System.Diagnostics.Process.Start(loc_name)
+        Catch ex As Exception
+            traiterreur(False, "Fichier " & loc_name & " créé, ouverture impossible : " & ex.Message, True)
+        End Try
 
 
     End Sub

@@ -9,7 +9,9 @@ Public Class Form_SauveUsb
     Public DialogUsb As Boolean = True
 
 
-    Private Sub FormSauveUsb_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    ' Run once the form is shown: Mono maps a dialog only after Load, so a wait for a key begun
+    ' in Load kept the dialog and its "Abandon" unseen.
+    Private Sub FormSauveUsb_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' When DialogUsb is False the form closes at once with ActionUsb 0 and nothing is copied.
         If DialogUsb Then
             ButtonNon.Visible = True
