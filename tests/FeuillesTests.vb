@@ -78,7 +78,9 @@ Public Class FeuillesTests
                                       Champ(f, "Text_RB").Text = "25"
                                       ' Checked as "Vérification Saisie Feuille" checks it, with no responsible official entered.
                                       Dim cf As New ControleFeuille(f.FeuilleEdite)
+                                      Dim avant As Integer = Programme.Messages.Count
                                       cf.DetecteAnomalieGenerale()
+                                      Dim erreurControle As String = String.Join(" | ", Programme.Messages.Skip(avant).Where(Function(m) m.Contains("Problème controle")))
                                       Appelle(f, "SauvegardeFDME", False)
                                       Dim pdf As String = CONST_REPFEUILLES & "Pdf/" & f.FeuilleEdite.GenereNomFich() & ".pdf"
                                       Dim noms = {f.FeuilleEdite.conclusion.EqRec.nom, f.FeuilleEdite.conclusion.EqVis.nom, jr(0).nom, jv(0).nom}
@@ -90,9 +92,10 @@ Public Class FeuillesTests
                                       relue.InitConc(relue.conclusion)
                                       Dim fichier As String = relue.NomFichSveExistant
                                       relue.lit_fdme(fichier)
-                                      Return New With {doublon, sigAvant, sigApres, pdf, noms, fichier, relue, .lics = {jr(0).LIC_ID, jr(1).LIC_ID, jv(0).LIC_ID, jr(3).LIC_ID}}
+                                      Return New With {doublon, erreurControle, sigAvant, sigApres, pdf, noms, fichier, relue, .lics = {jr(0).LIC_ID, jr(1).LIC_ID, jv(0).LIC_ID, jr(3).LIC_ID}}
                                   End Function)
         Assert.True(r.doublon)
+        Assert.Equal("", r.erreurControle)
         Assert.False(r.sigAvant)
         Assert.True(r.sigApres)
         Assert.NotEqual("", r.fichier)
