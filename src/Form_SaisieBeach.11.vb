@@ -55,6 +55,9 @@ Partial Public Class Form_SaisieBeach
             VisuJouTS()
             Init_Text_Blessures()
 
+            ' A sheet read back from the base has no signer for a responsible official who has not signed.
+            If Not FeuilleEdite.sign_rec.ACTIVE Then FeuilleEdite.sign_rec.lic = FeuilleEdite.officiels_rec.Off_Responsable
+            If Not FeuilleEdite.sign_vis.ACTIVE Then FeuilleEdite.sign_vis.lic = FeuilleEdite.officiels_vis.Off_Responsable
             Init_Button_Sig("Sig_Vis", FeuilleEdite.sign_vis, Nom_Vis)
             Init_Button_Sig("Sig_Rec", FeuilleEdite.sign_rec, Nom_Rec)
             Init_Button_Sig("Sig_Arb1", FeuilleEdite.sign_arb1, Nom_Arb1)
@@ -83,6 +86,8 @@ Partial Public Class Form_SaisieBeach
             Dim comm As String = FeuilleEdite.comm_rapport
             Check_Rapport_Arb.Checked = FeuilleEdite.rapport_arb
             Text_Rapport_Arb.Text = comm
+            ' The base keeps only the first set: the sets are recomputed from the players' figures.
+            Init_Score()
             Maj_Score_Aff()
             Select Case statut
                 Case "JOUE" : Select_statut_match.SelectedIndex = 0

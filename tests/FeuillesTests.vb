@@ -131,6 +131,9 @@ Public Class FeuillesTests
                                       Champ(f, "R_1_num").Text = "4"
                                       Champ(f, "R_1_buts").Text = "3"
                                       Champ(f, "V_1_buts").Text = "2"
+                                      Champ(f, "R_1_buts2").Text = "4"
+                                      Champ(f, "V_1_buts2").Text = "7"
+                                      Dim sets = {f.FeuilleEdite.sc_per_rec(0), f.FeuilleEdite.sc_per_vis(0), f.FeuilleEdite.sc_per_rec(1), f.FeuilleEdite.sc_per_vis(1), f.FeuilleEdite.sc_Fi_rec, f.FeuilleEdite.sc_Fi_vis}
                                       Appelle(f, "SauvegardeFDME", False)
                                       Dim pdf As String = CONST_REPFEUILLES & "Pdf/" & f.FeuilleEdite.GenereNomFich() & ".pdf"
                                       Dim noms = {f.FeuilleEdite.conclusion.EqRec.nom, f.FeuilleEdite.conclusion.EqVis.nom, jr(0).nom, jv(0).nom}
@@ -138,13 +141,15 @@ Public Class FeuillesTests
                                       Dim relue As New selrivan.feuille(IDCONC)
                                       relue.InitConc(relue.conclusion)
                                       relue.lit_fdme(relue.NomFichSveExistant)
-                                      Return New With {pdf, noms, relue, .lics = {jr(0).LIC_ID, jv(0).LIC_ID}}
+                                      Return New With {pdf, noms, relue, sets, .lics = {jr(0).LIC_ID, jv(0).LIC_ID}}
                                   End Function)
         With r.relue
             Assert.True(.EstBeach)
             Assert.Equal(4, Joueur(.joueurs_rec, r.lics(0)).numero)
             Assert.Equal(3, Joueur(.joueurs_rec, r.lics(0)).buts)
             Assert.Equal(2, Joueur(.joueurs_vis, r.lics(1)).buts)
+            Assert.Equal("3 2 4 7 1 1", String.Join(" ", r.sets))
+            Assert.Equal("3 2 4 7 1 1", String.Join(" ", New Integer() {.sc_per_rec(0), .sc_per_vis(0), .sc_per_rec(1), .sc_per_vis(1), .sc_Fi_rec, .sc_Fi_vis}))
         End With
         Assert.Equal(1, CInt(Programme.Valeur("SELECT count(*) FROM feuilles WHERE CON_ID=" & 80203)))
         Dim texte As String = TextePdf(r.pdf).ToUpper
