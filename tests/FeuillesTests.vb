@@ -128,6 +128,7 @@ Public Class FeuillesTests
                                       Dim jv = f.Licencie_vis.listeLic.Where(Function(l) l IsNot Nothing).ToList()
                                       Choisit(f, "Lic_selected", "R_1", jr(0))
                                       Choisit(f, "Lic_selected", "V_1", jv(0))
+                                      Choisit(f, "Lic_selected", "R_" & (f.NBJOUEURS + 1), jr(2))
                                       Champ(f, "R_1_num").Text = "4"
                                       Champ(f, "R_1_buts").Text = "3"
                                       Champ(f, "V_1_buts").Text = "2"
@@ -141,7 +142,14 @@ Public Class FeuillesTests
                                       Dim relue As New selrivan.feuille(IDCONC)
                                       relue.InitConc(relue.conclusion)
                                       relue.lit_fdme(relue.NomFichSveExistant)
-                                      Return New With {pdf, noms, relue, sets, .lics = {jr(0).LIC_ID, jv(0).LIC_ID}}
+                                      ' Reopened as Form_SelectionFeuille reopens a sheet of the base.
+                                      Dim g As New Form_SaisieBeach With {.FeuilleEdite = Data.listefeuille.chercheID(IDCONC, True)}
+                                      g.Visible = False
+                                      g.Show()
+                                      Dim affiche As String = Champ(g, "Text_RP2A").Text & " " & Champ(g, "Text_RP2B").Text
+                                      Dim sigRec As Boolean = Champ(g, "Button_Sig_Rec").Enabled
+                                      Ferme(g)
+                                      Return New With {pdf, noms, relue, sets, affiche, sigRec, .lics = {jr(0).LIC_ID, jv(0).LIC_ID}}
                                   End Function)
         With r.relue
             Assert.True(.EstBeach)
@@ -152,6 +160,8 @@ Public Class FeuillesTests
             Assert.Equal("3 2 4 7 1 1", String.Join(" ", New Integer() {.sc_per_rec(0), .sc_per_vis(0), .sc_per_rec(1), .sc_per_vis(1), .sc_Fi_rec, .sc_Fi_vis}))
         End With
         Assert.Equal(1, CInt(Programme.Valeur("SELECT count(*) FROM feuilles WHERE CON_ID=" & 80203)))
+        Assert.Equal("4 7", r.affiche)
+        Assert.True(r.sigRec)
         Dim texte As String = TextePdf(r.pdf).ToUpper
         For Each nom As String In r.noms
             Assert.Contains(nom.ToUpper, texte)
