@@ -86,6 +86,11 @@ Public Module ServeurSftp
                        "home/fdmeuser/fdme", "home/fdmeuser/Logerreur"}
             Directory.CreateDirectory(Path.Combine(Racine, d))
         Next
+        ' The archive tree fdme/A/B/C/D/ that the program lists for each match code's first four letters.
+        For Each r In New Donnees(ServeurHttp.DossierDonnees).Table("rencontres")
+            Dim code = r.Txt("CODE").ToUpper()
+            If code.Length >= 4 Then Directory.CreateDirectory(Path.Combine(Racine, "home/fdmeuser/fdme", code(0), code(1), code(2), code(3)))
+        Next
 
         Dim rsaCle = CleRsa.Create(2048)
         If File.Exists(fichierCle) Then
