@@ -25,6 +25,7 @@ Public Class ExportTests
                                                         Return visible
                                                     End Function)
             Assert.True(pret, "feuille absente de la liste d'export : " & MessagesDepuis(debut))
+            Assert.True(Not MessagesDepuis(debut).Contains("Erreur DirFichSSH"), MessagesDepuis(debut))
 
             Dim envoyes As String() = Directory.GetFiles(ETAT & "/sftp/home/fdmeuser/ImportFDME/fdme", CODE & "_*")
             Assert.Single(envoyes)
