@@ -730,6 +730,7 @@ Public Class Form_Export
         For Col = 0 To DataGridView_Feuilles.Columns.Count - 1
             If DataGridView_Feuilles.Columns(Col).HeaderText = "Export" Then
                 For lig = 0 To DataGridView_Feuilles.Rows.Count - 1
+                    If DataGridView_Feuilles.Rows(lig).IsNewRow Then Continue For
                     Cell = DataGridView_Feuilles.Rows(lig).Cells(Col).Value
                     If Cell <> "" Then
                         ListeUrlExport(lig) = Cell
