@@ -22,6 +22,18 @@ Partial Module FonctionsFeuille
     Public Const CODE_COMMOTION_INC As Integer = 19
     Public Const CODE_BUTS_2 As Integer = 21
 
+    ''' <summary>
+    ''' Opens a file the program has made with the application the system gives it. Where none
+    ''' can be started (Mono 6.8 cannot), the file stays and its path is shown.
+    ''' </summary>
+    Public Sub OuvreFichier(ByVal NomFich As String)
+        Try
+            Process.Start(NomFich)
+        Catch ex As Exception
+            traiterreur(False, "Fichier " & NomFich & " créé, ouverture impossible : " & ex.Message, True)
+        End Try
+    End Sub
+
     Public Sub traiterreur(ByVal critique As Boolean, ByVal msg As String, Optional AffBox As Boolean = True)
         If critique Then
             MsgBox(msg, MsgBoxStyle.Critical, "Erreur critique !")

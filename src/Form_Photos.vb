@@ -295,11 +295,7 @@ Public Class Form_Photos
             ' The PDF is opened with its associated application only if the file was actually
             ' written. Where no application can be started, the file stays and its path is shown.
             If IO.File.Exists(nameprint) Then
-                Try
-                    Process.Start(nameprint)
-                Catch ex As Exception
-                    traiterreur(False, "Fichier " & nameprint & " créé, ouverture impossible : " & ex.Message, True)
-                End Try
+                OuvreFichier(nameprint)
             End If
 
         End If

@@ -619,11 +619,7 @@ Partial Public Class Form_SaisieBeach
         ' so the viewer is not hidden behind it. Where no application can be started, the file stays
         ' and its path is shown.
         If System.IO.File.Exists(contentforfich) Then
-            Try
-                Process.Start(contentforfich)
-            Catch ex As Exception
-                traiterreur(False, "Fichier " & contentforfich & " créé, ouverture impossible : " & ex.Message, True)
-            End Try
+            OuvreFichier(contentforfich)
         End If
     End Sub
     Private Sub MenuFeuilleImprimeOrg_Click(sender As Object, e As EventArgs)
@@ -631,11 +627,7 @@ Partial Public Class Form_SaisieBeach
         FeuilleEdite.GenerePdf(contentforfich, True)
         Me.WindowState = FormWindowState.Minimized
         If System.IO.File.Exists(contentforfich) Then
-            Try
-                Process.Start(contentforfich)
-            Catch ex As Exception
-                traiterreur(False, "Fichier " & contentforfich & " créé, ouverture impossible : " & ex.Message, True)
-            End Try
+            OuvreFichier(contentforfich)
         End If
     End Sub
     Private Sub LabelNumRec_Click(sender As Object, e As EventArgs) Handles LabelNumRec.Click

@@ -495,11 +495,7 @@ Partial Public Class Form_SaisieFeuille
         If Not File.Exists(loc_name) Then Exit Sub
         ' Opens the PDF in the application associated with it; where none can be started, the file
         ' stays and its path is shown.
-        Try
-            System.Diagnostics.Process.Start(loc_name)
-        Catch ex As Exception
-            traiterreur(False, "Fichier " & loc_name & " créé, ouverture impossible : " & ex.Message, True)
-        End Try
+        OuvreFichier(loc_name)
 
     End Sub
 
@@ -513,11 +509,7 @@ Partial Public Class Form_SaisieFeuille
         Me.WindowState = FormWindowState.Minimized
 
         If Not File.Exists(loc_name) Then Exit Sub
-        Try
-            System.Diagnostics.Process.Start(loc_name)
-        Catch ex As Exception
-            traiterreur(False, "Fichier " & loc_name & " créé, ouverture impossible : " & ex.Message, True)
-        End Try
+        OuvreFichier(loc_name)
 
 
     End Sub

@@ -194,12 +194,7 @@ Public Class SaisieFeuilles
                 Genere_Pdf_Beach_vierge(NomPdf)
             End If
             If IO.File.Exists(NomPdf) Then
-                ' Where no application can open the file, it stays and its path is shown.
-                Try
-                    Process.Start(NomPdf)
-                Catch ex As Exception
-                    traiterreur(False, "Fichier " & NomPdf & " créé, ouverture impossible : " & ex.Message, True)
-                End Try
+                OuvreFichier(NomPdf)
             End If
         Catch ex As Exception
             traiterreur(False, "Erreur feuille vierge " & ex.Message, True)
