@@ -313,7 +313,7 @@ Public Module AutoUpdate
             MiseAjourUpload("http://downloads.example/Outils/" & NomFichAide, CONST_REPDATA & NomFichAide)
             RepFich = CONST_REPDATA & NomFichAide
             If File.Exists(RepFich) Then
-                Process.Start(RepFich)
+                OuvreFichier(RepFich)
             End If
         Catch ex As Exception
             traiterreur(False, "Erreur affichage aide " & ex.Message, True)

@@ -31,8 +31,9 @@ Partial Module FonctionsFeuille
 
         ' An empty name means the standard data file.
         If NomBase = "" Then NomBase = CONST_NOMFICHDATA
-        ' A missing file is restored before the connection string is built.
-        If Not File.Exists(CONST_REPDATA & NomBase) AndAlso RestaureBase(False, "") Then NomBase = CONST_NOMFICHDATA
+        ' A missing file is restored before the connection string is built, when no club's base is
+        ' asked by name (CONST_BASECOURANTE empty): the restored base is then the one opened.
+        If Not File.Exists(CONST_REPDATA & NomBase) AndAlso CONST_BASECOURANTE = "" AndAlso RestaureBase(False, "") Then NomBase = CONST_NOMFICHDATA
 
         Base_Locale = CONST_REPDATA & NomBase
 

@@ -1152,10 +1152,10 @@ Namespace selrivan
                         ' activates them. The referee flags below need exactly 1.
                         If Not IsDBNull(rw("FEM_INDIC_SIGN_CAP_R")) Then
                             .sign_rec.ACTIVE = CType(rw("FEM_INDIC_SIGN_CAP_R"), Boolean)
-                            ' The captain is taken from the list loaded above. With no captain
-                            ' (IndexCapt below 0), the signature stays active without a lic.
-                            If .sign_rec.ACTIVE And .joueurs_rec.IndexCapt >= 0 Then
-                                .sign_rec.lic = .joueurs_rec.listeJou(.joueurs_rec.IndexCapt).lic
+                            ' The signer is the responsible official from the list loaded above. With none
+                            ' (IndexResp below 0), the signature stays active without a lic.
+                            If .sign_rec.ACTIVE And .officiels_rec.IndexResp >= 0 Then
+                                .sign_rec.lic = .officiels_rec.listeJou(.officiels_rec.IndexResp).lic
                             End If
                             If .sign_rec.ACTIVE Then
                                 .OkSauvegarde = False
@@ -1163,8 +1163,8 @@ Namespace selrivan
                         End If
                         If Not IsDBNull(rw("FEM_INDIC_SIGN_CAP_V")) Then
                             .sign_vis.ACTIVE = CType(rw("FEM_INDIC_SIGN_CAP_V"), Boolean)
-                            If .sign_vis.ACTIVE And .joueurs_vis.IndexCapt >= 0 Then
-                                .sign_vis.lic = .joueurs_vis.listeJou(.joueurs_vis.IndexCapt).lic
+                            If .sign_vis.ACTIVE And .officiels_vis.IndexResp >= 0 Then
+                                .sign_vis.lic = .officiels_vis.listeJou(.officiels_vis.IndexResp).lic
                             End If
                             If .sign_vis.ACTIVE Then
                                 .OkSauvegarde = False

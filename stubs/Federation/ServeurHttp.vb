@@ -415,6 +415,11 @@ Public Module ServeurHttp
                 End If
                 Dim lignes = File.ReadAllLines(fa)
                 Await Octets(ctx, 200, Pdf(lignes.FirstOrDefault(), lignes.Skip(1)), "application/pdf", File.GetLastWriteTime(fa))
+            Case "install_feuille_de_match.exe", "dotnetfx40_full_x86_x64.exe", "jet4sp8.exe", "handball_assistance_v2.exe"
+                ' Placeholders for the installers the program copies onto a key or runs to update itself.
+                Await Octets(ctx, 200, Utf8.GetBytes("Stand-in placeholder for " & nom & " (version " & f.Param("VERSION_LOGICIEL", "1.0.0.0") &
+                                                     "): no installer is served here." & vbCrLf), "application/octet-stream",
+                             File.GetLastWriteTime(Path.Combine(DossierDonnees, "parametres.csv")))
             Case Else
                 Await Texte(ctx, 404, "Fichier non disponible : " & nom)
         End Select
