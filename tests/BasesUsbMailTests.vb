@@ -3,7 +3,10 @@ Imports System.Windows.Forms
 ''' <summary>Back-up and restore on a USB key, sheets carried on a key, sheets sent by mail (issue 15).</summary>
 <Collection("Programme")>
 Public Class BasesUsbMailTests
+    Private ReadOnly Demarre As ProgrammeDemarre
+
     Public Sub New(demarre As ProgrammeDemarre)
+        Me.Demarre = demarre
     End Sub
 
     ''' <summary>A USB key: a folder of its own under /media, named as the program recognises a key.</summary>
@@ -33,6 +36,54 @@ Public Class BasesUsbMailTests
             If CStr(Programme.Valeur("SELECT NOM FROM licences WHERE LIC_ID=" & licId)) <> nom Then
                 Programme.Valeur("UPDATE licences SET NOM='" & nom.Replace("'", "''") & "' WHERE LIC_ID=" & licId)
             End If
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnComiteQuiChoisitUnClubSansBaseLeTelechargeMalgreLaSauvegardeDUneClef()
+        Dim debut As Integer = Programme.Messages.Count
+        Dim clef As String = NouvelleClef()
+        Dim util As selrivan.utilisfeuille = Programme.Evaluer(Function() Demarre.Principale.util_en_cours)
+        Dim connecte As System.Action(Of String, String) = Sub(login, motDePasse)
+                                                                Programme.Login = login
+                                                                Programme.MotDePasse = motDePasse
+                                                                util.login = login
+                                                                util.password = MD5(motDePasse)
+                                                                TestConnexion(login, util.password)
+                                                            End Sub
+        Try
+            Assert.True(Programme.Evaluer(Function() SauveBase()), MessagesDepuis(debut))
+            ' Connexion > Sélection Club as the committee: Olympique Ferrand, which has no base yet.
+            Dim base As String = Programme.Evaluer(Function()
+                                                      connecte("comite7101", "comite2026")
+                                                      Demarre.Principale.affmenu()
+                                                      Dim minuterie As New Timer With {.Interval = 200}
+                                                      AddHandler minuterie.Tick, Sub(o, e)
+                                                                                     Dim f As Form_SelStructSimule = Application.OpenForms.OfType(Of Form_SelStructSimule).FirstOrDefault(Function(x) x.Visible)
+                                                                                     If f IsNot Nothing Then
+                                                                                         minuterie.Stop()
+                                                                                         f.ComboClub.SelectedIndex = f.ComboClub.FindString("7101004")
+                                                                                         f.ButtonSaisie.PerformClick()
+                                                                                     End If
+                                                                                 End Sub
+                                                      minuterie.Start()
+                                                      Demarre.Principale.MenuSelClub.PerformClick()
+                                                      minuterie.Dispose()
+                                                      Return CONST_BASECOURANTE
+                                                  End Function)
+            Assert.Equal("7101004", base)
+            Assert.DoesNotContain("les données ont été importées depuis la clef USB", Programme.Messages.Skip(debut))
+            Assert.True(CInt(Programme.Valeur("SELECT count(*) FROM licences WHERE STR_ID=104")) > 0, MessagesDepuis(debut))
+        Finally
+            Directory.Delete(clef, True)
+            Programme.Executer(Sub()
+                                   connecte("valmont", "valmont2026")
+                                   util.struct_simule = Nothing
+                                   Change_Base("7101001", False, "")
+                                   Data.init(Data)
+                                   Demarre.Principale.affmenu()
+                                   File.Delete(CONST_REPDATA & "7101004_dat.mdb")
+                               End Sub)
         End Try
     End Sub
 

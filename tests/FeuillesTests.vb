@@ -135,6 +135,8 @@ Public Class FeuillesTests
                                       Champ(f, "R_1_buts2").Text = "4"
                                       Champ(f, "V_1_buts2").Text = "7"
                                       Dim sets = {f.FeuilleEdite.sc_per_rec(0), f.FeuilleEdite.sc_per_vis(0), f.FeuilleEdite.sc_per_rec(1), f.FeuilleEdite.sc_per_vis(1), f.FeuilleEdite.sc_Fi_rec, f.FeuilleEdite.sc_Fi_vis}
+                                      ' Signed by the home team (its responsible official, the first official row).
+                                      f.FeuilleEdite.sign_rec.ACTIVE = True
                                       Appelle(f, "SauvegardeFDME", False)
                                       Dim pdf As String = CONST_REPFEUILLES & "Pdf/" & f.FeuilleEdite.GenereNomFich() & ".pdf"
                                       Dim noms = {f.FeuilleEdite.conclusion.EqRec.nom, f.FeuilleEdite.conclusion.EqVis.nom, jr(0).nom, jv(0).nom}
@@ -148,8 +150,9 @@ Public Class FeuillesTests
                                       g.Show()
                                       Dim affiche As String = Champ(g, "Text_RP2A").Text & " " & Champ(g, "Text_RP2B").Text
                                       Dim sigRec As Boolean = Champ(g, "Button_Sig_Rec").Enabled
+                                      Dim signataire As Integer = If(g.FeuilleEdite.sign_rec.lic Is Nothing, 0, g.FeuilleEdite.sign_rec.lic.LIC_ID)
                                       Ferme(g)
-                                      Return New With {pdf, noms, relue, sets, affiche, sigRec, .lics = {jr(0).LIC_ID, jv(0).LIC_ID}}
+                                      Return New With {pdf, noms, relue, sets, affiche, sigRec, signataire, .lics = {jr(0).LIC_ID, jv(0).LIC_ID, jr(2).LIC_ID}}
                                   End Function)
         With r.relue
             Assert.True(.EstBeach)
@@ -162,6 +165,8 @@ Public Class FeuillesTests
         Assert.Equal(1, CInt(Programme.Valeur("SELECT count(*) FROM feuilles WHERE CON_ID=" & 80203)))
         Assert.Equal("4 7", r.affiche)
         Assert.True(r.sigRec)
+        ' Issue 19: the base names the responsible official who signed, not the captain.
+        Assert.Equal(r.lics(2), r.signataire)
         Dim texte As String = TextePdf(r.pdf).ToUpper
         For Each nom As String In r.noms
             Assert.Contains(nom.ToUpper, texte)

@@ -81,11 +81,9 @@ Public NotInheritable Class Programme
                 f.DialogResult = Reponse
             ElseIf TypeOf f Is Form_Connexion Then
                 Dim connexion As Form_Connexion = CType(f, Form_Connexion)
-                If connexion.TextBox_Login.Text = "" Then
-                    connexion.TextBox_Login.Text = Login
-                    connexion.TextBoxPassword.Text = MotDePasse
-                    connexion.ButtonConnect.PerformClick()
-                End If
+                connexion.TextBox_Login.Text = Login
+                connexion.TextBoxPassword.Text = MotDePasse
+                connexion.ButtonConnect.PerformClick()
             End If
         Next
     End Sub
