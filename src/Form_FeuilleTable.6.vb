@@ -34,6 +34,7 @@ Partial Public Class Form_FeuilleTable
                 .Item("Supp") = True
                 nvlleligne.Item("TempsReel") = TempsReel
                 nvlleligne.Item("TempsMatch") = .Item("TempsMatch")
+                nvlleligne.Item("Periode") = .Item("Periode")
                 nvlleligne.Item("Str_TpsMatch") = .Item("Str_TpsMatch")
                 nvlleligne.Item("TypeJoueur") = .Item("TypeJoueur")
                 ' A cancellation keeps the original code negated, so a goal (4) is written as -4.

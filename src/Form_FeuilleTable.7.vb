@@ -36,6 +36,8 @@ Partial Public Class Form_FeuilleTable
                 Dim IdAct As Integer = CInt(!ID)
                 !TempsReel = XML.ValeurXML_Date(BaliseAct, {"TEMPS_REEL"})
                 !TempsMatch = XML.ValeurXML_int(BaliseAct, {"TEMPS_MATCH"})
+                !Periode = XML.ValeurXML_int(BaliseAct, {"PERIODE"})
+                FeuilleTable.DataReel.periode = !Periode
                 !CodeAction = XML.ValeurXML_int(BaliseAct, {"CODE_ACTION"})
                 !Tri = Format(!TempsMatch, "000000") & Format(!ID, "000000")
                 ValSupp = XML.ValeurXML(BaliseAct, {"SUPP"})

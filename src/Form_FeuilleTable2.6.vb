@@ -29,6 +29,7 @@ Partial Public Class Form_FeuilleTable2
                 .Item("Supp") = True
                 newAction("TempsReel") = TempsReel
                 newAction("TempsMatch") = .Item("TempsMatch")
+                newAction("Periode") = .Item("Periode")
                 newAction("Str_TpsMatch") = .Item("Str_TpsMatch")
                 newAction("TypeJoueur") = .Item("TypeJoueur")
                 newAction("CodeAction") = -.Item("CodeAction")

@@ -24,6 +24,8 @@ Partial Public Class Form_FeuilleTable2
                 Dim IdAction As Integer = DetAction("ID")
                 .Item("TempsReel") = XML.ValeurXML_Date(BaliseAct, "TEMPS_REEL")
                 .Item("TempsMatch") = XML.ValeurXML_int(BaliseAct, "TEMPS_MATCH")
+                .Item("Periode") = XML.ValeurXML_int(BaliseAct, "PERIODE")
+                FeuilleTable.DataReel.periode = .Item("Periode")
                 .Item("CodeAction") = XML.ValeurXML_int(BaliseAct, "CODE_ACTION")
                 ' Sort key is match time then ID, each zero-padded to six digits, so string order
                 ' equals chronological order. For example, TempsMatch 754 and ID 12 give

@@ -83,6 +83,10 @@ Public Class ConsolesTableTests
                                    Dim numero As Integer = j.Joueur.numero
                                    Dim buts As Integer = j.Joueur.buts
                                    Dim score As String = FT.TextScoreRec.Text
+                                   ' le chrono passe la fin de la première période : le but et les 2 minutes tombent dans la seconde
+                                   FT.FeuilleTable.DataReel.TempsMatch = FT.FeuilleTable.conclusion.champ.Param.Duree_periode * 60 - 1
+                                   Appelle(FT, "IntervalleTempo")
+                                   Appelle(FT, "IntervalleTempo")
                                    Clic(j)
                                    FT.ButtonBut.PerformClick()
                                    Clic(j)
@@ -96,6 +100,7 @@ Public Class ConsolesTableTests
                                    FT = Console(code)
                                    Assert.Equal(CStr(CInt(score) + 1), FT.TextScoreRec.Text)
                                    Assert.True(Joueurs(FT.TableRec).First(Function(b) b.Joueur.numero = numero).mn1.Visible)
+                                   Assert.Equal("Per: 2", FT.LabPeriode.Text)
                                    FT.Close()
 
                                    ' la feuille téléchargée d'un match joué est verrouillée ; celle qu'on remplit ne l'est pas
@@ -104,6 +109,7 @@ Public Class ConsolesTableTests
                                    Dim importe As selrivan.jou = feuille.FeuilleEdite.joueurs_rec.listeJou.First(Function(x) x IsNot Nothing AndAlso x.numero = numero)
                                    Assert.Equal(buts + 1, importe.buts)
                                    Assert.Equal(1, importe.nb_2mn)
+                                   Assert.Equal(CInt(score), feuille.FeuilleEdite.sc_per_rec(0))
                                Finally
                                    If Console(code) IsNot Nothing Then Console(code).Close()
                                    feuille.Dispose() ' sans la fermer : sa fermeture l'enregistre et demande la clef USB
