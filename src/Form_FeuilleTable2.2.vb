@@ -145,6 +145,7 @@ Partial Public Class Form_FeuilleTable2
                 End If
             Next
             FeuilleTable.Type_Pdf = 1
+            XML.EcritValeurXML(FeuilleTable.Type_Pdf, item, {"RAPPEL", "TYPE_PDF"})
         Catch ex As Exception
             traiterreur(False, "erreur Creation Feuille de Table " & ex.StackTrace & " " & ex.Message, True)
             Me.Close()

@@ -154,6 +154,15 @@ Public Class ConsolesTableTests
                                    FT = Console(code)
                                    Assert.Contains(Joueurs(FT.TableRec), Function(b) b.Joueur.numero = numero)
                                    FT.Close()
+
+                                   ' importé dans la feuille, son PDF complet donne le temps de jeu
+                                   feuille.Verrou_Feuille = False
+                                   feuille.Button_ImportTable.PerformClick()
+                                   Dim pdf As String = Path.Combine(Programme.Dossier, code & "_complet.pdf")
+                                   feuille.FeuilleEdite.GenerePdf(pdf, True)
+                                   Dim texte As String = FeuillesTests.TextePdf(pdf)
+                                   Assert.Contains("Tps Jeu", texte)
+                                   Assert.Contains(TimeSpan.FromSeconds(tps + 2).ToString("mm\:ss"), texte)
                                Finally
                                    If Console(code) IsNot Nothing Then Console(code).Close()
                                    feuille.Dispose()

@@ -35,7 +35,7 @@ Public Class FeuillesTests
         Appelle(f, handler, Champ(f, ligne & "_nom"), New SelectLicArgs(l))
     End Sub
 
-    Private Shared Function TextePdf(fichier As String) As String
+    Friend Shared Function TextePdf(fichier As String) As String
         Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & fichier & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim texte As String = p.StandardOutput.ReadToEnd()
         p.WaitForExit()
