@@ -481,6 +481,23 @@ Public Module Jeux
         Return r.DateRenc.Add(r.Heure).AddHours(3)
     End Function
 
+    ''' <summary>
+    ''' The points of each period as the sheet counts them (home, away): handball has one, the score; a beach
+    ''' match has two sets, the first one's points given as half time (MT) and the second one's as the rest of the score.
+    ''' </summary>
+    Private Function Periodes(f As Federation, r As Rencontre) As List(Of (Integer, Integer))
+        If Not f.EstBeach(r.GrpId) Then Return New List(Of (Integer, Integer)) From {(r.Score1.Value, r.Score2.Value)}
+        Dim p1 = (If(r.Mt1, 0), If(r.Mt2, 0))
+        Return New List(Of (Integer, Integer)) From {p1, (r.Score1.Value - p1.Item1, r.Score2.Value - p1.Item2)}
+    End Function
+
+    ''' <summary>The final score of the sheet: the goals in handball, the sets won in beach (as the program saves its beach sheets).</summary>
+    Private Function ScoreFinal(f As Federation, r As Rencontre) As (Integer, Integer)
+        If Not f.EstBeach(r.GrpId) Then Return (r.Score1.Value, r.Score2.Value)
+        Dim p = Periodes(f, r)
+        Return (p.Where(Function(x) x.Item1 > x.Item2).Count(), p.Where(Function(x) x.Item2 > x.Item1).Count())
+    End Function
+
     Private Sub Personne(d As Dictionary(Of String, Object), f As Federation, role As String, licId As Integer?)
         If Not licId.HasValue OrElse Not f.Licences.ContainsKey(licId.Value) Then Return
         Dim l = f.Licences(licId.Value)
@@ -494,12 +511,13 @@ Public Module Jeux
         Dim f = c.F
         Dim res As New List(Of Dictionary(Of String, Object))
         For Each r In Jouees(c)
+            Dim fin = ScoreFinal(f, r)
             Dim d = Rang("FEM_ID", r.FemId, "CON_ID", r.ConId, "FEM_STATUT", "JOUE", "TYPE_PDF", If(f.EstBeach(r.GrpId), 2, 0),
                 "FEM_INDIC_SIGN_CAP_R", 1, "FEM_INDIC_SIGN_CAP_V", 1, "FEM_INDIC_SIGN_ARB", 1, "FEM_INDIC_SIGN_ARB2", 1,
                 "FEM_INDIC_ARB_NEUTRE", 1, "FEM_INDIC_ARB_CLUB", 0, "FEM_INDIC_SORT", 0, "FEM_INDIC_RAPPORT", 0, "FEM_INDIC_RECLAMATION", 0,
-                "FEM_SCORE_MITEMPS_R", NulN(r.Mt1), "FEM_SCORE_MITEMPS_V", NulN(r.Mt2), "FEM_SCORE_FINAL_R", r.Score1.Value, "FEM_SCORE_FINAL_V", r.Score2.Value,
+                "FEM_SCORE_MITEMPS_R", NulN(r.Mt1), "FEM_SCORE_MITEMPS_V", NulN(r.Mt2), "FEM_SCORE_FINAL_R", fin.Item1, "FEM_SCORE_FINAL_V", fin.Item2,
                 "FEM_SCORE_PROLOG1_R", 0, "FEM_SCORE_PROLOG1_V", 0, "FEM_SCORE_PROLOG2_R", 0, "FEM_SCORE_PROLOG2_V", 0,
-                "FEM_SCORE_PENALTY_R", 0, "FEM_SCORE_PENALTY_V", 0, "FEM_SCORE_HOMO_R", r.Score1.Value, "FEM_SCORE_HOMO_V", r.Score2.Value,
+                "FEM_SCORE_PENALTY_R", 0, "FEM_SCORE_PENALTY_V", 0, "FEM_SCORE_HOMO_R", fin.Item1, "FEM_SCORE_HOMO_V", fin.Item2,
                 "FEM_DATE_SCORE_HOMO", DateFeuille(r).AddDays(2),
                 "FEM_INDIC_PENALITE_R", 0, "FEM_INDIC_PENALITE_V", 0, "FEM_INDIC_FORFAIT_R", 0, "FEM_INDIC_FORFAIT_V", 0,
                 "FEM_DATE_RENC", r.DateRenc, "FEM_HEURE_RENC", New Date(1899, 12, 30).Add(r.Heure), "SAL_ID", NulN(r.SalId),
@@ -522,37 +540,56 @@ Public Module Jeux
         Return res
     End Function
 
-    ''' <summary>Each team's players on the sheet of a played match, with the goals of its score shared out.</summary>
+    ''' <summary>
+    ''' Each team's players on the sheet of a played match, with the goals of each period shared out (in beach, a
+    ''' spectacular goal (DBL) of two points and the simple goals per set, as the program saves a beach sheet).
+    ''' </summary>
     Private Function JoueursFeuilles(c As Contexte) As IEnumerable(Of Dictionary(Of String, Object))
         Dim f = c.F
         Dim res As New List(Of Dictionary(Of String, Object))
         For Each r In Jouees(c)
+            Dim beach = f.EstBeach(r.GrpId)
+            Dim scores = Periodes(f, r)
             For Each cote In {1, 2}
                 Dim geq = If(cote = 1, r.Geq1, r.Geq2)
                 Dim marque = If(cote = 1, r.Score1.Value, r.Score2.Value)
-                Dim encaisse = If(cote = 1, r.Score2.Value, r.Score1.Value)
                 Dim joueurs = f.Joueurs(geq, r.DateRenc)
                 ' The first player keeps goal; the goals go to the others by weights drawn from their licence.
                 Dim poids = joueurs.Select(Function(j, i) If(i = 0, 0, ((j.Ent("LIC_ID") + r.ConId) Mod 4) + 1)).ToList()
                 Dim total = Math.Max(1, poids.Sum())
-                Dim buts = poids.Select(Function(p) marque * p \ total).ToList()
-                Dim reste = marque - buts.Sum()
-                Dim k = 1
-                While reste > 0 AndAlso joueurs.Count > 1
-                    buts(k) += 1 : reste -= 1
-                    k = If(k + 1 >= joueurs.Count, 1, k + 1)
-                End While
-                For i = 0 To joueurs.Count - 1
-                    Dim j = joueurs(i)
-                    res.Add(Rang("FEM_ID", r.FemId, "LIC_ID", j.Ent("LIC_ID"), "GEQ_NUM", geq, "EJO_NUM_JOUEUR", i + 1,
-                        "EJO_INDIC_CAPITAINE", If(i = 1, 1, 0), "EJO_NB_BUTS", buts(i), "EJO_NB_TIRS", If(i = 0, 0, buts(i) + poids(i) Mod 3),
-                        "EJO_NB_ARRETS", If(i = 0, encaisse \ 3 + 4, 0), "EJO_NB_7M", If(i = 1, Math.Min(buts(i), 2), 0), "EJO_NB_DBL", 0,
+                Dim partage = Function(n As Integer) As List(Of Integer)
+                                  Dim b = poids.Select(Function(p) n * p \ total).ToList()
+                                  Dim reste = n - b.Sum()
+                                  Dim k = 1
+                                  While reste > 0 AndAlso joueurs.Count > 1
+                                      b(k) += 1 : reste -= 1
+                                      k = If(k + 1 >= joueurs.Count, 1, k + 1)
+                                  End While
+                                  Return b
+                              End Function
+                Dim lignes = joueurs.Select(Function(j, i) Rang("FEM_ID", r.FemId, "LIC_ID", j.Ent("LIC_ID"), "GEQ_NUM", geq, "EJO_NUM_JOUEUR", i + 1,
+                        "EJO_INDIC_CAPITAINE", If(i = 1, 1, 0), "EJO_NB_BUTS", 0, "EJO_NB_TIRS", 0, "EJO_NB_ARRETS", 0, "EJO_NB_7M", 0, "EJO_NB_DBL", 0,
                         "EJO_NB_BUTS2", 0, "EJO_NB_TIRS2", 0, "EJO_NB_ARRETS2", 0, "EJO_NB_7M2", 0, "EJO_NB_DBL2", 0,
                         "EJO_NB_BUTS3", 0, "EJO_NB_TIRS3", 0, "EJO_NB_ARRETS3", 0, "EJO_NB_7M3", 0, "EJO_NB_DBL3", 0,
                         "EJO_NB_AVERTISSEMENT", If(i = 2, 1, 0), "EJO_NB_2MN", If(i = 3 AndAlso marque Mod 2 = 1, 1, 0),
                         "EJO_INDIC_DISQUALIFICATION", 0, "EJO_INDIC_RAPPORT", 0, "TPS_JEU", Nothing,
-                        "LIC_NUM_LICENCE", f.NumLicence(j), "IND_NOM", j.Txt("NOM"), "IND_PRENOM", j.Txt("PRENOM"), "LNP", 0, "DATE_MAJ", DateFeuille(r)))
+                        "LIC_NUM_LICENCE", f.NumLicence(j), "IND_NOM", j.Txt("NOM"), "IND_PRENOM", j.Txt("PRENOM"), "LNP", 0, "DATE_MAJ", DateFeuille(r))).ToList()
+                For p = 0 To scores.Count - 1
+                    Dim suffixe = If(p = 0, "", CStr(p + 1))
+                    Dim points = If(cote = 1, scores(p).Item1, scores(p).Item2)
+                    Dim contre = If(cote = 1, scores(p).Item2, scores(p).Item1)
+                    ' Handball counts its 7 m goals among the goals; a beach set counts goals plus two per spectacular goal.
+                    Dim dbl = If(beach AndAlso points >= 2 AndAlso joueurs.Count > 1, 1, 0)
+                    Dim buts = partage(points - 2 * dbl)
+                    For i = 0 To joueurs.Count - 1
+                        lignes(i)("EJO_NB_BUTS" & suffixe) = buts(i)
+                        lignes(i)("EJO_NB_DBL" & suffixe) = If(i = 1, dbl, 0)
+                        lignes(i)("EJO_NB_7M" & suffixe) = If(i = 1 AndAlso Not beach, Math.Min(buts(i), 2), 0)
+                        lignes(i)("EJO_NB_TIRS" & suffixe) = If(i = 0, 0, buts(i) + If(i = 1, dbl, 0) + poids(i) Mod 3)
+                        lignes(i)("EJO_NB_ARRETS" & suffixe) = If(i = 0, contre \ 3 + 4, 0)
+                    Next
                 Next
+                res.AddRange(lignes)
             Next
         Next
         Return res
