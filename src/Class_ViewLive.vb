@@ -96,10 +96,12 @@ Public Class ActionDist
     Public ScoreV As Integer = 0
     Public Des_Act_R As String = ""
     Public Des_Act_V As String = ""
+    Public Supp As Boolean = False
     ''' <summary>
     ''' The row needs the columns TempsReel, TempsMatch, CodeAction, ScoreR, ScoreV, Des_Act_R,
-    ''' Des_Act_V and Tri. Only TypeJoueur may be DBNull. Any other missing or null value throws, is
-    ''' logged, and leaves the later fields at their defaults.
+    ''' Des_Act_V, Supp and Tri. TypeJoueur and the description of the team not concerned may be
+    ''' DBNull. Any other missing or null value throws, is logged, and leaves the later fields at
+    ''' their defaults.
     ''' </summary>
     Public Sub New(ByRef action As DataRow)
         Try
@@ -110,8 +112,9 @@ Public Class ActionDist
                 Code_Action = CInt(.Item("CodeAction"))
                 ScoreR = CInt(.Item("ScoreR"))
                 ScoreV = CInt(.Item("ScoreV"))
-                Des_Act_R = CStr(.Item("Des_Act_R"))
-                Des_Act_V = CStr(.Item("Des_Act_V"))
+                If Not IsDBNull(.Item("Des_Act_R")) Then Des_Act_R = CStr(.Item("Des_Act_R"))
+                If Not IsDBNull(.Item("Des_Act_V")) Then Des_Act_V = CStr(.Item("Des_Act_V"))
+                Supp = CBool(.Item("Supp"))
                 ' ID is the last six characters of Tri read as a number: "A000042" gives 42. A
                 ' shorter Tri is used whole, and non-digits throw. Because this runs last, the
                 ' other fields are already set by then.
@@ -305,11 +308,18 @@ Public Class Class_ViewLive
 
     End Sub
 
+    ''' <summary>
+    ''' An action moved to another player is sent again under its ID, with its new player and
+    ''' descriptions.
+    ''' </summary>
     Public Sub MajJouAction(ByRef actionR As DataRow)
-
+        AddAction(actionR)
     End Sub
+    ''' <summary>
+    ''' A cancelled action is sent again under its ID, flagged Supp.
+    ''' </summary>
     Public Sub MajActionSupp(ByRef actionR As DataRow)
-
+        AddAction(actionR)
     End Sub
     ''' <summary>
     ''' sender is the WebClient that ran the upload. It is disposed on both success and error.

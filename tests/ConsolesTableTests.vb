@@ -16,6 +16,8 @@ Public Class ConsolesTableTests
     ' RVMBAAG (80106, Valmont - Brenneville, joué) et DBFHAAB (80201, beach, joué)
     Private Const CON_HAND As Integer = 80106
     Private Const CON_BEACH As Integer = 80201
+    ' AVMBAAB (80301, match amical Valmont - Lorcy du jour) : sa console envoie la vue en direct
+    Private Const CON_AMICAL As Integer = 80301
 
     ''' <summary>La feuille ouverte comme Form_SelectionFeuille.ButtonSaisie_Click l'ouvre.</summary>
     Private Shared Function OuvreFeuille(idconc As Integer) As Object
@@ -190,6 +192,69 @@ Public Class ConsolesTableTests
                                    Efface(code)
                                End Try
                            End Sub)
+    End Sub
+
+    ''' <summary>Les actions gardées par le stand-in (une ligne par action), attendues au plus 10 s (les envois sont asynchrones).</summary>
+    Private Shared Function VueEnDirect(coderenc As String, condition As Func(Of String(), Boolean)) As String()
+        Dim fichier As String = "/tmp/federation/etat/viewlive/" & coderenc & ".actions.jsonl"
+        Dim lignes As String() = {}
+        For i As Integer = 1 To 100
+            If File.Exists(fichier) Then lignes = File.ReadAllLines(fichier)
+            If condition(lignes) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return lignes
+    End Function
+
+    ''' <summary>Match amical : la console envoie ses actions à la vue en direct ; le remplacement et l'annulation suivent.</summary>
+    <Fact>
+    Public Sub LaConsoleDuMatchAmicalTientLaVueEnDirectAJour()
+        Dim feuille As Form_SaisieFeuille = Nothing
+        Dim FT As Form_FeuilleTable = Nothing
+        Dim code As String = Nothing
+        Dim noms As String() = Nothing
+        Try
+            Programme.Executer(Sub()
+                                   feuille = OuvreFeuille(CON_AMICAL)
+                                   code = feuille.FeuilleEdite.conclusion.coderenc
+                                   Efface(code)
+                                   File.Delete("/tmp/federation/etat/viewlive/" & code & ".actions.jsonl")
+                                   Dim lics = feuille.Licencie_rec.listeLic.Where(Function(l) l IsNot Nothing).ToList()
+                                   For i As Integer = 1 To 2
+                                       Appelle(feuille, "Lic_selected", feuille.Controls.Find("R_" & i & "_nom", True)(0), New SelectLicArgs(lics(i)))
+                                       feuille.Controls.Find("R_" & i & "_num", True)(0).Text = CStr(i + 4)
+                                   Next
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   FT = Console(code)
+                                   noms = Joueurs(FT.TableRec).Select(Function(b) b.Name).ToArray()
+                                   Clic(Joueurs(FT.TableRec)(0))
+                                   FT.ButtonBut.PerformClick()
+                               End Sub)
+            Dim but = Function(l As String) l.Contains("""Code_Action"":4,")
+            Assert.Contains(VueEnDirect(code, Function(ls) ls.Any(but)), Function(l) but(l) AndAlso l.Contains("""TypeJoueur"":""" & noms(0) & """"))
+            Assert.True(File.Exists("/tmp/federation/etat/viewlive/" & code & ".json"))
+
+            ' remplacement : le but passe au second joueur (menu de la grille, puis clic sur le joueur)
+            Programme.Executer(Sub()
+                                   FT.GetType.GetField("MenuActionRow", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(FT, 0)
+                                   FT.RemplacementJoueur.PerformClick()
+                                   Clic(Joueurs(FT.TableRec)(1))
+                               End Sub)
+            Dim remplace = Function(l As String) but(l) AndAlso l.Contains("""TypeJoueur"":""" & noms(1) & """")
+            Assert.Single(VueEnDirect(code, Function(ls) ls.Any(remplace)), Function(l) remplace(l))
+
+            ' annulation : le but est marqué supprimé, l'action d'annulation s'ajoute
+            Programme.Executer(Sub() FT.ButtonAnnul.PerformClick())
+            Dim lignes = VueEnDirect(code, Function(ls) ls.Any(Function(l) l.Contains("""Code_Action"":-4,")) AndAlso ls.Any(Function(l) remplace(l) AndAlso l.Contains("""Supp"":true")))
+            Assert.Contains(lignes, Function(l) remplace(l) AndAlso l.Contains("""Supp"":true"))
+            Assert.Contains(lignes, Function(l) l.Contains("""Code_Action"":-4,"))
+        Finally
+            Programme.Executer(Sub()
+                                   If code IsNot Nothing AndAlso Console(code) IsNot Nothing Then Console(code).Close()
+                                   If feuille IsNot Nothing Then feuille.Dispose()
+                                   If code IsNot Nothing Then Efface(code)
+                               End Sub)
+        End Try
     End Sub
 
     ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action.</summary>

@@ -427,7 +427,10 @@ Public Module ServeurHttp
 
     ' ----- live view -----
 
-    ''' <summary>POST /impdat.php (a match starts) and /impdat2.php (one action): kept under etat/viewlive; answers OK.</summary>
+    ''' <summary>
+    ''' POST /impdat.php (a match starts) and /impdat2.php (one action): kept under etat/viewlive, one line per action ID
+    ''' (an action sent again, moved to another player or cancelled, replaces its line); answers OK.
+    ''' </summary>
     Private Async Function VueDirecte(ctx As HttpContext, action As Boolean) As Task
         Dim corps As String
         Using r As New StreamReader(ctx.Request.Body, Encoding.UTF8)
@@ -453,11 +456,25 @@ Public Module ServeurHttp
         SyncLock verrou
             Directory.CreateDirectory(dossier)
             If action Then
-                File.AppendAllText(Path.Combine(dossier, code & ".actions.jsonl"), corps.Replace(vbCr, "").Replace(vbLf, "") & vbLf, Utf8)
+                Dim fichier = Path.Combine(dossier, code & ".actions.jsonl")
+                Dim lignes = If(File.Exists(fichier), File.ReadAllLines(fichier, Utf8).ToList(), New List(Of String))
+                Dim id = IdAction(corps)
+                Dim i = If(id Is Nothing, -1, lignes.FindIndex(Function(l) IdAction(l) = id))
+                If i >= 0 Then lignes(i) = corps.Replace(vbCr, "").Replace(vbLf, "") Else lignes.Add(corps.Replace(vbCr, "").Replace(vbLf, ""))
+                File.WriteAllLines(fichier, lignes, Utf8)
             Else
                 File.WriteAllText(Path.Combine(dossier, code & ".json"), corps, Utf8)
             End If
         End SyncLock
         Await Texte(ctx, 200, "OK")
+    End Function
+
+    ''' <summary>The ID of an action sent to the live view, or Nothing.</summary>
+    Private Function IdAction(json As String) As String
+        Using doc = JsonDocument.Parse(json)
+            Dim el As JsonElement
+            If doc.RootElement.TryGetProperty("ID", el) Then Return el.ToString()
+        End Using
+        Return Nothing
     End Function
 End Module
