@@ -458,9 +458,9 @@ Public Module ServeurHttp
             If action Then
                 Dim fichier = Path.Combine(dossier, code & ".actions.jsonl")
                 Dim lignes = If(File.Exists(fichier), File.ReadAllLines(fichier, Utf8).ToList(), New List(Of String))
-                Dim id = IdAction(corps)
+                Dim id = IdAction(corps), ligne = corps.Replace(vbCr, "").Replace(vbLf, "")
                 Dim i = If(id Is Nothing, -1, lignes.FindIndex(Function(l) IdAction(l) = id))
-                If i >= 0 Then lignes(i) = corps.Replace(vbCr, "").Replace(vbLf, "") Else lignes.Add(corps.Replace(vbCr, "").Replace(vbLf, ""))
+                If i >= 0 Then lignes(i) = ligne Else lignes.Add(ligne)
                 File.WriteAllLines(fichier, lignes, Utf8)
             Else
                 File.WriteAllText(Path.Combine(dossier, code & ".json"), corps, Utf8)
