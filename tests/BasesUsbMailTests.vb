@@ -16,6 +16,21 @@ Public Class BasesUsbMailTests
         Return clef
     End Function
 
+    ''' <summary>Runs ouvre, which shows a modal form T, and answers that form with reponse once it shows (on the program's thread).</summary>
+    Private Shared Sub RepondA(Of T As Form)(ouvre As System.Action, reponse As System.Action(Of T))
+        Dim minuterie As New Timer With {.Interval = 200}
+        AddHandler minuterie.Tick, Sub(o, e)
+                                       Dim f As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible)
+                                       If f IsNot Nothing Then
+                                           minuterie.Stop()
+                                           reponse(f)
+                                       End If
+                                   End Sub
+        minuterie.Start()
+        ouvre()
+        minuterie.Dispose()
+    End Sub
+
     <Fact>
     Public Sub LaBaseSauveeSurUneClefEstRestaureeALIdentique()
         Dim debut As Integer = Programme.Messages.Count
@@ -57,18 +72,11 @@ Public Class BasesUsbMailTests
             Dim base As String = Programme.Evaluer(Function()
                                                       connecte("comite7101", "comite2026")
                                                       Demarre.Principale.affmenu()
-                                                      Dim minuterie As New Timer With {.Interval = 200}
-                                                      AddHandler minuterie.Tick, Sub(o, e)
-                                                                                     Dim f As Form_SelStructSimule = Application.OpenForms.OfType(Of Form_SelStructSimule).FirstOrDefault(Function(x) x.Visible)
-                                                                                     If f IsNot Nothing Then
-                                                                                         minuterie.Stop()
-                                                                                         f.ComboClub.SelectedIndex = f.ComboClub.FindString("7101004")
-                                                                                         f.ButtonSaisie.PerformClick()
-                                                                                     End If
-                                                                                 End Sub
-                                                      minuterie.Start()
-                                                      Demarre.Principale.MenuSelClub.PerformClick()
-                                                      minuterie.Dispose()
+                                                      RepondA(Of Form_SelStructSimule)(Sub() Demarre.Principale.MenuSelClub.PerformClick(),
+                                                                                       Sub(f)
+                                                                                           f.ComboClub.SelectedIndex = f.ComboClub.FindString("7101004")
+                                                                                           f.ButtonSaisie.PerformClick()
+                                                                                       End Sub)
                                                       Return CONST_BASECOURANTE
                                                   End Function)
             Assert.Equal("7101004", base)
@@ -115,20 +123,13 @@ Public Class BasesUsbMailTests
             ' The mail form is modal: a timer of its own fills it in and sends once it shows.
             Dim liste As Integer = Programme.Evaluer(Function()
                                                          Dim n As Integer = -1
-                                                         Dim minuterie As New Timer With {.Interval = 200}
-                                                         AddHandler minuterie.Tick, Sub(o, e)
-                                                                                        Dim f As Form_EnvoiMail = Application.OpenForms.OfType(Of Form_EnvoiMail).FirstOrDefault(Function(x) x.Visible)
-                                                                                        If f IsNot Nothing Then
-                                                                                            minuterie.Stop()
-                                                                                            n = f.ListBoxFeuille.Items.Count
-                                                                                            f.TextExpe.Text = "valmont@example.org"
-                                                                                            f.TextDesti.Text = desti
-                                                                                            f.ButtonEnvoi.PerformClick()
-                                                                                        End If
-                                                                                    End Sub
-                                                         minuterie.Start()
-                                                         EnvoieDataMail()
-                                                         minuterie.Dispose()
+                                                         RepondA(Of Form_EnvoiMail)(Sub() EnvoieDataMail(),
+                                                                                    Sub(f)
+                                                                                        n = f.ListBoxFeuille.Items.Count
+                                                                                        f.TextExpe.Text = "valmont@example.org"
+                                                                                        f.TextDesti.Text = desti
+                                                                                        f.ButtonEnvoi.PerformClick()
+                                                                                    End Sub)
                                                          Return n
                                                      End Function)
             Assert.True(liste >= 1, "pas de feuille à envoyer : " & MessagesDepuis(debut))
