@@ -42,6 +42,11 @@ Partial Public Class Form_FeuilleTable2
         End Try
     End Sub
 
+    ' Mono's grid raises no RowContextMenuStripNeeded: a right-click notes its row here, before the menu opens.
+    Private Sub DataGridViewActions_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridViewActions.CellMouseDown
+        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then DataGridViewActions_RowContextMenuStripNeeded(sender, New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex))
+    End Sub
+
     ''' <summary>
     ''' Restyles the first five cells of the row (columns 0 to 4) on every paint, from its Supp
     ''' checkbox. Fewer columns, or a Supp value that does not convert to Boolean, ends up in

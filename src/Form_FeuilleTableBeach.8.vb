@@ -53,6 +53,12 @@ Partial Public Class Form_FeuilleTableBeach
         End Try
 
     End Sub
+
+    ' Mono's grid raises no RowContextMenuStripNeeded: a right-click notes its row here, before the menu opens.
+    Private Sub DataGridViewActions_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridViewActions.CellMouseDown
+        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then DataGridViewActions_RowContextMenuStripNeeded(sender, New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex))
+    End Sub
+
     Private Sub DataGridViewActions_RowPrePaint(sender As Object, e As DataGridViewRowPrePaintEventArgs) Handles DataGridViewActions.RowPrePaint
         Try
             ' Throws if Supp is not convertible to Boolean; the catch logs it and the row keeps

@@ -51,6 +51,11 @@ Public Class ConsolesTableTests
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(b, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Un clic droit sur une ligne de la grille des actions, tel que Mono le donne (CellMouseDown, sans RowContextMenuStripNeeded).</summary>
+    Private Shared Sub ClicDroit(grille As DataGridView, ligne As Integer)
+        GetType(DataGridView).GetMethod("OnCellMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grille, {New DataGridViewCellMouseEventArgs(1, ligne, 5, 5, New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))})
+    End Sub
+
     Private Shared Function Joueurs(table As TableLayoutPanel) As List(Of ButtonFeuille)
         Return table.Controls.OfType(Of ButtonFeuille).Where(Function(b) b.Name.StartsWith("J")).OrderBy(Function(b) b.Joueur.numero).ToList()
     End Function
@@ -251,7 +256,7 @@ Public Class ConsolesTableTests
 
             ' remplacement : le but passe au second joueur (menu de la grille, puis clic sur le joueur)
             Programme.Executer(Sub()
-                                   FT.GetType.GetField("MenuActionRow", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(FT, 0)
+                                   ClicDroit(FT.DataGridViewActions, 0)
                                    FT.RemplacementJoueur.PerformClick()
                                    Clic(Joueurs(FT.TableRec)(1))
                                End Sub)
@@ -270,6 +275,39 @@ Public Class ConsolesTableTests
                                    If code IsNot Nothing Then Efface(code)
                                End Sub)
         End Try
+    End Sub
+
+    ''' <summary>Le menu de la grille annule l'action cliquée (un but plus ancien), pas la plus récente.</summary>
+    <Fact>
+    Public Sub LAnnulationDuMenuDeLaGrilleViseLaLigneCliquee()
+        Programme.Executer(Sub()
+                               Dim feuille As Form_SaisieFeuille = OuvreFeuille(CON_HAND)
+                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
+                               Efface(code)
+                               Try
+                                   feuille.ToolStripMenuItem1.PerformClick()
+                                   Dim FT As Form_FeuilleTable = Console(code)
+                                   Dim ancien As ButtonFeuille = Joueurs(FT.TableRec)(1)
+                                   Dim recent As ButtonFeuille = Joueurs(FT.TableRec)(2)
+                                   Dim buts As Integer() = {ancien.Joueur.buts, recent.Joueur.buts}
+                                   Dim score As Integer = CInt(FT.TextScoreRec.Text)
+                                   For Each j As ButtonFeuille In {ancien, recent}
+                                       Clic(j)
+                                       FT.ButtonBut.PerformClick()
+                                   Next
+                                   ' la ligne 0 est le but le plus récent, la ligne 1 le plus ancien
+                                   ClicDroit(FT.DataGridViewActions, 1)
+                                   FT.AnnulationAction.PerformClick()
+                                   Assert.Equal(buts(0), ancien.Joueur.buts)
+                                   Assert.Equal(buts(1) + 1, recent.Joueur.buts)
+                                   Assert.Equal(score + 1, CInt(FT.TextScoreRec.Text))
+                                   FT.Close()
+                               Finally
+                                   If Console(code) IsNot Nothing Then Console(code).Close()
+                                   feuille.Dispose()
+                                   Efface(code)
+                               End Try
+                           End Sub)
     End Sub
 
     ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action.</summary>
