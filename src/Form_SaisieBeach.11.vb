@@ -39,10 +39,6 @@ Partial Public Class Form_SaisieBeach
                 Check_Obs_Vis.Text = "Réclamations " & Nom_Vis
             End With
 
-            ' Une feuille beach a deux périodes et le shoot-out
-            If FeuilleEdite.sc_per_rec.Count < 3 Then ReDim Preserve FeuilleEdite.sc_per_rec(2)
-            If FeuilleEdite.sc_per_vis.Count < 3 Then ReDim Preserve FeuilleEdite.sc_per_vis(2)
-
             Init_Licencies()
 
             Cree_Lignes(TableOff, "off", 0, 12)

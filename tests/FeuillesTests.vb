@@ -171,6 +171,8 @@ Public Class FeuillesTests
         For Each nom As String In r.noms
             Assert.Contains(nom.ToUpper, texte)
         Next
+        ' Issue 24: two sets, then the shoot-out
+        Assert.Contains("PÉRIODE 2", texte)
     End Sub
 
     <Fact>
