@@ -9,6 +9,8 @@ export DISPLAY=${DISPLAY:-:99}
 if ! xdpyinfo >/dev/null 2>&1; then
     Xvfb "$DISPLAY" -screen 0 1600x1000x24 >/dev/null 2>&1 &
     sleep 1
+    # a window manager gives the program's windows their title bars and close boxes
+    openbox >/dev/null 2>&1 &
 fi
 # A program killed earlier leaves its single-instance pipe behind, which Mono's next start trips on.
 pgrep -f SaisieFeuilleHand.exe >/dev/null || rm -f /tmp/CoreFxPipe_*

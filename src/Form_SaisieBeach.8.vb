@@ -114,6 +114,7 @@ Partial Public Class Form_SaisieBeach
                     While Test.FormAnomalie.Visible
                         Application.DoEvents()
                         Test.FormAnomalie.BringToFront()
+                        Threading.Thread.Sleep(10) ' a pause in each pass lets the window manager keep up with the raises
                     End While
                 End If
             End If

@@ -429,6 +429,7 @@ Partial Public Class Form_SaisieFeuille
                 While Cf.FormAnomalie.Visible
                     Application.DoEvents()
                     Cf.FormAnomalie.BringToFront()
+                    Threading.Thread.Sleep(10) ' a pause in each pass lets the window manager keep up with the raises
                 End While
             End If
         Else

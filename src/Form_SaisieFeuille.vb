@@ -61,6 +61,8 @@ Partial Public Class Form_SaisieFeuille
 
     Public Sub New()
         InitializeComponent()
+        ' Mono gives a form created disabled no keyboard focus under a window manager: enabled before its window exists
+        Me.Enabled = True
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()>
