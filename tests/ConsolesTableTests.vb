@@ -277,40 +277,7 @@ Public Class ConsolesTableTests
         End Try
     End Sub
 
-    ''' <summary>Le menu de la grille annule l'action cliquée (un but plus ancien), pas la plus récente.</summary>
-    <Fact>
-    Public Sub LAnnulationDuMenuDeLaGrilleViseLaLigneCliquee()
-        Programme.Executer(Sub()
-                               Dim feuille As Form_SaisieFeuille = OuvreFeuille(CON_HAND)
-                               Dim code As String = feuille.FeuilleEdite.conclusion.coderenc
-                               Efface(code)
-                               Try
-                                   feuille.ToolStripMenuItem1.PerformClick()
-                                   Dim FT As Form_FeuilleTable = Console(code)
-                                   Dim ancien As ButtonFeuille = Joueurs(FT.TableRec)(1)
-                                   Dim recent As ButtonFeuille = Joueurs(FT.TableRec)(2)
-                                   Dim buts As Integer() = {ancien.Joueur.buts, recent.Joueur.buts}
-                                   Dim score As Integer = CInt(FT.TextScoreRec.Text)
-                                   For Each j As ButtonFeuille In {ancien, recent}
-                                       Clic(j)
-                                       FT.ButtonBut.PerformClick()
-                                   Next
-                                   ' la ligne 0 est le but le plus récent, la ligne 1 le plus ancien
-                                   ClicDroit(FT.DataGridViewActions, 1)
-                                   FT.AnnulationAction.PerformClick()
-                                   Assert.Equal(buts(0), ancien.Joueur.buts)
-                                   Assert.Equal(buts(1) + 1, recent.Joueur.buts)
-                                   Assert.Equal(score + 1, CInt(FT.TextScoreRec.Text))
-                                   FT.Close()
-                               Finally
-                                   If Console(code) IsNot Nothing Then Console(code).Close()
-                                   feuille.Dispose()
-                                   Efface(code)
-                               End Try
-                           End Sub)
-    End Sub
-
-    ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action.</summary>
+    ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action ; le menu de la grille annule l'action cliquée.</summary>
     <Fact>
     Public Sub LaTroisiemeExclusionDisqualifieEtAnnulDefaitLaDerniereAction()
         Programme.Executer(Sub()
@@ -339,6 +306,21 @@ Public Class ConsolesTableTests
                                    FT.ButtonAnnul.PerformClick()
                                    Assert.Equal(score, FT.TextScoreVis.Text)
                                    Assert.Equal(buts, j.Joueur.buts)
+
+                                   ' le menu de la grille annule le but plus ancien (ligne 1), pas le plus récent (ligne 0)
+                                   Dim ancien As ButtonFeuille = Joueurs(FT.TableRec)(1)
+                                   Dim recent As ButtonFeuille = Joueurs(FT.TableRec)(2)
+                                   Dim butsRec As Integer() = {ancien.Joueur.buts, recent.Joueur.buts}
+                                   Dim scoreRec As Integer = CInt(FT.TextScoreRec.Text)
+                                   For Each jr As ButtonFeuille In {ancien, recent}
+                                       Clic(jr)
+                                       FT.ButtonBut.PerformClick()
+                                   Next
+                                   ClicDroit(FT.DataGridViewActions, 1)
+                                   FT.AnnulationAction.PerformClick()
+                                   Assert.Equal(butsRec(0), ancien.Joueur.buts)
+                                   Assert.Equal(butsRec(1) + 1, recent.Joueur.buts)
+                                   Assert.Equal(scoreRec + 1, CInt(FT.TextScoreRec.Text))
                                    FT.Close()
                                Finally
                                    If Console(code) IsNot Nothing Then Console(code).Close()
