@@ -191,21 +191,33 @@ Public Class ButtonFeuille
         Tps2mn.Visible = True
     End Sub
 
-    Public Sub AddBut()
-        Joueur.buts += 1
+    ''' <summary>
+    ''' Compte n buts dans la période donnée : la console beach passe la sienne (set 1, set 2,
+    ''' shoot-out dans buts, buts2, buts3), la console hand n'en passe pas (buts).
+    ''' </summary>
+    Private Sub CompteBut(Periode As Integer, n As Integer)
+        Select Case Periode
+            Case 2 : Joueur.buts2 += n
+            Case 3 : Joueur.buts3 += n
+            Case Else : Joueur.buts += n
+        End Select
     End Sub
 
-    Public Sub AddBut7m()
-        Joueur.buts += 1
+    Public Sub AddBut(Optional Periode As Integer = 1)
+        CompteBut(Periode, 1)
+    End Sub
+
+    Public Sub AddBut7m(Optional Periode As Integer = 1)
+        CompteBut(Periode, 1)
         Joueur._7m += 1
     End Sub
 
-    Public Sub SuppBut()
-        Joueur.buts -= 1
+    Public Sub SuppBut(Optional Periode As Integer = 1)
+        CompteBut(Periode, -1)
     End Sub
 
-    Public Sub SuppBut7m()
-        Joueur.buts -= 1
+    Public Sub SuppBut7m(Optional Periode As Integer = 1)
+        CompteBut(Periode, -1)
     End Sub
 
 #Region "Souris"

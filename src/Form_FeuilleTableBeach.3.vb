@@ -404,11 +404,11 @@ Partial Public Class Form_FeuilleTableBeach
             ' Goals are recorded only for JR/JV buttons. An official is just deselected.
             If memoJprec.Name.Substring(0, 1).ToUpper = "J" Then
                 If memoJprec.Name.Substring(0, 2).ToUpper = "JR" Then
-                    memoJprec.AddBut()
+                    memoJprec.AddBut(FeuilleTable.DataReel.periode)
                     Add_Action(memoJprec, Gestion_Erreur_V3.Action_Type_Simplon.But)
                 End If
                 If memoJprec.Name.Substring(0, 2).ToUpper = "JV" Then
-                    memoJprec.AddBut()
+                    memoJprec.AddBut(FeuilleTable.DataReel.periode)
                     Add_Action(memoJprec, Gestion_Erreur_V3.Action_Type_Simplon.But)
                 End If
 
@@ -423,7 +423,7 @@ Partial Public Class Form_FeuilleTableBeach
     Private Sub ButtonBut2_Click(sender As Object, e As EventArgs) Handles ButtonBut2.Click
         If Not IsNothing(memoJprec) Then
             If memoJprec.Name.Substring(0, 1).ToUpper = "J" Then
-                memoJprec.AddBut()
+                memoJprec.AddBut(FeuilleTable.DataReel.periode)
                 Add_Action(memoJprec, 21)
             End If
             memoJprec.RazSel()
@@ -433,7 +433,7 @@ Partial Public Class Form_FeuilleTableBeach
     Private Sub ButtonButOr_Click(sender As Object, e As EventArgs) Handles ButtonButOr.Click
         If Not IsNothing(memoJprec) Then
             If memoJprec.Name.Substring(0, 1).ToUpper = "J" Then
-                memoJprec.AddBut()
+                memoJprec.AddBut(FeuilleTable.DataReel.periode)
                 Add_Action(memoJprec, 22)
             End If
             memoJprec.RazSel()
@@ -445,11 +445,11 @@ Partial Public Class Form_FeuilleTableBeach
 
             ' Only player buttons of either team score a seven-metre throw.
             If memoJprec.Name.Substring(0, 2).ToUpper = "JR" Then
-                memoJprec.AddBut7m()
+                memoJprec.AddBut7m(FeuilleTable.DataReel.periode)
                 Add_Action(memoJprec, Gestion_Erreur_V3.Action_Type_Simplon.Sept_Metres)
             End If
             If memoJprec.Name.Substring(0, 2).ToUpper = "JV" Then
-                memoJprec.AddBut7m()
+                memoJprec.AddBut7m(FeuilleTable.DataReel.periode)
                 Add_Action(memoJprec, Gestion_Erreur_V3.Action_Type_Simplon.Sept_Metres)
             End If
 

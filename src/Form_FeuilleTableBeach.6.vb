@@ -112,7 +112,7 @@ Partial Public Class Form_FeuilleTableBeach
                         If isVis Then Rligne.Item("Des_Act_V") = "Annulation Disqualification Immédiate " & BoutonJoueur.DesJou()
 
                     Case 4 ' supprimer  but
-                        BoutonJoueur.SuppBut()
+                        BoutonJoueur.SuppBut(.Item("Periode"))
                         If isrec Then
                             ' The original row's score is lowered first so Recalcule_Scores starts
                             ' from the corrected totals. The TextBox text is converted to a
@@ -128,7 +128,7 @@ Partial Public Class Form_FeuilleTableBeach
                         End If
                         Recalcule_Scores(NumRow, .Item("ScoreR"), .Item("ScoreV"))
                     Case 21 ' supprimer  but 2 pts
-                        BoutonJoueur.SuppBut()
+                        BoutonJoueur.SuppBut(.Item("Periode"))
                         If isrec Then
                             ' Cases 21 and 22 are worth 2 points, so 2 is removed from both the
                             ' row and the display.
@@ -143,7 +143,7 @@ Partial Public Class Form_FeuilleTableBeach
                         End If
                         Recalcule_Scores(NumRow, .Item("ScoreR"), .Item("ScoreV"))
                     Case 22 ' supprimer  but 2 pts
-                        BoutonJoueur.SuppBut()
+                        BoutonJoueur.SuppBut(.Item("Periode"))
                         If isrec Then
                             .Item("ScoreR") -= 2
                             TextScoreRec.Text -= 2
@@ -156,7 +156,7 @@ Partial Public Class Form_FeuilleTableBeach
                         End If
                         Recalcule_Scores(NumRow, .Item("ScoreR"), .Item("ScoreV"))
                     Case 5 ' supprimer   but 7m
-                        BoutonJoueur.SuppBut7m()
+                        BoutonJoueur.SuppBut7m(.Item("Periode"))
                         If isrec Then
                             .Item("ScoreR") -= 1
                             TextScoreRec.Text -= 1

@@ -168,9 +168,9 @@ Partial Public Class Form_FeuilleTableBeach
                         End If
                         If .Item("Supp") = False Then
                             If .Item("CodeAction") >= 0 Then
-                                memoJprec.AddBut()
+                                memoJprec.AddBut(.Item("Periode"))
                             Else
-                                memoJprec.SuppBut()
+                                memoJprec.SuppBut(.Item("Periode"))
                             End If
                         End If
                     Case ActionFeuille.But7mSRA
@@ -188,10 +188,10 @@ Partial Public Class Form_FeuilleTableBeach
                         End If
                         If .Item("Supp") = False Then
                             If .Item("CodeAction") >= 0 Then
-                                memoJprec.AddBut7m()
+                                memoJprec.AddBut7m(.Item("Periode"))
 
                             Else
-                                memoJprec.SuppBut7m()
+                                memoJprec.SuppBut7m(.Item("Periode"))
                             End If
                         End If
                     Case 21, 22 ' but double, but spécialiste : 2 points
@@ -206,9 +206,9 @@ Partial Public Class Form_FeuilleTableBeach
                         End If
                         If .Item("Supp") = False Then
                             If .Item("CodeAction") >= 0 Then
-                                memoJprec.AddBut()
+                                memoJprec.AddBut(.Item("Periode"))
                             Else
-                                memoJprec.SuppBut()
+                                memoJprec.SuppBut(.Item("Periode"))
                             End If
                         End If
                     Case ActionFeuille.Tir

@@ -150,6 +150,10 @@ Partial Public Class Form_SaisieBeach
                         MsgBox("Score Visiteur différent de la somme des buts joueurs visiteur , rouvrir la feuille de table si erreur importation ", MsgBoxStyle.OkOnly, "Erreur Import Table ")
                     End If
                 End With
+                ' The console counts one running score: the sets and sets won come from each set's
+                ' goals, as when the sheet is opened.
+                Init_Score()
+                Maj_Score_Aff()
             End If
 
             ' This tab switch also runs when the import check failed: from tab 1 it goes to tab 2,

@@ -1849,13 +1849,13 @@ Public Class XMLFeuille
             ' Second and third series statistics are optional as a block. The first missing
             ' element leaves the rest unread.
             Try
-                joueurs.listeJou(i).dbl = CintXML(baliseclub.Item("NB_DBLS").InnerText)
                 joueurs.listeJou(i).buts2 = CintXML(baliseclub.Item("NB_BUTS2").InnerText)
+                joueurs.listeJou(i).buts3 = CintXML(baliseclub.Item("NB_BUTS3").InnerText)
+                joueurs.listeJou(i).dbl = CintXML(baliseclub.Item("NB_DBLS").InnerText)
                 joueurs.listeJou(i).dbl2 = CintXML(baliseclub.Item("NB_DBLS2").InnerText)
                 joueurs.listeJou(i).tirs2 = CintXML(baliseclub.Item("NB_TIRS2").InnerText)
                 joueurs.listeJou(i)._7m2 = CintXML(baliseclub.Item("NB_7M2").InnerText)
                 joueurs.listeJou(i).arrets2 = CintXML(baliseclub.Item("NB_ARRETS2").InnerText)
-                joueurs.listeJou(i).buts3 = CintXML(baliseclub.Item("NB_BUTS3").InnerText)
                 joueurs.listeJou(i).dbl3 = CintXML(baliseclub.Item("NB_DBLS3").InnerText)
                 joueurs.listeJou(i).tirs3 = CintXML(baliseclub.Item("NB_TIRS3").InnerText)
                 joueurs.listeJou(i)._7m3 = CintXML(baliseclub.Item("NB_7M3").InnerText)
@@ -2397,6 +2397,8 @@ Public Class XMLFeuille
                             EcritValeurXML(.lic.TypeMut, joueurBase, {"INDIC_MUT"})
                             EcritValeurXML(.lic.NatureNat, joueurBase, {"NATIONALITE"})
                             EcritValeurXML(.buts, joueurBase, {"NB_BUTS"})
+                            EcritValeurXML(.buts2, joueurBase, {"NB_BUTS2"})
+                            EcritValeurXML(.buts3, joueurBase, {"NB_BUTS3"})
                             EcritValeurXML(.tirs, joueurBase, {"NB_TIRS"})
                             EcritValeurXML(.arrets, joueurBase, {"NB_ARRETS"})
                             EcritValeurXML(._7m, joueurBase, {"NB_7M"})
@@ -2443,6 +2445,8 @@ Public Class XMLFeuille
                             EcritValeurXML(.lic.TypeMut, joueurBase, {"INDIC_MUT"})
                             EcritValeurXML(.lic.NatureNat, joueurBase, {"NATIONALITE"})
                             EcritValeurXML(.buts, joueurBase, {"NB_BUTS"})
+                            EcritValeurXML(.buts2, joueurBase, {"NB_BUTS2"})
+                            EcritValeurXML(.buts3, joueurBase, {"NB_BUTS3"})
                             EcritValeurXML(.tirs, joueurBase, {"NB_TIRS"})
                             EcritValeurXML(.arrets, joueurBase, {"NB_ARRETS"})
                             EcritValeurXML(._7m, joueurBase, {"NB_7M"})
@@ -2636,6 +2640,8 @@ Public Class XMLFeuille
                         EcritValeurXML("0", joueurBase, {"NB_AVERT"})
                     End If
                     EcritValeurXML(.buts, joueurBase, {"NB_BUTS"})
+                    EcritValeurXML(.buts2, joueurBase, {"NB_BUTS2"})
+                    EcritValeurXML(.buts3, joueurBase, {"NB_BUTS3"})
                     If .disqal Then
                         EcritValeurXML("1", joueurBase, {"INDIC_DISQ"})
                     Else

@@ -195,17 +195,25 @@ Public Class ConsolesTableTests
                                    FT.ButtonBut2.PerformClick()
                                    Assert.Equal(score + 2, CInt(FT.TextScoreRec.Text))
                                    Assert.Contains("<CODE_ACTION>21</CODE_ACTION>", Table(code))
+                                   ' fin du premier set à la dernière seconde, puis un but dans le second
+                                   FT.FeuilleTable.DataReel.TempsMatch = FT.FeuilleTable.conclusion.champ.Param.Duree_periode * 60 - 1
+                                   GetType(Form_FeuilleTableBeach).GetMethod("IntervalleTempo", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(FT, Nothing)
+                                   Clic(j)
+                                   FT.ButtonBut.PerformClick()
                                    FT.Close()
 
                                    feuille.ToolStripMenuItem1.PerformClick()
                                    FT = Console(code)
-                                   Assert.Equal(score + 2, CInt(FT.TextScoreRec.Text))
+                                   Assert.Equal(score + 3, CInt(FT.TextScoreRec.Text))
                                    FT.Close()
 
                                    feuille.Verrou_Feuille = False
                                    feuille.Button_ImportTable.PerformClick()
                                    Dim importe As selrivan.jou = feuille.FeuilleEdite.joueurs_rec.listeJou.First(Function(x) x IsNot Nothing AndAlso x.numero = numero)
                                    Assert.Equal(buts + 1, importe.buts)
+                                   ' le but du second set compte dans le second set du joueur, et la feuille en refait ses sets
+                                   Assert.Equal(1, importe.buts2)
+                                   Assert.Equal(feuille.Label_P2_Rec.Text, CStr(feuille.FeuilleEdite.sc_per_rec(1)))
                                Finally
                                    If Console(code) IsNot Nothing Then Console(code).Close()
                                    feuille.Dispose()

@@ -90,11 +90,13 @@ Public Class jou
 
     Sub ImporteStats(ByRef Joueur As jou)
         Dim Joueurcopie = Joueur
-        ' Only these fields are copied: numero, capitaine, dbl and the 2 and 3 counters keep this
-        ' record's values.
+        ' Only these fields are copied: numero, capitaine, dbl and the other 2 and 3 counters
+        ' keep this record's values. buts2 and buts3 hold a beach console's goals in sets 2 and 3.
         Me.arrets = Joueurcopie.arrets
         Me.avert = Joueurcopie.avert
         Me.buts = Joueurcopie.buts
+        Me.buts2 = Joueurcopie.buts2
+        Me.buts3 = Joueurcopie.buts3
         Me.tirs = Joueurcopie.tirs
         Me._7m = Joueurcopie._7m
         Me.nb_2mn = Joueurcopie.nb_2mn

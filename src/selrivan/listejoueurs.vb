@@ -86,6 +86,8 @@ Public Class listejoueurs
                     jou.nb_2mn = 0
                     jou.tirs = 0
                     jou.buts = 0
+                    jou.buts2 = 0
+                    jou.buts3 = 0
                     jou.avert = False
                     jou.disqal = False
                     jou._7m = 0
@@ -640,7 +642,7 @@ Public Class listejoueurs
 
         For Each Jou As jou In Me.listeJou
             ' Goals of slots without a licence are left out of the total.
-            If Not IsNothing(Jou.lic) Then total += Jou.buts
+            If Not IsNothing(Jou.lic) Then total += Jou.buts + Jou.buts2 + Jou.buts3
         Next
 
         Return total
