@@ -126,7 +126,6 @@ Partial Public Class Form_SaisieBeach
                 ' Automatic score update is enabled only when the sheet is unlocked or unlocking
                 ' is forced.
                 Maj_Score_Auto = ((Not Verrou_Feuille) Or Force_deverrouillage)
-                Maj_Score_Aff()
 
 
                 ' The sheet can be saved only after a successful transfer.
