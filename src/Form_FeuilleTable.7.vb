@@ -28,6 +28,8 @@ Partial Public Class Form_FeuilleTable
         Dim CodeAct As Integer
         Dim ValSupp As String = ""
         Try
+            Dim PeriodeAvant As Integer = FeuilleTable.DataReel.periode
+            Dim TempsAvant As Integer = FeuilleTable.DataReel.TempsMatch
             With DetAction
                 !ID = XML.ValeurXML_int(BaliseAct, {"ID"})
                 ' The Tri key set below pads match time and ID to six digits each, so a string
@@ -52,6 +54,13 @@ Partial Public Class Form_FeuilleTable
                 TypeJ = CStr(!TypeJoueur)
                 FeuilleTable.DataReel.TempsMatch = CInt(!TempsMatch)
                 !Str_TpsMatch = Afftemps(FeuilleTable.DataReel.TempsMatch, True)
+                ' A cancellation row is written last but carries the time and period of the
+                ' action it cancels: they serve its own time text, then the console's clock and
+                ' period go back to those of the rows before it.
+                If !CodeAction < 0 Then
+                    FeuilleTable.DataReel.periode = PeriodeAvant
+                    FeuilleTable.DataReel.TempsMatch = TempsAvant
+                End If
                 ' The second character of TypeJoueur picks the team table, R for home and V for
                 ' visitors. memoJprec is not cleared here. If TypeJoueur is one character or less,
                 ' or its second character is neither R nor V, the player cases below use the

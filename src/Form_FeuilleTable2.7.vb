@@ -19,6 +19,8 @@ Partial Public Class Form_FeuilleTable2
         Dim Suppr As String = ""
 
         Try
+            Dim PeriodeAvant As Integer = FeuilleTable.DataReel.periode
+            Dim TempsAvant As Integer = FeuilleTable.DataReel.TempsMatch
             With DetAction
                 .Item("ID") = XML.ValeurXML_int(BaliseAct, "ID")
                 Dim IdAction As Integer = DetAction("ID")
@@ -46,6 +48,13 @@ Partial Public Class Form_FeuilleTable2
                 ' written there before formatting.
                 FeuilleTable.DataReel.TempsMatch = DetAction("TempsMatch")
                 .Item("Str_TpsMatch") = (Afftemps(FeuilleTable.DataReel.TempsMatch, True))
+                ' A cancellation row is written last but carries the time and period of the
+                ' action it cancels: they serve its own time text, then the console's clock and
+                ' period go back to those of the rows before it.
+                If .Item("CodeAction") < 0 Then
+                    FeuilleTable.DataReel.periode = PeriodeAvant
+                    FeuilleTable.DataReel.TempsMatch = TempsAvant
+                End If
 
                 ' The second character of TypeJoueur picks the team, R or V. The player button is
                 ' looked up on the court table first, then on the bench. memoJprec is a form

@@ -34,6 +34,7 @@ Partial Public Class Form_FeuilleTableBeach
                 .Item("Supp") = True
                 Rligne.Item("TempsReel") = TempsReel
                 Rligne.Item("TempsMatch") = .Item("TempsMatch")
+                Rligne.Item("Periode") = .Item("Periode")
                 Rligne.Item("Str_TpsMatch") = .Item("Str_TpsMatch")
                 Rligne.Item("TypeJoueur") = .Item("TypeJoueur")
                 ' A negative code marks a reversing entry. Cancelling a goal (4) writes -4.

@@ -15,12 +15,15 @@ Partial Public Class Form_FeuilleTableBeach
 
             Dim code As Integer
             Dim Lib2mn As String = ""
+            Dim PeriodeAvant As Integer = FeuilleTable.DataReel.periode
+            Dim TempsAvant As Integer = FeuilleTable.DataReel.TempsMatch
             With DetAction
                 .Item("ID") = XML.ValeurXML_int(BaliseAct, "ID")
                 Dim idAction As Integer = .Item("ID")
                 .Item("TempsReel") = XML.ValeurXML_Date(BaliseAct, "TEMPS_REEL")
                 .Item("TempsMatch") = XML.ValeurXML_int(BaliseAct, "TEMPS_MATCH")
                 .Item("Periode") = XML.ValeurXML_int(BaliseAct, "PERIODE")
+                FeuilleTable.DataReel.periode = .Item("Periode")
                 .Item("CodeAction") = XML.ValeurXML_int(BaliseAct, "CODE_ACTION")
                 ' Sort key is match time then ID, each zero-padded to six digits so string order
                 ' matches numeric order. For example, TempsMatch 754 and ID 12 give
@@ -36,10 +39,17 @@ Partial Public Class Form_FeuilleTableBeach
                 End If
                 .Item("TypeJoueur") = XML.ValeurXML(BaliseAct, "TYPE_JOUEUR")
                 TypeJou = .Item("TypeJoueur")
-                ' The shared match time is left at this action's time, so after a reload it holds
-                ' the time of the last action read.
+                ' The shared match time and set are left at this action's, so after a reload they
+                ' hold those of the last action read.
                 FeuilleTable.DataReel.TempsMatch = .Item("TempsMatch")
                 .Item("Str_TpsMatch") = Afftemps(FeuilleTable.DataReel.TempsMatch, True)
+                ' A cancellation row is written last but carries the time and period of the
+                ' action it cancels: they serve its own time text, then the console's clock and
+                ' period go back to those of the rows before it.
+                If .Item("CodeAction") < 0 Then
+                    FeuilleTable.DataReel.periode = PeriodeAvant
+                    FeuilleTable.DataReel.TempsMatch = TempsAvant
+                End If
 
                 ' The second character of TypeJoueur names the team ("R" receiving, "V" visitor),
                 ' and the whole string is the control name of the player button. When no control

@@ -285,7 +285,7 @@ Public Class ConsolesTableTests
         End Try
     End Sub
 
-    ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action ; le menu de la grille annule l'action cliquée.</summary>
+    ''' <summary>La troisième exclusion disqualifie (bouton inactif) ; Annul. défait la dernière action ; le menu de la grille annule l'action cliquée, et un remplacement ensuite laisse le chrono où il était.</summary>
     <Fact>
     Public Sub LaTroisiemeExclusionDisqualifieEtAnnulDefaitLaDerniereAction()
         Programme.Executer(Sub()
@@ -320,15 +320,22 @@ Public Class ConsolesTableTests
                                    Dim recent As ButtonFeuille = Joueurs(FT.TableRec)(2)
                                    Dim butsRec As Integer() = {ancien.Joueur.buts, recent.Joueur.buts}
                                    Dim scoreRec As Integer = CInt(FT.TextScoreRec.Text)
+                                   FT.FeuilleTable.DataReel.TempsMatch = 4
                                    For Each jr As ButtonFeuille In {ancien, recent}
                                        Clic(jr)
                                        FT.ButtonBut.PerformClick()
+                                       FT.FeuilleTable.DataReel.TempsMatch = 19
                                    Next
                                    ClicDroit(FT.DataGridViewActions, 1)
                                    FT.AnnulationAction.PerformClick()
                                    Assert.Equal(butsRec(0), ancien.Joueur.buts)
                                    Assert.Equal(butsRec(1) + 1, recent.Joueur.buts)
                                    Assert.Equal(scoreRec + 1, CInt(FT.TextScoreRec.Text))
+                                   ' le remplacement rejoue les actions : l'annulation (faite à 00:04) ne ramène pas le chrono arrêté à 00:19
+                                   ClicDroit(FT.DataGridViewActions, 0)
+                                   FT.RemplacementJoueur.PerformClick()
+                                   Clic(ancien)
+                                   Assert.Equal(19, FT.FeuilleTable.DataReel.TempsMatch)
                                    FT.Close()
                                Finally
                                    If Console(code) IsNot Nothing Then Console(code).Close()
