@@ -118,7 +118,7 @@ Public Class BasesUsbMailTests
         Dim debut As Integer = Programme.Messages.Count
         Dim mails As String = "/tmp/federation/etat/mails"
         Dim desti As String = "t4-" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.org"
-        Dim feuille As String = Programme.Evaluer(Function() EcritFeuillePrete(80108, CONST_REPFEUILLES))
+        Dim feuille As String = Programme.Evaluer(Function() EcritFeuillePrete(80108, CONST_REPFEUILLES, Today))
         Try
             ' The mail form is modal: a timer of its own fills it in and sends once it shows.
             Dim liste As Integer = Programme.Evaluer(Function()

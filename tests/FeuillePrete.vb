@@ -1,8 +1,9 @@
 ''' <summary>A played match's sheet as the base holds it, signed by the home club and saved as the sheet form saves it.</summary>
 Public Module FeuillePrete
-    ''' <summary>Writes the .fdme of match CON_ID in the folder (ending with a separator); runs on the program's thread.</summary>
-    Public Function EcritFeuillePrete(conId As Integer, dossier As String) As String
+    ''' <summary>Writes the .fdme of match CON_ID in the folder (ending with a separator), dated jour when given; runs on the program's thread.</summary>
+    Public Function EcritFeuillePrete(conId As Integer, dossier As String, Optional jour As Date = Nothing) As String
         Dim f As feuille = FonctionsFeuille.Data.listefeuille.litBaseId(conId)
+        If jour <> Nothing Then f.dateRenc = jour
         f.sign_rec.ACTIVE = True
         Dim xml As New XMLFeuille With {.feuille = f}
         Dim nom As String = f.CreeNomFich(".fdme")
