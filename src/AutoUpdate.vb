@@ -181,6 +181,7 @@ Public Module AutoUpdate
                 myWebClient = New WebClient()
                 myWebClient.Credentials = New NetworkCredential(LeUser, LePass)
                 myWebClient.DownloadFile("http://downloads.example/Outils/Alerte.rtf", RepFich)
+                myWebClient.Dispose()
 
                 Dim FormInf As New Form_Info
                 FormInf.RichTextBoxInfo.ResetText()
@@ -189,6 +190,7 @@ Public Module AutoUpdate
                 FormInf.Enabled = True
                 FormInf.ButtonFerme.Visible = True
                 FormInf.ShowDialog()
+                FormInf.Dispose()
                 File.Delete(RepFich)
 
             End If
@@ -287,9 +289,9 @@ Public Module AutoUpdate
                 Catch ex As Exception
 
                 End Try
-                If File.Exists(oUsbAvecSetup.path & "/" & CONST_NOMREPSAUVE & "/" & "dotNetFx40_Full_x86_x64.exe") Then
+                If File.Exists(oUsbAvecSetup.path & "/" & CONST_NOMREPSAUVE & "/" & "AuxSetup/dotNetFx40_Full_x86_x64.exe") Then
 
-                    File.Copy(oUsbAvecSetup.path & "/" & CONST_NOMREPSAUVE & "/" & "dotNetFx40_Full_x86_x64.exe", CONST_REPDATA & "dotNetFx40_Full_x86_x64.exe")
+                    File.Copy(oUsbAvecSetup.path & "/" & CONST_NOMREPSAUVE & "/" & "AuxSetup/dotNetFx40_Full_x86_x64.exe", CONST_REPDATA & "dotNetFx40_Full_x86_x64.exe")
                 End If
                 If File.Exists(oUsbAvecSetup.path & "/" & CONST_NOMREPSAUVE & "/" & "Handball_Assistance_V2.exe") Then
                     File.Copy(oUsbAvecSetup.path & "/" & CONST_NOMREPSAUVE & "/" & "Handball_Assistance_V2.exe", CONST_REPDATA & "Handball_Assistance_V2.exe")
