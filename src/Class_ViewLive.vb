@@ -330,6 +330,7 @@ Public Class Class_ViewLive
             Exit Sub
         End If
         sender.dispose()
+        If TimerRefresh IsNot Nothing Then TimerRefresh.Dispose()
         TimerRefresh = New System.Timers.Timer(1000)
         AddHandler TimerRefresh.Elapsed, AddressOf BcleTempsAct
         TimerRefresh.Start()
@@ -348,6 +349,7 @@ Public Class Class_ViewLive
             FdmeConnect = True
         End If
         sender.dispose()
+        If TimerRefresh IsNot Nothing Then TimerRefresh.Dispose()
         TimerRefresh = New System.Timers.Timer(2000)
         AddHandler TimerRefresh.Elapsed, AddressOf BcleTemps
         TimerRefresh.Start()
