@@ -417,7 +417,7 @@ Public Class ControleFeuille
 
                         ' And binds tighter than Or, so this reads as (licence from another club
                         ' with a known club id) Or (team already flagged for an agreement).
-                        If Not joueur.lic.structlic.STR_ID = equ.Struct.STR_ID And joueur.lic.structlic.STR_ID <> 0 Or equ.convention <> 0 Then
+                        If (Not IsNothing(joueur.lic.structlic) AndAlso (Not joueur.lic.structlic.STR_ID = equ.Struct.STR_ID And joueur.lic.structlic.STR_ID <> 0)) Or equ.convention <> 0 Then
 
                             ' Marks the team with -1 as using an agreement.
                             ' DetecteAnomalieGenerale resets negative values to 0 at its start, so
@@ -729,12 +729,17 @@ Public Class ControleFeuille
 
 
             If joueur.typeJou.Substring(0, 1) = "O" Then
-                If Not joueur.lic.structlic.STR_ID = equ.Struct.STR_ID And joueur.lic.structlic.STR_ID <> 0 Or equ.convention <> 0 Then
+                If (Not IsNothing(joueur.lic.structlic) AndAlso (Not joueur.lic.structlic.STR_ID = equ.Struct.STR_ID And joueur.lic.structlic.STR_ID <> 0)) Or equ.convention <> 0 Then
+
+                    If equ.convention = 0 Then
+                        equ.convention = -1
+                    End If
 
                     Dim Ret = joueur.lic.EstDansConvention(equ, "O", FDME.conclusion.champ.niveau, FDME.conclusion.champ.sexe, FDME.dateRenc)
 
                     If equ.convention <> 0 And Ret > 0 Then
-                        Add_Anomalie(joueur.lic.AffNom_Club() & TEXT_ANOMALIE_CONVENTION(Ret), 256)
+                        ' From entry 15 on, the officials' table holds two entries more than the players' one.
+                        Add_Anomalie(joueur.lic.AffNom_Club() & TEXT_ANOMALIE_OFF_CONVENTION(If(Ret < 15, Ret, Ret + 2)), 256)
 
                     End If
 
@@ -1081,10 +1086,10 @@ Public Class ControleFeuille
                         If EstSaisi(joueur.lic) Then
 
                             nb = nb + 1
+                            If joueur.responsable Then
+                                trouve_cap = True
+                            End If
 
-                        End If
-                        If joueur.responsable Then
-                            trouve_cap = True
                         End If
                     Next
 
