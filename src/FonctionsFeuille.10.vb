@@ -296,11 +296,11 @@ Partial Module FonctionsFeuille
                 End If
             End If
             Cly.GetLogPW(numComite, table_pwd, login, pws)
-            Dim objetSSH As New SftpClient(domaine, Port, login, pws)
+            Using objetSSH As New SftpClient(domaine, Port, login, pws)
             objetSSH.Connect()
             objetSSH.ChangeDirectory(RepDesti)
             'transfere le fichier
-            Dim fichierTexte As New FileStream(Fichier, FileMode.Open)
+            Using fichierTexte As New FileStream(Fichier, FileMode.Open)
             ' The file is uploaded as NomFich.trf and renamed to NomFich only once it shows up in
             ' the listing, so anything polling RepDesti never picks up a partial upload under the
             ' final name.
@@ -326,6 +326,8 @@ Partial Module FonctionsFeuille
             objetSSH.Disconnect()
 
             Return datemaj
+            End Using
+            End Using
 
         Catch ex As Exception
             traiterreur(False, "Erreur UpLoadSSH " & ex.Message & vbCrLf & ex.StackTrace, True)
@@ -368,15 +370,18 @@ Partial Module FonctionsFeuille
     ''' </summary>
     Public Function CompressFichGz(NomFichOri As String, NomFichDesti As String) As Boolean
         Try
-            Dim f1 As New IO.Compression.GZipStream(File.Create(NomFichDesti), IO.Compression.CompressionMode.Compress)
-            Dim finput As FileStream = File.OpenRead(NomFichOri)
+            Using f1 As New IO.Compression.GZipStream(File.Create(NomFichDesti), IO.Compression.CompressionMode.Compress)
+            Using finput As FileStream = File.OpenRead(NomFichOri)
             ' In VB the bound is the last index, so this buffer holds 4097 bytes.
             Dim bufMer(4096) As Byte
             ' Closing the gzip stream writes its trailer. The .gz file is incomplete until then.
             StreamUtils.Copy(finput, f1, bufMer) : f1.Close() : finput.Close()
+            End Using
+            End Using
             Return True
         Catch ex As Exception
             traiterreur(False, "Erreur compression fichier :" & NomFichOri & vbCrLf & ex.StackTrace, True)
+            If File.Exists(NomFichDesti) Then File.Delete(NomFichDesti)
             Return False
         End Try
     End Function
