@@ -52,7 +52,7 @@ Partial Module FonctionsFeuille
                 ' Keeps sheets whose match is less than 5 days before or after now. Older sheets
                 ' are archived; sheets 5 or more days in the future stay where they are.
                 If Math.Abs(DateDiff(DateInterval.Day, feuille.dateRenc, Now)) < 5 Then
-                    Message = feuille.conclusion.coderenc & ":  " & feuille.dateRenc.ToString("dd/MM/yyyy hh:mm") & " " & feuille.conclusion.Des_rencontre(True)
+                    Message = feuille.conclusion.coderenc & ":  " & feuille.dateRenc.ToString("dd/MM/yyyy HH:mm") & " " & feuille.conclusion.Des_rencontre(True)
                     Form_EnvoiMail.ListBoxFeuille.Items.Add(Message)
                     System.IO.File.Copy(fi, CONST_REPFEUILLES & "/mail/" & NomFich)
                     AddFichRep = True
@@ -159,6 +159,7 @@ Partial Module FonctionsFeuille
         End If
         Dim fileStreamIn As IO.FileStream = IO.File.OpenRead(targetName)
         Dim zipInStream As New Zip.ZipInputStream(fileStreamIn)
+        Try
         Dim outBuilder As New System.Text.StringBuilder()
         Dim entry As Zip.ZipEntry
         Dim NomImp As String = ""
@@ -190,10 +191,13 @@ Partial Module FonctionsFeuille
                 ' writes anything.
                 Dim buf As IO.Stream = New System.IO.StreamWriter(sw).BaseStream
                 Dim buffer As Byte() = New Byte(4096) {}
-                If entry.IsFile Then
-                    Core.StreamUtils.Copy(zipInStream, buf, buffer)
-                End If
-                buf.Close()
+                Try
+                    If entry.IsFile Then
+                        Core.StreamUtils.Copy(zipInStream, buf, buffer)
+                    End If
+                Finally
+                    buf.Close()
+                End Try
                 ' Recomputed from the created file and trimmed so TestFeuilleDisque and the target
                 ' names use the trimmed name.
                 nomloc = System.IO.Path.GetFileNameWithoutExtension(NomImp).Trim
@@ -282,9 +286,11 @@ Partial Module FonctionsFeuille
         System.Windows.Forms.Cursor.Current = Cursors.Default
         ' Shown even when the zip held no .fdme entry.
         Call MsgBox("Les Feuilles de matchs ont été importées et sont prêtes pour export selrivan")
+        Finally
         zipInStream.Close()
         ' 5) Clean up.
         IO.Directory.SetCurrentDirectory(currentDir)
+        End Try
 
 
     End Sub
@@ -491,6 +497,7 @@ Partial Module FonctionsFeuille
 
                 connexPhoto.Open()
             End If
+            Return True
 
         Catch ex As Exception
             traiterreur(True, "Connexion à la base de données " & NomBase & " impossible , veuillez contacter le support " & ex.ToString, True)
