@@ -18,6 +18,7 @@ Partial Module FonctionsFeuille
 
     'Compacte la base MDB du fichier pointé par l'option du menu BASES\Compacte
     Function compacteBase(Optional ByVal NomBase As String = "") As Boolean
+        Dim renomme As Boolean = False
         Try
             If NomBase = "" Then NomBase = CONST_NOMFICHDATA
             ' Jet cannot compact a file that is open, so the shared connection is closed first and
@@ -33,10 +34,19 @@ Partial Module FonctionsFeuille
             ' RenameFile takes only the new file name, so the backup stays in CONST_REPDATA; this
             ' would fail if a previous backup had not been deleted.
             My.Computer.FileSystem.RenameFile(CONST_REPDATA & NomBase, NomBase & ".bak")
+            renomme = True
             ' The backup is the source and the original name is the destination, which must not
             ' exist; both files use the same password.
             oJet.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & CONST_REPDATA & NomBase & ".bak;Jet OLEDB:Database Password=" & PassUserDb, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & CONST_REPDATA & NomBase & ";Jet OLEDB:Database Password=" & PassUserDb)
         Catch ex As Exception
+            If renomme Then
+                Try
+                    If System.IO.File.Exists(CONST_REPDATA & NomBase) Then System.IO.File.Delete(CONST_REPDATA & NomBase)
+                    My.Computer.FileSystem.RenameFile(CONST_REPDATA & NomBase & ".bak", NomBase)
+                Catch ex1 As Exception
+                End Try
+            End If
+            traiterreur(False, "Compactage de la base " & NomBase & " impossible : " & ex.ToString, True)
         End Try
     End Function
 
