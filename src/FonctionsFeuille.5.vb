@@ -20,8 +20,8 @@ Partial Module FonctionsFeuille
 
     ''' <summary>
     ''' Opens the local Jet database and, if needed, rebuilds it, fills it from the federation
-    ''' service or the archive, then adds missing tables, columns and indexes. Returns False only
-    ''' when the file cannot be recreated, otherwise True.
+    ''' service or the archive, then adds missing tables, columns and indexes. Returns False when
+    ''' the file cannot be recreated or initialisation cannot go on, otherwise True.
     ''' </summary>
     Public Function InitBase(Optional ByVal NomBase As String = "") As Object
         Dim newbase As Boolean = False
@@ -58,6 +58,7 @@ Partial Module FonctionsFeuille
                     My.Computer.FileSystem.DeleteFile(CONST_REPDATA & NomBase)
                 Catch ex1 As Exception
                     traiterreur(False, "Supression du fichier " & NomBase & " échouée: " & vbCr & ex1.ToString, True)
+                    Return False
                 End Try
             End If
             Dim dbe As New DAO.DBEngineClass
@@ -71,7 +72,7 @@ Partial Module FonctionsFeuille
             Catch exopn As Exception
                 traiterreur(False, "Erreur : " & exopn.ToString, True)
                 traiterreur(True, "Impossible de recréer la base de donnée." & vbCr & "L'application va se terminer !", True)
-                ' The only path that returns False: the file could not be opened even after being
+                ' Returns False: the file could not be opened even after being
                 ' recreated.
                 Return False
             End Try
@@ -330,6 +331,7 @@ Partial Module FonctionsFeuille
             newbase = True
         End Try
         DeconnecteBase()
+        Dim newbaseEmf As Boolean = newbase
 
         Try
             ConnecteBase(NomBase)
@@ -528,7 +530,7 @@ Partial Module FonctionsFeuille
         End If
         DeconnecteBase()
 
-        If newbase Then
+        If newbaseEmf Then
             CreateTable("EQUIPES_MEDECINS_EMF", "CON_ID INTEGER NOT NULL,GEQ_NUM INTEGER NOT NULL,TYP_MED CHAR(2) NOT NULL,LIC_ID INTEGER NULL,LIC_NUM_LICENCE CHAR(13) NULL,IND_NOM  CHAR(50) NOT NULL,IND_PRENOM  CHAR(50) NULL,DATE_MAJ DATETIME NULL", "")
             DeconnecteBase()
             ConnecteBase(NomBase)
