@@ -53,7 +53,9 @@ Partial Module FonctionsFeuille
             sql = "select VALEUR from parametres where PARAM='CLUB_REF'"
 
             Dim cm As New OleDbCommand(sql, connex)
-            val1 = CInt(cm.ExecuteScalar)
+            Dim resultat As Object = cm.ExecuteScalar
+            If IsDBNull(resultat) Then resultat = 0
+            val1 = CInt(resultat)
             If IsDBNull(val1) Then
 
                 val1 = 0
@@ -125,7 +127,7 @@ Partial Module FonctionsFeuille
                             If IsNothing(util.password) Then
                                 val1 = False
                             Else
-                                val1 = (util.password <> "")
+                                val1 = val1 And (util.password <> "")
 
                                 If Not IsNothing(util.struct) Then
 
@@ -141,7 +143,7 @@ Partial Module FonctionsFeuille
                                             Form_SelStructSimule.ShowDialog()
                                         End If
 
-                                        val1 = Not IsNothing(util.struct_simule)
+                                        val1 = val1 And Not IsNothing(util.struct_simule)
 
                                     End If
                                 End If
@@ -167,7 +169,7 @@ Partial Module FonctionsFeuille
                     If IsNothing(util.password) Then
                         val1 = False
                     Else
-                        val1 = (util.password <> "")
+                        val1 = val1 And (util.password <> "")
 
                         If Not IsNothing(util.struct) Then
                             If util.struct.STR_TYP <> 4 And init_tel = False Then
@@ -177,7 +179,7 @@ Partial Module FonctionsFeuille
                                     Form_SelStructSimule.ShowDialog()
                                 End If
 
-                                val1 = Not IsNothing(util.struct_simule)
+                                val1 = val1 And Not IsNothing(util.struct_simule)
 
                             End If
                         End If
@@ -339,6 +341,7 @@ Partial Module FonctionsFeuille
                             i = i + 1
                             val1 = False
                         End If
+                        responsx.Close()
                     End If
 
 
@@ -474,6 +477,7 @@ Partial Module FonctionsFeuille
                             Else
                                 i = i + 1
                             End If
+                            responsx.Close()
                         End If
                         Succes = False
                     End Try
@@ -509,7 +513,7 @@ Partial Module FonctionsFeuille
                     errre = "Login ou Mot de passe inconnus"
                 End If
 
-                If UCase(u_xputil).IndexOf("MAINTENANCE") > 0 Then
+                If UCase(u_xputil).IndexOf("MAINTENANCE") >= 0 Then
                     u_xputil = ""
                     errre = "Selrivan en Maintenance,identification impossible"
                 End If
@@ -520,11 +524,11 @@ Partial Module FonctionsFeuille
                     .OkSelrivan = False
                     MsgBox(errre)
                 Else
-                    .connecte = True
-                    .OkSelrivan = True
-
                     Dim xmldoc2 As New XmlDocument
                     xmldoc2.LoadXml(u_xputil)
+
+                    .connecte = True
+                    .OkSelrivan = True
 
                     Dim navig As XPath.XPathNavigator = xmldoc2.CreateNavigator
 
@@ -719,7 +723,10 @@ Partial Module FonctionsFeuille
             WebReq.Method = WebRequestMethods.Ftp.ListDirectory
             reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
 
-            FileTrans = New StreamReader(reponsefbt1.GetResponseStream).ReadToEnd.Trim
+            Using lecteur As New StreamReader(reponsefbt1.GetResponseStream)
+                FileTrans = lecteur.ReadToEnd.Trim
+            End Using
+            reponsefbt1.Close()
 
             If FileTrans <> "" Then test_fich = True
 
@@ -754,7 +761,10 @@ Partial Module FonctionsFeuille
                 WebReq.Method = WebRequestMethods.Ftp.ListDirectory
                 reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
 
-                FileTrans = New StreamReader(reponsefbt1.GetResponseStream).ReadToEnd.Trim
+                Using lecteur As New StreamReader(reponsefbt1.GetResponseStream)
+                    FileTrans = lecteur.ReadToEnd.Trim
+                End Using
+                reponsefbt1.Close()
 
                 ' While verrou.txt exists, verrou1.txt is deleted once, on the first poll, and
                 ' only if this call created it.
@@ -765,6 +775,7 @@ Partial Module FonctionsFeuille
                         WebReq.Method = WebRequestMethods.Ftp.DeleteFile
 
                         reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
+                        reponsefbt1.Close()
                     Catch ex As Exception
 
                     End Try
@@ -790,6 +801,7 @@ Partial Module FonctionsFeuille
                 WebReq.Method = WebRequestMethods.Ftp.DeleteFile
 
                 reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
+                reponsefbt1.Close()
 
             Catch ex As Exception
 
@@ -847,6 +859,7 @@ Partial Module FonctionsFeuille
 
                 Verrouille_cache()
                 Dim myWebClient As New WebClient
+                Try
                 With myWebClient
                     .BaseAddress = ""
                     .QueryString = Nothing
@@ -859,7 +872,10 @@ Partial Module FonctionsFeuille
 
                     .Dispose()
                 End With
-                DeVerrouille_cache()
+                Finally
+                    myWebClient.Dispose()
+                    DeVerrouille_cache()
+                End Try
 
                 If Teste_Debut_Fich(CONST_REPDATA + NomFich + ".csv", "ERREUR") = True Then
                     i = i + 1
