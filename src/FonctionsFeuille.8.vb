@@ -376,6 +376,7 @@ Partial Module FonctionsFeuille
                 command.ExecuteNonQuery()
             End If
         Catch ex As Exception
+            traiterreur(False, "Erreur execution maj_param :" & nomparam & " -> " & ex.Message, True)
         End Try
         If reopen Then FonctionsFeuille.DeconnecteBase()
     End Sub
