@@ -33,6 +33,8 @@ Partial Friend Module FonctionsFeuille
         ' The permission check runs before anything is disconnected or deleted.
         If (Not Ok_Telech(SaisieFeuilles.util_en_cours, False)) Then Exit Sub
 
+        If Information.IsNothing(SaisieFeuilles.util_en_cours.struct) Then Exit Sub
+
         ' The current base is disconnected before the working file is deleted and recreated.
         DeconnecteBase()
 
