@@ -121,15 +121,15 @@ Partial Module Fonctions_pdf
                 Else
                     ' A slot with no licence still gets a row, with blank cells in the same
                     ' columns so the grid keeps its borders.
-                    For index = 1 To 11
+                    For index = 1 To If(Type_Pdf = 2, 22, 12)
 
                         FormateCell(Ligne.Cells(index - 1), , "Arial Narrow", FontStyle.Regular, 6, ParagraphAlignment.Center)
 
                     Next
                     If PdfComplet = True Then
-                        FormateCell(Ligne.Cells(11), , "Arial Narrow", FontStyle.Regular, 6, ParagraphAlignment.Center)
-                        FormateCell(Ligne.Cells(12), , "Arial Narrow", FontStyle.Regular, 6, ParagraphAlignment.Center)
-                        If Type_Pdf = 1 Then FormateCell(Ligne.Cells(13), , "Arial Narrow", FontStyle.Regular, 6, ParagraphAlignment.Center)
+                        FormateCell(Ligne.Cells(If(Type_Pdf = 2, 22, 12)), , "Arial Narrow", FontStyle.Regular, 6, ParagraphAlignment.Center)
+                        FormateCell(Ligne.Cells(If(Type_Pdf = 2, 23, 13)), , "Arial Narrow", FontStyle.Regular, 6, ParagraphAlignment.Center)
+                        If Type_Pdf = 1 Then FormateCell(Ligne.Cells(14), , "Arial Narrow", FontStyle.Regular, 6, ParagraphAlignment.Center)
                     End If
                 End If
             End With
