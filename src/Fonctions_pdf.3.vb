@@ -48,6 +48,8 @@ Partial Module Fonctions_pdf
             While Not TrouveFich
                 Try
                     nouvligne = newds.Tables(0).Rows(numfichier)
+                    DateDebPub = Nothing
+                    DateFinPub = Date.MaxValue
                     TrouveFich = True
                     If Not IsDBNull(nouvligne("DateDebut")) AndAlso IsDate(nouvligne("DateDebut")) Then
                         DateDebPub = CDate(nouvligne("DateDebut"))
