@@ -573,6 +573,10 @@ Partial Module Fonctions_pdf
 				Catch ex1 As Exception
 				End Try
 			End If
+			Try
+				IO.File.Delete(nomfichpdf + ".mdddl")
+			Catch ex2 As Exception
+			End Try
 		End Try
 
 	End Sub

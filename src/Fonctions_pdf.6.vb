@@ -540,6 +540,10 @@ Partial Module Fonctions_pdf
                     'OK- rien à faire , c'est un test!
                 End Try
             End If
+            Try
+                File.Delete(nomfichpdf & ".mdddl")
+            Catch ex2 As Exception
+            End Try
         End Try
 
     End Sub
