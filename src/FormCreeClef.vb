@@ -135,6 +135,7 @@ Public Class FormCreeClef
         End Select
     End Sub
     Private Sub init_listelic()
+        RemoveHandler sel_clef.OnLicSelected, AddressOf licclef_OnLicSelected
         AddHandler sel_clef.OnLicSelected, AddressOf licclef_OnLicSelected
         sel_clef.filt_qualite = {1, 2, 4, 5, 8, 10, 11}
         sel_clef.filt_struct = {}
@@ -202,6 +203,7 @@ Public Class FormCreeClef
         ReDim list_club(-1)
         If ComboComite.SelectedIndex > 0 Then
             filtcomite = list_comite(ComboComite.SelectedIndex)
+            sel_clef.filt_struct = {}
             ReDim list_club(-1)
             ReDim Preserve list_club(0)
             list_club(0) = filtcomite
