@@ -11,6 +11,7 @@ Public Class Form_Blessure
 #Region "Declarations"
     Private Labels_Commotion() As Label
     Private memoblessure As blessure
+    Private memolocalisation As Object = Nothing
     Private blesse As lic
     Private SenderButton As Button = Nothing
     Private MemoCommotionSel As Integer = -1
@@ -80,6 +81,7 @@ Public Class Form_Blessure
     End Sub
 
     Private Sub Button_Abandon_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button_Abandon.Click
+        If Not IsNothing(Me.memoblessure) Then Me.memoblessure.localisation = memolocalisation
         blesse.blessure = Me.memoblessure
         Maj_Sender(SenderButton)
         Close()
@@ -108,6 +110,7 @@ Public Class Form_Blessure
             ' Captured before Redessine swaps Nothing for an empty blessure, so Abandon can put
             ' back Nothing.
             memoblessure = blesse.blessure
+            If Not IsNothing(memoblessure) Then memolocalisation = memoblessure.localisation
             ' One flag per description. Every button Tag (0 to 22) indexes this array, so
             ' DES_BLESSURE needs at least 23 entries.
             ReDim blessure_active(FonctionsFeuille.DES_BLESSURE.Count - 1)
