@@ -93,6 +93,8 @@ Public Class Form_ChercheFeuille
             Next
         Catch ex As Exception
             traiterreur(False, "Erreur DirNS235517 :" + ex.Message + vbCrLf + ex.StackTrace, True)
+        Finally
+            If client IsNot Nothing Then client.Dispose()
         End Try
     End Sub
 
@@ -148,7 +150,7 @@ Public Class Form_ChercheFeuille
     ''' ListBox_ns222842 is checked first; the archive list is used only when it has no selection.
     ''' </summary>
     Private Sub ButtonRenvoiFeuile_Click(sender As Object, e As EventArgs) Handles ButtonRenvoiFeuile.Click
-        If Me.ListBox_ns222842.SelectedIndex >= 0 Then
+        If Me.ListBox_ns222842.SelectedIndex >= 0 AndAlso Me.ListBox_ns222842.SelectedIndex < ListeFichNS222842.Length Then
             RetraiteFich(ListeFichNS222842(Me.ListBox_ns222842.SelectedIndex))
         ElseIf Me.ListBox_ns235517.SelectedIndex >= 0 Then
             RetraiteFich(ListeFichNS235517(Me.ListBox_ns235517.SelectedIndex))
@@ -193,6 +195,7 @@ Public Class Form_ChercheFeuille
         FonctionsFeuille.FormVisuUpload = New Form_Anomalie
         FonctionsFeuille.FormVisuUpload.Show()
         Cursor.Current = Cursors.WaitCursor
+        Try
         xmlSave.DownloadFeuilleSSH(DataFich.Observation, DataFich.UrlFtp)
         With xmlSave.feuille
             CodeRencFich = .conclusion.coderenc
@@ -242,8 +245,11 @@ Public Class Form_ChercheFeuille
             If File.Exists(CONST_REPFEUILLES + Repertoire + ".XML") Then File.Delete(CONST_REPFEUILLES + Repertoire + ".XML")
             If File.Exists(CONST_REPFEUILLES + Repertoire + ".gz") Then File.Delete(CONST_REPFEUILLES + Repertoire + ".gz")
         End With
+        Finally
         FonctionsFeuille.FormVisuUpload.Close()
         FonctionsFeuille.FormVisuUpload.Dispose()
+        Cursor.Current = Cursors.Default
+        End Try
 
     End Sub
 
@@ -403,7 +409,7 @@ Public Class Form_ChercheFeuille
     Private Sub PictureVisuXML_Click(sender As Object, e As EventArgs) Handles PictureVisuXML.Click
         ' Does nothing when there is no current user structure.
         If Not IsNothing(SaisieFeuilles.util_en_cours.struct) Then
-            If Me.ListBox_ns222842.SelectedIndex >= 0 Then
+            If Me.ListBox_ns222842.SelectedIndex >= 0 AndAlso Me.ListBox_ns222842.SelectedIndex < ListeFichNS222842.Length Then
                 AffPdfXML(ListeFichNS222842(Me.ListBox_ns222842.SelectedIndex))
             ElseIf Me.ListBox_ns235517.SelectedIndex >= 0 Then
                 AffPdfXML(ListeFichNS235517(Me.ListBox_ns235517.SelectedIndex))
@@ -416,7 +422,7 @@ Public Class Form_ChercheFeuille
     Private Sub Button_Info_Click(sender As Object, e As EventArgs) Handles Button_Info.Click
 
         If Not IsNothing(SaisieFeuilles.util_en_cours.struct) Then
-            If Me.ListBox_ns222842.SelectedIndex >= 0 Then
+            If Me.ListBox_ns222842.SelectedIndex >= 0 AndAlso Me.ListBox_ns222842.SelectedIndex < ListeFichNS222842.Length Then
                 AffInfoXML(ListeFichNS222842(Me.ListBox_ns222842.SelectedIndex))
             ElseIf Me.ListBox_ns235517.SelectedIndex >= 0 Then
                 AffInfoXML(ListeFichNS235517(Me.ListBox_ns235517.SelectedIndex))
