@@ -49,7 +49,7 @@ Public Class Form_Connexion
                 TestConnexion(util_en_cours.login, util_en_cours.password)
                 DeconnecteBase()
 
-                If util_en_cours.struct.STR_TYP = 4 Then Change_Base(util_en_cours.struct.STR_NUM, BaseInit, cleflue.drive.path)
+                If Not IsNothing(util_en_cours.struct) AndAlso util_en_cours.struct.STR_TYP = 4 Then Change_Base(util_en_cours.struct.STR_NUM, BaseInit, cleflue.drive.path)
                 SaisieFeuilles.affmenu()
                 Close()
             Catch ex As Exception
