@@ -565,6 +565,7 @@ Partial Public Class Form_FeuilleTable
             Add_Action(memoJprec, 11)
 
             ' Stopping the match starts the half-time count from 0, shown in TextMiTemps.
+            MemoMiTemps = Environment.TickCount
             Timer_Mitemps.Enabled = True
             Timer_Mitemps.Start()
             Timer_Mitemps.Interval = 1000

@@ -118,6 +118,7 @@ Partial Public Class Form_FeuilleTable
                 ' not started.
                 If FeuilleTable.DataReel.periode < FeuilleTable.conclusion.champ.Param.NB_periodes Then
                     FeuilleTable.DataReel.periode += 1
+                    MemoMiTemps = Environment.TickCount
                     Timer_Mitemps.Enabled = True
                     Timer_Mitemps.Start()
                     Tps_MiTEmps = 0
@@ -133,6 +134,7 @@ Partial Public Class Form_FeuilleTable
                     Tps_2Mn_Rec -= 1
                     If Tps_2Mn_Rec = 0 Then
                         Init_Liste2Mn()
+                        Exit Sub
                     Else
                         Tps2mnRec.Text = Afftemps(Tps_2Mn_Rec, False)
                     End If
@@ -297,6 +299,7 @@ Partial Public Class Form_FeuilleTable
                     ButtonStart.BackColor = Color.Green
                 End If
                 Add_Action(memoJprec, 12)
+                MemoMiTemps = Environment.TickCount
                 Timer_Mitemps.Enabled = True
                 Timer_Mitemps.Start()
                 Timer_Mitemps.Interval = 1000

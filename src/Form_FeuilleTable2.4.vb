@@ -202,6 +202,7 @@ Partial Public Class Form_FeuilleTable2
             Add_Action(memoJprec, 11)
 
             ' While the match clock is stopped, the stoppage counter runs from 00:00.
+            MemoMiTemps = Environment.TickCount
             Timer_Mitemps.Enabled = True
             Timer_Mitemps.Start()
             Timer_Mitemps.Interval = 1000
@@ -384,6 +385,7 @@ Partial Public Class Form_FeuilleTable2
                 ' started.
                 If FeuilleTable.DataReel.periode < FeuilleTable.conclusion.champ.Param.NB_periodes Then
                     FeuilleTable.DataReel.periode += 1
+                    MemoMiTemps = Environment.TickCount
                     Timer_Mitemps.Enabled = True
                     Timer_Mitemps.Start()
                     Tps_MiTEmps = 0
@@ -400,6 +402,7 @@ Partial Public Class Form_FeuilleTable2
                     Tps_2Mn_Rec -= 1
                     If Tps_2Mn_Rec = 0 Then
                         Init_Liste2Mn()
+                        Exit Sub
                     Else
                         Tps2mnRec.Text = Afftemps(Tps_2Mn_Rec, False)
                     End If

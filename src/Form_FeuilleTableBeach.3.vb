@@ -536,6 +536,7 @@ Partial Public Class Form_FeuilleTableBeach
             ButtonStart.BackColor = Color.Green
             ' Period end is recorded before the half-time timer starts counting seconds from 0.
             Add_Action(memoJprec, Gestion_Erreur_V3.Action_Type_Simplon.Fin_Periode)
+            MemoMiTemps = Environment.TickCount
             Timer_Mitemps.Enabled = True
             Timer_Mitemps.Start()
             Timer_Mitemps.Interval = 1000

@@ -112,6 +112,7 @@ Partial Public Class Form_FeuilleTableBeach
                 ' timer runs.
                 If FeuilleTable.DataReel.periode < FeuilleTable.conclusion.champ.Param.NB_periodes Then
                     FeuilleTable.DataReel.periode += 1
+                    MemoMiTemps = Environment.TickCount
                     Timer_Mitemps.Enabled = True
                     Timer_Mitemps.Start()
                     Tps_MiTEmps = 0
@@ -129,6 +130,7 @@ Partial Public Class Form_FeuilleTableBeach
                     Tps_2Mn_Rec -= 1
                     If Tps_2Mn_Rec = 0 Then
                         Me.Init_Liste2Mn()
+                        Exit Sub
                     Else
                         Tps2mnRec.Text = Afftemps(Tps_2Mn_Rec, False)
                     End If
