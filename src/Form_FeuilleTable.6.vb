@@ -127,6 +127,7 @@ Partial Public Class Form_FeuilleTable
                         If Action_R Then .Item("ScoreR") -= 1 : TextScoreRec.Text -= 1 : nvlleligne.Item("Des_Act_R") = "Annulation But 7m " & BoutJoueur.DesJou
                         If Action_V Then .Item("ScoreV") -= 1 : TextScoreVis.Text -= 1 : nvlleligne.Item("Des_Act_V") = "Annulation But 7m " & BoutJoueur.DesJou
                         BoutJoueur.Joueur._7m -= 1
+                        Recalcule_Scores(NumRow, .Item("ScoreR"), .Item("ScoreV"))
                     Case 6 'Tir
                         BoutJoueur.Joueur.tirs -= 1
                         If Action_R Then nvlleligne.Item("Des_Act_R") = "Annulation Tir " & BoutJoueur.DesJou

@@ -315,22 +315,23 @@ Public Class ConsolesTableTests
                                    Assert.Equal(score, FT.TextScoreVis.Text)
                                    Assert.Equal(buts, j.Joueur.buts)
 
-                                   ' le menu de la grille annule le but plus ancien (ligne 1), pas le plus récent (ligne 0)
+                                   ' le menu de la grille annule le but de 7m plus ancien (ligne 1), pas le but plus récent (ligne 0), dont le score est recalculé
                                    Dim ancien As ButtonFeuille = Joueurs(FT.TableRec)(1)
                                    Dim recent As ButtonFeuille = Joueurs(FT.TableRec)(2)
                                    Dim butsRec As Integer() = {ancien.Joueur.buts, recent.Joueur.buts}
                                    Dim scoreRec As Integer = CInt(FT.TextScoreRec.Text)
                                    FT.FeuilleTable.DataReel.TempsMatch = 4
-                                   For Each jr As ButtonFeuille In {ancien, recent}
-                                       Clic(jr)
-                                       FT.ButtonBut.PerformClick()
-                                       FT.FeuilleTable.DataReel.TempsMatch = 19
-                                   Next
+                                   Clic(ancien)
+                                   FT.Button7m.PerformClick()
+                                   FT.FeuilleTable.DataReel.TempsMatch = 19
+                                   Clic(recent)
+                                   FT.ButtonBut.PerformClick()
                                    ClicDroit(FT.DataGridViewActions, 1)
                                    FT.AnnulationAction.PerformClick()
                                    Assert.Equal(butsRec(0), ancien.Joueur.buts)
                                    Assert.Equal(butsRec(1) + 1, recent.Joueur.buts)
                                    Assert.Equal(scoreRec + 1, CInt(FT.TextScoreRec.Text))
+                                   Assert.Equal(scoreRec + 1, CInt(FT.DataSetAction.Tables(0).Select("CodeAction = 4 AND TypeJoueur = '" & recent.Name & "'")(0)("ScoreR")))
                                    ' le remplacement rejoue les actions : l'annulation (faite à 00:04) ne ramène pas le chrono arrêté à 00:19
                                    ClicDroit(FT.DataGridViewActions, 0)
                                    FT.RemplacementJoueur.PerformClick()
