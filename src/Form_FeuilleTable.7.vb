@@ -411,7 +411,7 @@ Partial Public Class Form_FeuilleTable
             Dim RowAction As DataRow = DataSetAction.Tables(0).Rows.Find(IdAction)
             ' The cancelling entry is dated one millisecond after the original's real time, so
             ' 10:15:30.000 gives 10:15:30.001.
-            AnnulAction(RowAction, DateAdd(DateInterval.Second, 0.001, CDate(RowAction("TempsReel"))), MenuActionRow)
+            AnnulAction(RowAction, CDate(RowAction("TempsReel")).AddMilliseconds(1), MenuActionRow)
             Me.Refresh()
         End If
     End Sub
