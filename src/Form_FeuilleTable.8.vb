@@ -126,6 +126,14 @@ Partial Public Class Form_FeuilleTable
                 Me.BringToFront()
                 ' Fresh one-second timers replace the previous instances. Both start disabled and,
                 ' with AutoReset, tick every second once enabled.
+                If TimerMatch IsNot Nothing Then
+                    TimerMatch.Stop()
+                    TimerMatch.Dispose()
+                End If
+                If TimerTOut IsNot Nothing Then
+                    TimerTOut.Stop()
+                    TimerTOut.Dispose()
+                End If
                 TimerMatch = New System.Timers.Timer(1000)
                 AddHandler TimerMatch.Elapsed, Sub() TimerMatch_Tick()
                 TimerMatch.Enabled = False
@@ -154,7 +162,7 @@ Partial Public Class Form_FeuilleTable
                 Dim row As DataRow = DataSetAction.Tables(0).Rows.Find(CInt(DataGridViewActions.Rows(MenuActionRow).Cells("Col_ID").Value))
                 Dim Codeaction As Object = Abs(row("CodeAction"))
 
-                If Codeaction = 10 OrElse Codeaction = 11 Then
+                If Codeaction = 10 OrElse Codeaction = 11 OrElse Codeaction = 12 Then
                     ContextMenu_Action.Close()
                 End If
             End If

@@ -93,7 +93,7 @@ Partial Public Class Form_FeuilleTableBeach
             Dim Action_Code = DataSetAction.Tables(0).Rows.Find(CInt(DataGridViewActions.Rows(MenuActionRow).Cells("Col_ID").Value))
 
             Select Case Math.Abs(Action_Code("CodeAction"))
-                Case 10, 11
+                Case 10, 11, 12
                     ContextMenu_Action.Close()
                 Case Else
             End Select
