@@ -134,6 +134,7 @@ Partial Public Class Form_FeuilleTable2
                             newAction.Item("Des_Act_V") = "Annulation But 7m " & ButJouNew.DesJou
                         End If
                         ButJouNew.Joueur._7m -= 1
+                        Recalcule_Scores(NumRow, .Item("ScoreR"), .Item("ScoreV"))
                     Case CodeAction.tir
                         ButJouNew.Joueur.tirs -= 1
                         If JR Then newAction.Item("Des_Act_R") = "Annulation Tir " & ButJouNew.DesJou
