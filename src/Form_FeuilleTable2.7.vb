@@ -395,9 +395,9 @@ Partial Public Class Form_FeuilleTable2
         ' Rows.Find on the action table.
         Dim IdAction As Integer = DataGridViewActions.Rows(MenuActionRow).Cells("Col_ID").Value
         Dim DetAction As DataRow = Me.DataSetAction.Tables(0).Rows.Find(IdAction)
-        ' The cancellation is given a real time derived from the original row's TempsReel with
-        ' DateAdd, together with the grid row.
-        AnnulAction(DetAction, DateAdd(DateInterval.Second, 0.001, (DetAction("TempsReel"))), MenuActionRow)
+        ' The cancellation is given a real time one millisecond after the original row's
+        ' TempsReel, together with the grid row.
+        AnnulAction(DetAction, CDate(DetAction("TempsReel")).AddMilliseconds(1), MenuActionRow)
         Me.Refresh()
     End Sub
 
