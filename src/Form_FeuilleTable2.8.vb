@@ -121,11 +121,19 @@ Partial Public Class Form_FeuilleTable2
                 BringToFront()
                 ' Both timers are recreated stopped. System.Timers.Timer raises Elapsed on a
                 ' thread-pool thread, so the tick handlers must not touch controls directly.
+                If TimerMatch IsNot Nothing Then
+                    TimerMatch.Stop()
+                    TimerMatch.Dispose()
+                End If
                 TimerMatch = New Timers.Timer(1000)
                 AddHandler TimerMatch.Elapsed, AddressOf TimerMatch_Tick
                 TimerMatch.Enabled = False
                 TimerMatch.AutoReset = True
 
+                If TimerTOut IsNot Nothing Then
+                    TimerTOut.Stop()
+                    TimerTOut.Dispose()
+                End If
                 TimerTOut = New Timers.Timer(1000)
                 AddHandler TimerTOut.Elapsed, AddressOf TimerTout_Tick
                 TimerTOut.Enabled = False
@@ -141,7 +149,7 @@ Partial Public Class Form_FeuilleTable2
 
     ''' <summary>
     ''' Second guard for the action menu: it closes the menu when it opens during the match or on
-    ''' rows with codes 10 or 11.
+    ''' rows with codes 10, 11 or 12.
     ''' </summary>
     Private Sub ContextMenu_Action_Paint(sender As Object, e As PaintEventArgs) Handles ContextMenu_Action.Paint
         Try
@@ -149,7 +157,7 @@ Partial Public Class Form_FeuilleTable2
                 ContextMenu_Action.Close()
             Else
                 Select Case Math.Abs(DataSetAction.Tables(0).Rows.Find(CInt(DataGridViewActions.Rows(MenuActionRow).Cells("Col_ID").Value)).Item("CodeAction"))
-                    Case 10, 11
+                    Case 10, 11, 12
                         ContextMenu_Action.Close()
                 End Select
             End If
