@@ -63,7 +63,7 @@ Partial Public Class Form_FeuilleTableBeach
                         BoutonJoueur.Joueur.disqal = True
                         BoutonJoueur.Joueur.rapport = False
                     Case 13  'dis juge
-                        If BoutonJoueur.Name.Substring(1, 1).ToUpper = "R" Then .Item("Des_Act_R") = "Disqualification avec Rapport" & BoutonJoueur.DesJou()
+                        If BoutonJoueur.Name.Substring(1, 1).ToUpper = "R" Then .Item("Des_Act_R") = "Disqualification avec Rapport " & BoutonJoueur.DesJou()
                         If BoutonJoueur.Name.Substring(1, 1).ToUpper = "V" Then .Item("Des_Act_V") = "Disqualification avec Rapport " & BoutonJoueur.DesJou()
                         BoutonJoueur.Joueur.disqal = True
                         BoutonJoueur.Joueur.rapport = True
