@@ -171,6 +171,7 @@ Partial Public Class Form_FeuilleTableBeach
                         End If
                         ' A cancelled 7m goal also lowers the player's 7m count.
                         BoutonJoueur.Joueur._7m -= 1
+                        Recalcule_Scores(NumRow, .Item("ScoreR"), .Item("ScoreV"))
                     Case 6 ' supprimer   tirs
                         BoutonJoueur.Joueur.tirs -= 1
                         If isrec Then Rligne.Item("Des_Act_R") = "Annulation Tir " & BoutonJoueur.DesJou()
