@@ -424,7 +424,7 @@ Partial Public Class Form_FeuilleTableBeach
             Dim ActASupp As DataRow = Me.DataSetAction.Tables.Item(0).Rows.Find(IdAction)
             ' The cancellation is given a real time derived from the cancelled action's TempsReel
             ' rather than the current clock.
-            AnnulAction(ActASupp, DateAdd(DateInterval.Second, 0.001, ActASupp.Item("TempsReel")), MenuActionRow)
+            AnnulAction(ActASupp, CDate(ActASupp.Item("TempsReel")).AddMilliseconds(1), MenuActionRow)
             Me.Refresh()
         End If
 
