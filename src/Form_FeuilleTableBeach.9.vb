@@ -103,6 +103,7 @@ Partial Public Class Form_FeuilleTableBeach
 
                 BringToFront()
                 ' cré un timer pour l affichage du temps qui tourne
+                If TimerMatch IsNot Nothing Then TimerMatch.Stop() : TimerMatch.Dispose()
                 TimerMatch = New System.Timers.Timer(1000)
                 AddHandler TimerMatch.Elapsed, AddressOf TimerMatch_Tick
                 ' Both timers start disabled and fire every second only once something enables
@@ -110,6 +111,7 @@ Partial Public Class Form_FeuilleTableBeach
                 TimerMatch.Enabled = False
                 TimerMatch.AutoReset = True
 
+                If TimerTOut IsNot Nothing Then TimerTOut.Stop() : TimerTOut.Dispose()
                 TimerTOut = New System.Timers.Timer(1000)
                 AddHandler TimerTOut.Elapsed, AddressOf TimerTout_Tick
                 TimerTOut.Enabled = False
