@@ -108,8 +108,11 @@ Public Class Form_Photos
             Label_StrQual.Text = strsituation
             Lab_Fonctions.Text = Lic_en_cours.Aff_Fonctions()
 
+            Dim oldQR As Image = PictQR_Code.Image
             PictQR_Code.Image = Lic_en_cours.Cree_QRCODE
+            If oldQR IsNot Nothing AndAlso oldQR IsNot PictQR_Code.Image Then oldQR.Dispose()
 
+            Dim oldPhoto As Image = PhotoLicBox.Image
             If Not IsNothing(Lic_en_cours.LitPhoto()) Then
                 PhotoLicBox.Image = FonctionsFeuille.ResizeImage(Lic_en_cours.LitPhoto(), 180, 280, 150)
                 PhotoLicBox.BackColor = Color.Red
@@ -121,6 +124,7 @@ Public Class Form_Photos
                 PhotoLicBox.Image = Nothing
 
             End If
+            If oldPhoto IsNot Nothing AndAlso oldPhoto IsNot PhotoLicBox.Image Then oldPhoto.Dispose()
 
         End If
 
