@@ -42,6 +42,8 @@ Partial Public Class Form_SaisieBeach
         ' the sheet is reset. Numbers 3 and 4 have no allowance record.
         If frais_tot <> 0 Or sender.text <> "" Then
             Me.Controls.Find(ctrl_indtot, True)(0).Text = Format(frais_tot, "###.00 € ")
+            ' A cleared mileage beside a fee still shown clears only the mileage of the record.
+            If sender.text = "" AndAlso Not IsNothing(Frais_Off(CInt(lsttxt(1)))) Then Frais_Off(CInt(lsttxt(1))).Indkil = 0
         Else
             Me.Controls.Find(ctrl_indtot, True)(0).Text = ""
             sender.text = ""
