@@ -145,7 +145,7 @@ Partial Public Class Form_SaisieBeach : Inherits System.Windows.Forms.Form
 
         SyncLock FeuilleEdite.joueurs_rec.listeJou.SyncRoot
             For Each elem In FeuilleEdite.joueurs_rec.listeJou
-                If Not IsNothing(elem) Then
+                If Not IsNothing(elem) AndAlso Not IsNothing(elem.lic) Then
                     ' A set total is goals plus two per spectacular goal plus two per penalty. For
                     ' example, 3 goals, 1 spectacular and 1 penalty make 3 + 2 + 2 = 7.
                     Score_per1_rec += elem.buts
