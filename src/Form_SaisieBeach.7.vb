@@ -275,6 +275,7 @@ Partial Public Class Form_SaisieBeach
 
         Try
             If Alerte_Presence_INV() AndAlso Not Verrou_Feuille Then Exit Sub
+            VerifAuto()
             Form_Signature.signature = FeuilleEdite.sign_arb2
             Form_Signature.filtreLicNum = FeuilleEdite.arbitre2.NumLicence
             Form_Signature.ShowDialog()
@@ -331,7 +332,6 @@ Partial Public Class Form_SaisieBeach
 
         Try
             If Alerte_Presence_INV() AndAlso Not Verrou_Feuille Then Exit Sub
-            Alerte_Presence_INV()
             VerifAuto()
             Form_Signature.signature = FeuilleEdite.sign_tut
             Form_Signature.filtreLicNum = FeuilleEdite.tuteur.NumLicence

@@ -198,7 +198,7 @@ Partial Public Class Form_SaisieFeuille
             If Alerte_Presence_INV() AndAlso Not Verrou_Feuille Then
                 Exit Sub
             End If
-            ' Unlike the other handlers, no VerifAuto pass runs before this dialog.
+            VerifAuto()
             My.Forms.Form_Signature.signature = FeuilleEdite.sign_arb2
             My.Forms.Form_Signature.filtreLicNum = FeuilleEdite.arbitre2.NumLicence
             My.Forms.Form_Signature.ShowDialog()
