@@ -180,7 +180,7 @@ Partial Public Class Form_SaisieBeach
                 contenu = encode.GetBytes(MessageMemo)
                 Fich.Write(contenu, 0, contenu.Length)
                 Fich.Close()
-                Forme_alert.Message_alert.LoadFile(Contenu_Fich)
+                AjouteRtf(Forme_alert.Message_alert, Contenu_Fich)
 
             End If
             If ((Code_INVALIDAnomalie And 4) = 4) Then
@@ -193,12 +193,13 @@ Partial Public Class Form_SaisieBeach
                 contenu = encode.GetBytes(MessageMemo)
                 Fich.Write(contenu, 0, contenu.Length)
                 Fich.Close()
-                Forme_alert.Message_alert.LoadFile(Contenu_Fich)
+                AjouteRtf(Forme_alert.Message_alert, Contenu_Fich)
             End If
             ' Disabling the box makes the alert read-only.
             Forme_alert.Message_alert.Enabled = False
             Forme_alert.ShowDialog()
             Result_INV = Forme_alert.Corrige
+            Forme_alert.Dispose()
         Else
             Result_INV = False
         End If
@@ -223,14 +224,23 @@ Partial Public Class Form_SaisieBeach
             Forme_alert.Message_alert.Enabled = False
             Forme_alert.ShowDialog()
             Result_Score_corr = Forme_alert.Corrige
+            Forme_alert.Dispose()
 
         Else
             Result_Score_corr = False
         End If
 
         ' Either dialog answering "correct" is enough to block the caller.
+        Button_Verif.Enabled = True
         Return Result_INV Or Result_Score_corr
     End Function
+    Private Sub AjouteRtf(Boite As RichTextBox, Fichier As String)
+        Using T_Rtb As New RichTextBox
+            T_Rtb.LoadFile(Fichier)
+            Boite.Select(Boite.TextLength, 0)
+            Boite.SelectedRtf = T_Rtb.Rtf
+        End Using
+    End Sub
     Private Sub VerifAuto()
         Cursor.Current = Cursors.WaitCursor
         My.Application.DoEvents()

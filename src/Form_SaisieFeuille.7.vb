@@ -481,8 +481,8 @@ Partial Public Class Form_SaisieFeuille
             Fa.Message_alert.ResetText()
 
             ' Val is a bit set: 1 for the officials, 2 for the home club's licences, 4 for the
-            ' visitor's. Each set bit rewrites the same temp file and reloads the box, so only the
-            ' last one is displayed. For example, Val = 6 shows only the visitor alert.
+            ' visitor's. Each set bit rewrites the same temp file and adds it to the box, so Val = 6
+            ' shows both clubs' alerts.
             If (Val And 1) = 1 Then
                 Dim file As IO.FileStream
                 file = IO.File.Create(temp)
@@ -504,7 +504,7 @@ Partial Public Class Form_SaisieFeuille
                 smem = utf8.GetBytes(txt_alert)
                 file.Write(smem, 0, smem.Length)
                 file.Close()
-                Fa.Message_alert.LoadFile(temp)
+                AjouteRtf(Fa.Message_alert, temp)
             End If
             If (Val And 4) = 4 Then
                 Dim file As IO.FileStream
@@ -516,7 +516,7 @@ Partial Public Class Form_SaisieFeuille
                 smem = utf8.GetBytes(txt_alert)
                 file.Write(smem, 0, smem.Length)
                 file.Close()
-                Fa.Message_alert.LoadFile(temp)
+                AjouteRtf(Fa.Message_alert, temp)
             End If
             ' Disabled so the alert text is read-only.
             Fa.Message_alert.Enabled = False
@@ -563,6 +563,13 @@ Partial Public Class Form_SaisieFeuille
         Return retourINV Or retourScore
 
     End Function
+    Private Sub AjouteRtf(Boite As RichTextBox, Fichier As String)
+        Using T_Rtb As New RichTextBox
+            T_Rtb.LoadFile(Fichier)
+            Boite.Select(Boite.TextLength, 0)
+            Boite.SelectedRtf = T_Rtb.Rtf
+        End Using
+    End Sub
 
     ''' <summary>
     ''' Same check as the Verif button, but VisuAnomalie(True) is used and nothing waits for the
