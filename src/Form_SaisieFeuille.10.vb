@@ -38,8 +38,10 @@ Partial Public Class Form_SaisieFeuille
         table2.ForeColor = TableResult.ForeColor
         Dim k As Integer = 0
         For Each rowsty As RowStyle In TableResult.RowStyles
-            TableResult.RowStyles(k).Height = rowsty.Height
-            TableResult.RowStyles(k).SizeType = rowsty.SizeType
+            table2.RowStyles.Add(New RowStyle())
+            table2.RowStyles(k).Height = rowsty.Height
+            table2.RowStyles(k).SizeType = rowsty.SizeType
+            k += 1
         Next
         table2.Visible = True
         With FeuilleEdite
@@ -164,6 +166,9 @@ Partial Public Class Form_SaisieFeuille
             Text_TBB.Width = espacement
             ' Integer division gives an equal whole-number share. Five columns get 20% each, six
             ' get 16% (96% in all), seven get 14% (98%).
+            Do While table2.ColumnStyles.Count < table2.ColumnCount
+                table2.ColumnStyles.Add(New ColumnStyle())
+            Loop
             For Each cols As ColumnStyle In table2.ColumnStyles
                 cols.SizeType = SizeType.Percent
                 cols.Width = 100 \ table2.ColumnCount
