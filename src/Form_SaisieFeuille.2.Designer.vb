@@ -877,7 +877,7 @@ Partial Class Form_SaisieFeuille
         Me.TableResult.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableResult.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableResult.Controls.Add(Me.TableGroupPer1, 0, 0)
-        Me.TableResult.Controls.Add(Me.TableGroupScore5, 4, 0)
+        Me.TableResult.Controls.Add(Me.TableGroupScore5, 6, 0)
         Me.TableResult.Controls.Add(Me.TableGroupScore4, 5, 0)
         Me.TableResult.Controls.Add(Me.TableGroupScore3, 4, 0)
         Me.TableResult.Controls.Add(Me.TableGroupScore2, 3, 0)
