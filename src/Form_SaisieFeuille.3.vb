@@ -19,7 +19,7 @@ Partial Public Class Form_SaisieFeuille
     ''' </summary>
     Private Sub maj_off_licT(ByVal licencie As lic, ByVal ligne As Integer)
         Dim tabmajoff() As Integer = {2, 3, 5, 6, 7, 8}
-        Dim tabmaj() As Integer = {4, 6, 7, 8}
+        Dim tabmaj() As Integer = {4, 5, 6, 7, 8}
         Dim tabnp() As Integer = {10, 11, 12}
         Dim tabLib() As Integer = {0, 1, 2, 9, 10, 11}
         Dim tabLib2() As Integer = {5, 6, 7}
