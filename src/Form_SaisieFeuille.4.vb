@@ -39,6 +39,27 @@ Partial Public Class Form_SaisieFeuille
         ' sum is zero.
         If ind_km <> 0 Or sender.Text <> "" Then
             Controls.Find(key_tot, True)(0).Text = Format(ind_km, "###.00 € ")
+            ' A cleared mileage beside an allowance still shown clears only the mileage of the line.
+            If sender.text = "" Then
+                Select Case ind(1)
+                    Case 2
+                        FeuilleEdite.frais_secretaire.Indkil = 0
+                    Case 3
+                        FeuilleEdite.frais_chronometreur.Indkil = 0
+                    Case 4
+                        FeuilleEdite.frais_tuteur.Indkil = 0
+                    Case 8
+                        FeuilleEdite.frais_delegue.Indkil = 0
+                    Case 7
+                        FeuilleEdite.frais_suiv.Indkil = 0
+                    Case 5
+                        FeuilleEdite.frais_arb1.Indkil = 0
+                    Case 6
+                        FeuilleEdite.frais_arb2.Indkil = 0
+                    Case 9
+                        FeuilleEdite.frais_delegue_off.Indkil = 0
+                End Select
+            End If
         Else
             Controls.Find(key_tot, True)(0).Text = ""
             sender.text = ""

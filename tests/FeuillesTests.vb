@@ -74,6 +74,13 @@ Public Class FeuillesTests
                                       Dim sigAvant As Boolean = Champ(f, "Button_Sig_Sec").Enabled
                                       Choisit(f, "Off_selected", "off_2", jr(3))
                                       Dim sigApres As Boolean = Champ(f, "Button_Sig_Sec").Enabled
+                                      ' Mileage, then an allowance, then the mileage cleared: the allowance stays.
+                                      For Each saisie In {"off_2_indkil=12", "off_2_indfct=30", "off_2_indkil="}
+                                          Dim boite As Control = Champ(f, saisie.Split("="c)(0))
+                                          boite.Text = saisie.Split("="c)(1)
+                                          Appelle(f, If(saisie.Contains("indkil"), "chgt_indkil", "chgt_indfct"), boite, EventArgs.Empty)
+                                      Next
+                                      Dim frais As Single() = {f.FeuilleEdite.frais_secretaire.Indkil, f.FeuilleEdite.frais_secretaire.Indfrais}
                                       Champ(f, "Text_RA").Text = "28"
                                       Champ(f, "Text_RB").Text = "25"
                                       ' Checked as "Vérification Saisie Feuille" checks it, with no responsible official entered.
@@ -92,12 +99,13 @@ Public Class FeuillesTests
                                       relue.InitConc(relue.conclusion)
                                       Dim fichier As String = relue.NomFichSveExistant
                                       relue.lit_fdme(fichier)
-                                      Return New With {doublon, erreurControle, sigAvant, sigApres, pdf, noms, fichier, relue, .lics = {jr(0).LIC_ID, jr(1).LIC_ID, jv(0).LIC_ID, jr(3).LIC_ID}}
+                                      Return New With {doublon, erreurControle, sigAvant, sigApres, frais, pdf, noms, fichier, relue, .lics = {jr(0).LIC_ID, jr(1).LIC_ID, jv(0).LIC_ID, jr(3).LIC_ID}}
                                   End Function)
         Assert.True(r.doublon)
         Assert.Equal("", r.erreurControle)
         Assert.False(r.sigAvant)
         Assert.True(r.sigApres)
+        Assert.Equal(New Single() {0, 30}, r.frais)
         Assert.NotEqual("", r.fichier)
         With r.relue
             Assert.Equal(7, Joueur(.joueurs_rec, r.lics(0)).numero)
