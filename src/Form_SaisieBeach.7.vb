@@ -210,7 +210,14 @@ Partial Public Class Form_SaisieBeach
                     ' A referee's signature that has just become active locks the sheet and saves
                     ' it at once. The name must be at least 7 characters, or Substring throws and
                     ' the rest is skipped.
-                    If nom.ToUpper.Substring(0, 7) = "SIG_ARB" And .ACTIVE Then Maj_Verrou_feuille() : SauvegardeFDME(False)
+                    If nom.ToUpper.Substring(0, 7) = "SIG_ARB" And .ACTIVE Then
+                        Try
+                            Maj_Verrou_feuille()
+                            SauvegardeFDME(False)
+                        Catch exSauve As Exception
+                            traiterreur(False, "Erreur sauvegarde " + exSauve.Message, True)
+                        End Try
+                    End If
                 End If
             End With
         Catch ex As Exception

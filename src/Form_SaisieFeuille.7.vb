@@ -124,8 +124,12 @@ Partial Public Class Form_SaisieFeuille
                     .memoActive = .ACTIVE
                     FeuilleEdite.OkSauvegarde = True
                     If nom.ToUpper.Substring(0, 7) = "SIG_ARB" And (.ACTIVE = True) Then
-                        Maj_Verrou_feuille()
-                        SauvegardeFDME(False)
+                        Try
+                            Maj_Verrou_feuille()
+                            SauvegardeFDME(False)
+                        Catch exSauve As Exception
+                            traiterreur(False, "Erreur sauvegarde " + exSauve.Message, True)
+                        End Try
                     End If
                 End If
 
@@ -259,7 +263,6 @@ Partial Public Class Form_SaisieFeuille
             If Alerte_Presence_INV() AndAlso Not Verrou_Feuille Then
                 Exit Sub
             End If
-            Alerte_Presence_INV()
             VerifAuto()
             My.Forms.Form_Signature.signature = FeuilleEdite.sign_tut
             My.Forms.Form_Signature.filtreLicNum = FeuilleEdite.tuteur.NumLicence
@@ -522,6 +525,7 @@ Partial Public Class Form_SaisieFeuille
             Fa.Message_alert.Enabled = False
             Fa.ShowDialog()
             retourINV = Fa.Corrige
+            Fa.Dispose()
         Else
             ' No licence alert counts as nothing to correct.
             retourINV = False
@@ -554,10 +558,13 @@ Partial Public Class Form_SaisieFeuille
             Fa.Message_alert.Enabled = False
             Fa.ShowDialog()
             retourScore = Fa.Corrige
+            Fa.Dispose()
         Else
             retourScore = False
         End If
 
+
+        Button_Verif.Enabled = True
 
         ' Either alert the user chose to correct is enough to block the caller.
         Return retourINV Or retourScore
@@ -574,7 +581,7 @@ Partial Public Class Form_SaisieFeuille
     ''' <summary>
     ''' Same check as the Verif button, but VisuAnomalie(True) is used and nothing waits for the
     ''' anomaly window. It re-enables Button_Verif and restores the cursor, which
-    ''' Alerte_Presence_INV leaves as they were.
+    ''' Alerte_Presence_INV leaves as it was.
     ''' </summary>
     Private Sub VerifAuto()
         Dim Cf As ControleFeuille
