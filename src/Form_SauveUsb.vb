@@ -37,13 +37,13 @@ Public Class Form_SauveUsb
     End Sub
 
     ''' <summary>
-    ''' Case 1 scans the drives and copies to every key found. Case 3 only asks for another key and
+    ''' Cases 1 and 4 scan the drives and copy to every key found. Case 3 only asks for another key and
     ''' moves to 4. Other states do nothing.
     ''' </summary>
     Public Sub TesteSauvegarde(Optional dialogUsb As Boolean = True)
         Dim listeclefs() As Object
         Select Case ActionUsb
-            Case 1
+            Case 1, 4
                 ButtonOui.Visible = False
                 ButtonNon.Text = "Abandon"
                 ButtonNon.Visible = True
@@ -67,11 +67,17 @@ Public Class Form_SauveUsb
                     If dialogUsb And Me.Visible Then
                         LabelActionUsb.Text = "Attente insertion clef usb"
                         ActionUsb = 2
-                        ' This loop keeps the form responsive while it waits. It ends only when a
-                        ' handler changes ActionUsb, as Abandon does by setting it to 0.
+                        ' This loop keeps the form responsive while it waits. It ends when Abandon
+                        ' sets ActionUsb to 0, or when a key is found, which sets it to 1.
                         Do Until ActionUsb <> 2
                             Application.DoEvents()
+                            For Each drive In objFSO.Drives
+                                If ActionUsb = 2 AndAlso EstClefUsb(drive) Then ActionUsb = 1
+                            Next
                         Loop
+                        If ActionUsb = 0 Then Exit Sub
+                        TesteSauvegarde(dialogUsb)
+                        Exit Sub
                     Else
                         Exit Sub
                     End If
@@ -91,7 +97,7 @@ Public Class Form_SauveUsb
                 ButtonNon.Visible = True
             Case 3
                 LabelActionUsb.Text = "Veuillez introduire une autre clef USB !"
-                ButtonOui.Visible = False
+                ButtonOui.Visible = True
                 ButtonNon.Text = "Abandon"
                 ActionUsb = 4
         End Select
