@@ -279,6 +279,7 @@ Public Class Form_SelStructSimule
             ' Rebuilds the club list for the comité now in the combo.
             ChangeComite()
         Else
+            ReDim list_club(-1)
             ComboComite.Visible = False
             ComboClub.Visible = False
         End If
