@@ -22,9 +22,9 @@ Public Class Form_SelectBase
                 If detfile.DateFich <> Date.MinValue Then
                     listeIndex(ListBoxBase.Items.Count) = compt
                     If IsNothing(fonctionsfeuille.Data.listestructures.chercheNum(detfile.Nomfich)) Then
-                        ListBoxBase.Items.Add(Format(detfile.DateFich, "dd/MM/yyyy hh:mm") & "  --- " & detfile.Nomfich & " --- ")
+                        ListBoxBase.Items.Add(Format(detfile.DateFich, "dd/MM/yyyy HH:mm") & "  --- " & detfile.Nomfich & " --- ")
                     Else
-                        ListBoxBase.Items.Add(Format(detfile.DateFich, "dd/MM/yyyy hh:mm") & "  --- " & detfile.Nomfich & " --- " & fonctionsfeuille.Data.listestructures.chercheNum(detfile.Nomfich).STR_NOM)
+                        ListBoxBase.Items.Add(Format(detfile.DateFich, "dd/MM/yyyy HH:mm") & "  --- " & detfile.Nomfich & " --- " & fonctionsfeuille.Data.listestructures.chercheNum(detfile.Nomfich).STR_NOM)
                     End If
                 End If
 
