@@ -33,6 +33,8 @@ Public Class Form_VisuTelech
         Else
             e.HasMorePages = False
         End If
+        font1.Dispose()
+        bl1.Dispose()
 
     End Sub
 
@@ -41,6 +43,7 @@ Public Class Form_VisuTelech
         oVISU.WindowState = FormWindowState.Maximized
         oVISU.Document = Me.PrintDocument1
         oVISU.ShowDialog()
+        oVISU.Dispose()
 
     End Sub
 
@@ -49,8 +52,9 @@ Public Class Form_VisuTelech
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
-        ' Each print or preview pass starts from the first character; ipage is not reset here.
+        ' Each print or preview pass starts from the first character and from page 1.
         m_nFirstCharOnPage = 0
+        ipage = 1
     End Sub
 
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
