@@ -243,8 +243,7 @@ Partial Public Class Form_SaisieBeach
         TableLayoutCopie.ForeColor = TableResult.ForeColor
         Dim Index As Integer = 0
         For Each rowStyle As RowStyle In TableResult.RowStyles
-            TableResult.RowStyles(Index).Height = rowStyle.Height
-            TableResult.RowStyles(Index).SizeType = rowStyle.SizeType
+            TableLayoutCopie.RowStyles.Add(New RowStyle(rowStyle.SizeType, rowStyle.Height))
         Next
 
 
@@ -286,6 +285,9 @@ Partial Public Class Form_SaisieBeach
             Text_RA.Width = (largeur)
             Text_RB.Width = (largeur)
 
+            While TableLayoutCopie.ColumnStyles.Count < TableLayoutCopie.ColumnCount
+                TableLayoutCopie.ColumnStyles.Add(New ColumnStyle())
+            End While
             For Each columnStyle As ColumnStyle In TableLayoutCopie.ColumnStyles
                 columnStyle.SizeType = SizeType.Percent
                 ' Integer division: 100 \ 5 = 20 percent per column.
