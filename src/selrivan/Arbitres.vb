@@ -18,7 +18,7 @@ Public Class listearbitre
         Dim indx
 
         If IsArray(listeid) Then
-            indx = Array.IndexOf(listeid, IND_ID)
+            indx = Array.LastIndexOf(listeid, IND_ID)
             If indx >= 0 Then
                 chercheID = listeArb(indx)
             Else
@@ -199,6 +199,7 @@ Public Class listearbitre
                     With listeArb(taillebaseindx)
                         .ARB_ID = darow("ARB_ID")
                         If Not IsDBNull(darow("ARB_GRADE")) Then .grade = darow("ARB_GRADE")
+                        If Not IsDBNull(darow("ARB_GROUPE")) Then .groupe = darow("ARB_GROUPE")
                         If Not IsDBNull(darow("ARB_APPELLATION")) Then .appellation = darow("ARB_APPELLATION")
                         If Not IsDBNull(darow("ARB_STATUT")) Then .statut = darow("ARB_STATUT")
 
