@@ -280,7 +280,7 @@ Public Class Champ
 
             mycmd.Connection = connex
             mycmd.CommandText = sql
-            Dim T As Integer = mycmd.ExecuteScalar
+            Dim T As Object = mycmd.ExecuteScalar
             If IsNothing(T) = False Then
 
                 NbMax_NonJIPES = T
