@@ -101,6 +101,7 @@ Public Class ParamChamp
 
 			adapt.SelectCommand = New OleDbCommand(req, connex)
 
+			donnee = New DataSet
 			adapt.Fill(donnee)
 
 			If donnee.Tables(0).Rows.Count > 0 Then
