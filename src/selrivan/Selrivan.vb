@@ -45,11 +45,11 @@ Public Class jou
             Dim _Deja_Enregistre As Boolean = False
             ' Only one entry is kept per match time: an entry at the same moment is updated rather
             ' than added.
-            For Each _Commotion As Commotion In Me.lic.Commotions
-                If _Commotion.Moment = TpsMatch Then
+            For _Index As Integer = 0 To Me.lic.Commotions.Count - 1
+                If Me.lic.Commotions(_Index).Moment = TpsMatch Then
                     _Deja_Enregistre = True
-                    _Commotion.Poursuite = _Poursuite
-                    _Commotion.Attente = _Attente
+                    Me.lic.Commotions(_Index).Poursuite = _Poursuite
+                    Me.lic.Commotions(_Index).Attente = _Attente
                 End If
             Next
             If Not _Deja_Enregistre Then
