@@ -469,7 +469,7 @@ Public Class feuille
                 commandBase.CommandText = sql
                 id_gen = commandBase.ExecuteScalar
 
-                If id_gen < 0 Then id_gen = id_gen - 1 Else id_gen = -1
+                If Not IsDBNull(id_gen) AndAlso id_gen < 0 Then id_gen = id_gen - 1 Else id_gen = -1
 
                 sql = "INSERT INTO feuilles (FEM_ID,CON_ID) values (" & id_gen & "," & CON_ID & ")"
                 commandBase.Connection = connex
