@@ -85,6 +85,7 @@ Public Class TravauxTests
                     f.sc_Fi_rec = 25
                     f.sc_Fi_vis = 22
                     f.comm_rapport = "Rencontre sans incident"
+                    f.XML_PARAM_FEUILLE = "<NB_PERIODE>2</NB_PERIODE>"
                     SauveFeuilleMdb(f)
                     femId = f.FEM_ID
                     anomalies = f.Text_Anomalie
@@ -96,6 +97,8 @@ Public Class TravauxTests
             Assert.Equal(25, relue.sc_Fi_rec)
             Assert.Equal(22, relue.sc_Fi_vis)
             Assert.Equal("Rencontre sans incident", relue.comm_rapport)
+            ' Read back as the parameters, so the next save keeps them.
+            Assert.Equal("<NB_PERIODE>2</NB_PERIODE>", relue.XML_PARAM_FEUILLE)
             ' The checks run to the end on a sheet with no officials yet: scores without goals.
             Assert.Contains("différent de la somme des buts saisis", anomalies)
         Finally

@@ -1252,9 +1252,9 @@ Namespace selrivan
                             .date_homol = CType(rw("FEM_DATE_SCORE_HOMO"), Date)
                         End If
                         If Not IsDBNull(rw("XML_PARAM_FEUILLE")) Then
-                            .XML_DETAIL_FEUILLE = CType(rw("XML_PARAM_FEUILLE"), String)
+                            .XML_PARAM_FEUILLE = CType(rw("XML_PARAM_FEUILLE"), String)
                             ' Wrapped so that lit_param finds PARAM_FEUILLE under the first child.
-                            lit_param(.conclusion, "<FEUILLE><PARAM_FEUILLE>" & .XML_DETAIL_FEUILLE & "</PARAM_FEUILLE></FEUILLE>")
+                            lit_param(.conclusion, "<FEUILLE><PARAM_FEUILLE>" & .XML_PARAM_FEUILLE & "</PARAM_FEUILLE></FEUILLE>")
                         End If
                         If Not IsDBNull(rw("XML_DETAIL_FEUILLE")) Then
                             .XML_DETAIL_FEUILLE = CType(rw("XML_DETAIL_FEUILLE"), String)
@@ -1418,8 +1418,8 @@ Namespace selrivan
                             .officiels_rec.LicFeuille("OR", .FEM_ID, .conclusion.EqRec, nb_joueur)
                             .officiels_vis.LicFeuille("OV", .FEM_ID, .conclusion.EqVis, nb_joueur)
 
-                            .officiels_rec.LitMedecin(.conclusion.CON_ID, .conclusion.EqRec, .conclusion.champ.NB_off)
-                            .officiels_vis.LitMedecin(.conclusion.CON_ID, .conclusion.EqVis, .conclusion.champ.NB_off)
+                            .officiels_rec.LitMedecin(.FEM_ID, .conclusion.EqRec, .conclusion.champ.NB_off)
+                            .officiels_vis.LitMedecin(.FEM_ID, .conclusion.EqVis, .conclusion.champ.NB_off)
 
                             If Not IsDBNull(rw("FEM_INDIC_SORT")) Then
                                 .tirage_sort = CType(rw("FEM_INDIC_SORT"), Boolean)
