@@ -93,7 +93,7 @@ Public Class listesalle
                         ' Links the venue to its structure and adds it to that structure's own
                         ' venue list. That list skips a SAL_ID it already holds.
                         .structprinc = data.listestructures.chercheID(dr.Item("STR_ID"))
-                        .structprinc.salles.ajoute(listesal(pos))
+                        If .structprinc IsNot Nothing Then .structprinc.salles.ajoute(listesal(pos))
                     End If
                     If Not IsDBNull(dr.Item("SAL_TELEPHONE")) Then
                         .telephone = dr.Item("SAL_TELEPHONE")
