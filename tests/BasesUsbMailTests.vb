@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 
-''' <summary>Back-up and restore on a USB key, sheets carried on a key, sheets sent by mail (issue 15).</summary>
+''' <summary>Back-up and restore on a USB key, sheets carried on a key, sheets sent by mail.</summary>
 <Collection("Programme")>
 Public Class BasesUsbMailTests
     Private ReadOnly Demarre As ProgrammeDemarre
@@ -11,7 +11,7 @@ Public Class BasesUsbMailTests
 
     ''' <summary>A USB key: a folder of its own under /media, named as the program recognises a key.</summary>
     Private Shared Function NouvelleClef() As String
-        Dim clef As String = "/media/usbfdme-t4-" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim clef As String = "/media/usbfdme-test-" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Directory.CreateDirectory(clef)
         Return clef
     End Function
@@ -117,7 +117,7 @@ Public Class BasesUsbMailTests
     Public Sub LesFeuillesZippeesPartentParMail()
         Dim debut As Integer = Programme.Messages.Count
         Dim mails As String = "/tmp/federation/etat/mails"
-        Dim desti As String = "t4-" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.org"
+        Dim desti As String = "test-" & Guid.NewGuid.ToString("N").Substring(0, 8) & "@example.org"
         Dim feuille As String = Programme.Evaluer(Function() EcritFeuillePrete(80108, CONST_REPFEUILLES, Today))
         Try
             ' The mail form is modal: a timer of its own fills it in and sends once it shows.

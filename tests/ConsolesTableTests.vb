@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Les consoles de table (issues 10 et 11) ouvertes depuis la feuille : actions sur les boutons
+''' Les consoles de table ouvertes depuis la feuille : actions sur les boutons
 ''' des joueurs, fichier de table, relecture et import dans la feuille.
 ''' </summary>
 <Collection("Programme")>

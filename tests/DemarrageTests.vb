@@ -1,4 +1,4 @@
-''' <summary>Start on an empty folder, login and download of the club's data (issues 6 and 7).</summary>
+''' <summary>Start on an empty folder, login and download of the club's data.</summary>
 <Collection("Programme")>
 Public Class DemarrageTests
     Private ReadOnly Demarre As ProgrammeDemarre

@@ -1,7 +1,7 @@
 Imports System.IO.Compression
 Imports System.Text.RegularExpressions
 
-''' <summary>Export of a ready sheet to the federation by SFTP, its score, and the archive search (issue 12).</summary>
+''' <summary>Export of a ready sheet to the federation by SFTP, its score, and the archive search.</summary>
 <Collection("Programme")>
 Public Class ExportTests
     Private Const ETAT As String = "/tmp/federation/etat"

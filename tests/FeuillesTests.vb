@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports System.Windows.Forms
 
-''' <summary>The match sheets (issues 8, 9 and 14): a sheet opened as Form_SelectionFeuille opens it, filled, checked, saved, printed and read back.</summary>
+''' <summary>The match sheets: a sheet opened as Form_SelectionFeuille opens it, filled, checked, saved, printed and read back.</summary>
 <Collection("Programme")>
 Public Class FeuillesTests
     Private ReadOnly Demarre As ProgrammeDemarre
@@ -118,7 +118,7 @@ Public Class FeuillesTests
         End With
         Assert.Equal(28, CInt(Programme.Valeur("SELECT FEM_SCORE_FINAL_R FROM feuilles WHERE CON_ID=" & 80111)))
         Assert.Equal(25, CInt(Programme.Valeur("SELECT FEM_SCORE_FINAL_V FROM feuilles WHERE CON_ID=" & 80111)))
-        ' Issue 14: the PDF of the filled sheet holds the teams, the players and the score.
+        ' The PDF of the filled sheet holds the teams, the players and the score.
         Dim texte As String = TextePdf(r.pdf).ToUpper
         For Each nom As String In r.noms
             Assert.Contains(nom.ToUpper, texte)
@@ -173,13 +173,13 @@ Public Class FeuillesTests
         Assert.Equal(1, CInt(Programme.Valeur("SELECT count(*) FROM feuilles WHERE CON_ID=" & 80203)))
         Assert.Equal("4 7", r.affiche)
         Assert.True(r.sigRec)
-        ' Issue 19: the base names the responsible official who signed, not the captain.
+        ' The base names the responsible official who signed, not the captain.
         Assert.Equal(r.lics(2), r.signataire)
         Dim texte As String = TextePdf(r.pdf).ToUpper
         For Each nom As String In r.noms
             Assert.Contains(nom.ToUpper, texte)
         Next
-        ' Issue 24: two sets, then the shoot-out
+        ' Two sets, then the shoot-out
         Assert.Contains("PÉRIODE 2", texte)
     End Sub
 

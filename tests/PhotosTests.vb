@@ -1,4 +1,4 @@
-''' <summary>Licence photos imported from the federation and a licence found on the server (issue 13).</summary>
+''' <summary>Licence photos imported from the federation and a licence found on the server.</summary>
 <Collection("Programme")>
 Public Class PhotosTests
     Public Sub New(demarre As ProgrammeDemarre)

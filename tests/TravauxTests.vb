@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The program's jobs on the downloaded base: competition parameters, match sheets in the base and
-''' in files, USB keys, licence check codes, login refused, matches of a day (issues 4, 5, 6 and 7).
+''' in files, USB keys, licence check codes, login refused, matches of a day.
 ''' </summary>
 <Collection("Programme")>
 Public Class TravauxTests
