@@ -61,7 +61,7 @@ Partial Module FonctionsFeuille
                " vous pouvez contacter le support par mail à support@assistance.example  " + vbCrLf + vbCrLf + _
                "Référence Fichier Erreur: " + Newfich)
         objCryptage.GetLogPW(1, tab_pw, LoginCode, PasswordCode)
-        UploadFileSSH(Newfich, CONST_REPDATA + CONST_NOMFICHLOG, CONST_REP_LOGERREUR, "serveur-archive.example", CODE_BUTS_SPEC, 1, tab_pw69, "Envoi log vers serveur archive")
+        UploadFileSSH(Newfich, CONST_REPDATA + CONST_NOMFICHLOG, CONST_REP_LOGERREUR, "serveur-archive.example", 22, 1, tab_pw69, "Envoi log vers serveur archive")
     End Sub
 
 

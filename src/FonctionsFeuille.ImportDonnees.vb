@@ -90,7 +90,7 @@ Partial Friend Module FonctionsFeuille
             ' table as loaded. After three failures j is left at 3, so the check after the loop
             ' flags the pass as failed.
             While j <= 2 'importe les combinaisons utiles pour
-                If Importe_Data("combinaisons_lic", CODE_TRC, param_sup, j) Then
+                If Importe_Data("combinaisons_lic", 12, param_sup, j) Then
                     If (replace_table(principal, tabl, nomFich)) Then
                         If (index_table("LICCOMB_ID", principal, "LICCOMB_ID", True, nomFich)) Then
                             j = 10
@@ -195,7 +195,7 @@ Partial Friend Module FonctionsFeuille
 
             'arbitre
             While j <= 2
-                If Importe_Data("arbitres", CODE_COMMOTION_NOK, param_sup, j) Then
+                If Importe_Data("arbitres", 18, param_sup, j) Then
                     If (replace_table("arbitres", "arbitres", nomFich)) Then
                         If (index_table("ARBLIC_ID", "arbitres", "ARB_ID,LIC_ID", True, nomFich) And index_table("LIC_ID", "arbitres", "LIC_ID", False, nomFich)) Then
                             j = 10
@@ -326,7 +326,7 @@ Partial Friend Module FonctionsFeuille
 
 
             While j <= 2 'Brulages
-                If Importe_Data("brulages", CODE_COMMOTION_INC, param_sup, j) Then
+                If Importe_Data("brulages", 19, param_sup, j) Then
                     If (replace_table("brulages", "brulages", nomFich)) Then
                         If (index_table("LICNJ_ID", "brulages", "LIC_ID,NJ_ID", True, nomFich) And index_table("LIC_ID", "brulages", "LIC_ID", False, nomFich)) Then
                             j = 10
@@ -474,7 +474,7 @@ Partial Friend Module FonctionsFeuille
 
             'importation  salles
             While j <= 2
-                If Importe_Data("salles", CODE_ENTJOU, param_sup, j) Then
+                If Importe_Data("salles", 15, param_sup, j) Then
                     If (replace_table("salles", "salles", nomFich)) Then
                         If (index_table("SAL_ID", "salles", "SAL_ID", True, nomFich) And index_table("STR_ID", "salles", "STR_ID", False, nomFich)) Then
                             j = 10
@@ -496,7 +496,7 @@ Partial Friend Module FonctionsFeuille
 
             'importation  sallesclubs
             While j <= 2
-                If Importe_Data("sallesclubs", CODE_SORJOU, param_sup, j) Then
+                If Importe_Data("sallesclubs", 16, param_sup, j) Then
                     If (replace_table("sallesclubs", "sallesclubs", nomFich)) Then
                         If (index_table("SALSTR_ID", "sallesclubs", "SAL_ID,STR_ID", True, nomFich) And index_table("SAL_ID", "sallesclubs", "SAL_ID", False, nomFich) And index_table("STR_ID", "sallesclubs", "STR_ID", False, nomFich)) Then
                             j = 10
@@ -518,7 +518,7 @@ Partial Friend Module FonctionsFeuille
 
             'importation  sanctions
             While j <= 2
-                If Importe_Data("sanctions", CODE_COMMOTION_OK, param_sup, j) Then
+                If Importe_Data("sanctions", 17, param_sup, j) Then
                     If (replace_table("sanctions", "sanctions", nomFich)) Then
                         If (index_table("DSA_ID", "sanctions", "DSA_ID", True, nomFich) And index_table("IND_ID", "sanctions", "IND_ID", False, nomFich)) Then
                             j = 10
@@ -540,7 +540,7 @@ Partial Friend Module FonctionsFeuille
 
             'importation  suiveur_delegue
             While j <= 2
-                If Importe_Data("suiveur_delegue", CODE_BUTS_2, param_sup, j) Then
+                If Importe_Data("suiveur_delegue", 21, param_sup, j) Then
                     If (replace_table("suiveur_delegue", "suiveur_delegue", nomFich)) Then
                         If (index_table("HTCLIC_ID", "suiveur_delegue", "LIC_ID,HTC_FONCTION", True, nomFich) And index_table("IND_ID", "suiveur_delegue", "IND_ID", False, nomFich) And index_table("LIC_ID", "suiveur_delegue", "LIC_ID", False, nomFich)) Then
                             j = 10
@@ -562,7 +562,7 @@ Partial Friend Module FonctionsFeuille
 
             'importation  off_table
             While j <= 2
-                If Importe_Data("off_table", CODE_GARDT_ON, param_sup, j) Then
+                If Importe_Data("off_table", 14, param_sup, j) Then
                     If (replace_table("off_table", "off_table", nomFich)) Then
                         If (index_table("TEC_ID", "off_table", "TEC_ID", True, nomFich) And index_table("IND_ID", "off_table", "IND_ID", False, nomFich)) Then
                             j = 10
@@ -584,7 +584,7 @@ Partial Friend Module FonctionsFeuille
 
             'importation  indemnites_feuille
             While j <= 2
-                If Importe_Data("indemnites_feuille", CODE_BUTS_SPEC, param_sup, j) Then
+                If Importe_Data("indemnites_feuille", 22, param_sup, j) Then
                     If (replace_table("indemnites_feuille", "indemnites_feuille", nomFich)) Then
                         If (index_table("IFM_IND", "indemnites_feuille", "FEM_ID,IND_ID", True, nomFich) And index_table("IND_ID", "indemnites_feuille", "IND_ID", False, nomFich) And index_table("FEM_ID", "indemnites_feuille", "FEM_ID", False, nomFich)) Then
                             j = 10

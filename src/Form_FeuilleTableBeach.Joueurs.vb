@@ -424,7 +424,7 @@ Partial Public Class Form_FeuilleTableBeach
         If Not IsNothing(memoJprec) Then
             If memoJprec.Name.Substring(0, 1).ToUpper = "J" Then
                 memoJprec.AddBut(FeuilleTable.DataReel.periode)
-                Add_Action(memoJprec, 21)
+                Add_Action(memoJprec, CODE_BUTS_2)
             End If
             memoJprec.RazSel()
             memoJprec = Nothing
@@ -434,7 +434,7 @@ Partial Public Class Form_FeuilleTableBeach
         If Not IsNothing(memoJprec) Then
             If memoJprec.Name.Substring(0, 1).ToUpper = "J" Then
                 memoJprec.AddBut(FeuilleTable.DataReel.periode)
-                Add_Action(memoJprec, 22)
+                Add_Action(memoJprec, CODE_BUTS_SPEC)
             End If
             memoJprec.RazSel()
             memoJprec = Nothing
