@@ -372,7 +372,7 @@ Partial Module Fonctions_pdf
 			' 1). If either side's list is shorter than the period count, that period is printed
 			' as 0 - 0.
 			For ip = 0 To nbpref - 2
-				If CType(feuille_r.sc_per_rec.Count, Integer) > ip And CType(feuille_r.sc_per_vis.Count, Integer) > ip Then
+				If feuille_r.sc_per_rec.Count > ip And feuille_r.sc_per_vis.Count > ip Then
 					FormateCellScore(row_1, feuille_r.sc_per_rec(ip), feuille_r.sc_per_vis(ip), ip * 2 + 1)
 				Else
 					FormateCellScore(row_1, 0, 0, ip * 2 + 1)

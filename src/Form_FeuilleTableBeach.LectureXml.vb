@@ -457,7 +457,7 @@ Partial Public Class Form_FeuilleTableBeach
                 End If
                 ' For any other action, ActionSupp and RowActionSupp stay set and TextBoxSup is
                 ' shown to collect the new player for that row.
-                RowActionSupp = CInt(MenuActionRow)
+                RowActionSupp = MenuActionRow
                 Me.TextBoxSup.Visible = True
             Catch ex As Exception
                 traiterreur(False, "Remplacement Joueur Action Table  :  " & ex.StackTrace & vbCrLf & " -> " & ex.Message, True)

@@ -294,7 +294,6 @@ Partial Public Class Form_SaisieBeach
                 columnStyle.Width = 100 \ TableLayoutCopie.ColumnCount
             Next
 
-            Dim myScaleFactorConder As New SizeF(1.0F, 1.0F)
 
 
             Me.Refresh()

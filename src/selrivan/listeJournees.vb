@@ -30,7 +30,6 @@ Public Class listeJournees
         Dim champA As New OleDb.OleDbDataAdapter
         Dim sql As String
         Dim dataresult As New DataSet
-        Dim enstget As New jsp
         sql = "SELECT JSP_ID,JSP_NUM_JOUR, JSP_DATE_DEB, JSP_DATE_FIN, JSP_INDIC_VENDREDI, JSP_INDIC_SAMEDI, JSP_INDIC_DIMANCHE " & _
                     " FROM conclusions  WHERE JSP_ID=" & JSP_ID & " GROUP BY JSP_ID,JSP_NUM_JOUR,JSP_DATE_DEB, JSP_DATE_FIN, JSP_INDIC_VENDREDI,JSP_INDIC_SAMEDI, JSP_INDIC_DIMANCHE " & _
             "order by JSP_ID "
