@@ -379,7 +379,7 @@ Partial Module FonctionsFeuille
         Try
 
 
-            Dim u_xcat, u_xputil As String
+            Dim reponseIdentification, xmlUtil As String
 
 
             Dim newNodeSet As XPath.XPathNodeIterator
@@ -435,12 +435,12 @@ Partial Module FonctionsFeuille
                         response = request.GetResponse()
 
                         reader = New StreamReader(response.GetResponseStream(), System.Text.Encoding.UTF8)
-                        u_xcat = reader.ReadToEnd()
+                        reponseIdentification = reader.ReadToEnd()
 
 
                         ' The raw answer is saved to util.xml and read back below. The rest of the
                         ' login works from that file, not from the HTTP stream.
-                        File.WriteAllText(CONST_REPDATA + "util.xml", u_xcat, System.Text.Encoding.Default)
+                        File.WriteAllText(CONST_REPDATA + "util.xml", reponseIdentification, System.Text.Encoding.Default)
 
                         reader.Close()
                         response.Close()
@@ -499,33 +499,33 @@ Partial Module FonctionsFeuille
                 Dim sreader As StreamReader
                 sreader = New StreamReader(CONST_REPDATA + "util.xml", System.Text.Encoding.Default)
 
-                u_xputil = sreader.ReadToEnd()
+                xmlUtil = sreader.ReadToEnd()
                 sreader.Close()
 
                 Dim errre As String
 
                 errre = "Vérifiez la connexion internet"
 
-                ' An answer starting with ERREUR means unknown credentials. Emptying u_xputil
+                ' An answer starting with ERREUR means unknown credentials. Emptying xmlUtil
                 ' sends it to the failure branch with that message.
-                If UCase(Left(u_xputil, 6)) = "ERREUR" Then
-                    u_xputil = ""
+                If UCase(Left(xmlUtil, 6)) = "ERREUR" Then
+                    xmlUtil = ""
                     errre = "Login ou Mot de passe inconnus"
                 End If
 
-                If UCase(u_xputil).IndexOf("MAINTENANCE") >= 0 Then
-                    u_xputil = ""
+                If UCase(xmlUtil).IndexOf("MAINTENANCE") >= 0 Then
+                    xmlUtil = ""
                     errre = "Selrivan en Maintenance,identification impossible"
                 End If
 
 
-                If u_xputil = "" Then
+                If xmlUtil = "" Then
                     .connecte = False
                     .OkSelrivan = False
                     MsgBox(errre)
                 Else
                     Dim xmldoc2 As New XmlDocument
-                    xmldoc2.LoadXml(u_xputil)
+                    xmldoc2.LoadXml(xmlUtil)
 
                     .connecte = True
                     .OkSelrivan = True
@@ -699,7 +699,7 @@ Partial Module FonctionsFeuille
         Dim CleCrypt As New Cryptage.Clef
         Dim where As Boolean
         Dim errcon As Integer
-        Dim reponsefbt1 As FtpWebResponse = Nothing
+        Dim reponseFtp As FtpWebResponse = Nothing
         Dim WebReq As System.Net.WebRequest
 
         Dim ftpservers() As String = {}
@@ -721,12 +721,12 @@ Partial Module FonctionsFeuille
             WebReq = WebRequest.Create(CONST_URLCACHE + "verrou1.txt")
             WebReq.Credentials = New NetworkCredential(FTPUserid, FTPpassword)
             WebReq.Method = WebRequestMethods.Ftp.ListDirectory
-            reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
+            reponseFtp = CType(WebReq.GetResponse(), FtpWebResponse)
 
-            Using lecteur As New StreamReader(reponsefbt1.GetResponseStream)
+            Using lecteur As New StreamReader(reponseFtp.GetResponseStream)
                 FileTrans = lecteur.ReadToEnd.Trim
             End Using
-            reponsefbt1.Close()
+            reponseFtp.Close()
 
             If FileTrans <> "" Then test_fich = True
 
@@ -759,12 +759,12 @@ Partial Module FonctionsFeuille
                 WebReq = WebRequest.Create(CONST_URLCACHE + "verrou.txt")
                 WebReq.Credentials = New NetworkCredential(FTPUserid, FTPpassword)
                 WebReq.Method = WebRequestMethods.Ftp.ListDirectory
-                reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
+                reponseFtp = CType(WebReq.GetResponse(), FtpWebResponse)
 
-                Using lecteur As New StreamReader(reponsefbt1.GetResponseStream)
+                Using lecteur As New StreamReader(reponseFtp.GetResponseStream)
                     FileTrans = lecteur.ReadToEnd.Trim
                 End Using
-                reponsefbt1.Close()
+                reponseFtp.Close()
 
                 ' While verrou.txt exists, verrou1.txt is deleted once, on the first poll, and
                 ' only if this call created it.
@@ -774,8 +774,8 @@ Partial Module FonctionsFeuille
                         WebReq.Credentials = New NetworkCredential(FTPUserid, FTPpassword)
                         WebReq.Method = WebRequestMethods.Ftp.DeleteFile
 
-                        reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
-                        reponsefbt1.Close()
+                        reponseFtp = CType(WebReq.GetResponse(), FtpWebResponse)
+                        reponseFtp.Close()
                     Catch ex As Exception
 
                     End Try
@@ -800,8 +800,8 @@ Partial Module FonctionsFeuille
                 WebReq.Credentials = New NetworkCredential(FTPUserid, FTPpassword)
                 WebReq.Method = WebRequestMethods.Ftp.DeleteFile
 
-                reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
-                reponsefbt1.Close()
+                reponseFtp = CType(WebReq.GetResponse(), FtpWebResponse)
+                reponseFtp.Close()
 
             Catch ex As Exception
 
@@ -816,7 +816,7 @@ Partial Module FonctionsFeuille
         Dim FTPpassword As String
         Dim CleCrypt As New Cryptage.Clef
 
-        Dim reponsefbt1 As FtpWebResponse = Nothing
+        Dim reponseFtp As FtpWebResponse = Nothing
         Dim WebReq As System.Net.WebRequest
         FTPpassword = ""
         FTPUserid = ""
@@ -829,9 +829,9 @@ Partial Module FonctionsFeuille
 
             WebReq.Credentials = New NetworkCredential(FTPUserid, FTPpassword)
             WebReq.Method = WebRequestMethods.Ftp.DeleteFile
-            reponsefbt1 = CType(WebReq.GetResponse(), FtpWebResponse)
+            reponseFtp = CType(WebReq.GetResponse(), FtpWebResponse)
 
-            reponsefbt1.Close()
+            reponseFtp.Close()
             WebReq.Abort()
         Catch ex As Exception
 

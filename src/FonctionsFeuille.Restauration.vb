@@ -276,13 +276,13 @@ Partial Module FonctionsFeuille
 
         Dim ReponseMsgBox As MsgBoxResult
         Dim listeBase() As selrivan.DetFich
-        Dim SauvSempah As Boolean = True
+        Dim Recommencer As Boolean = True
         Dim FichSvg As String = ""
         Dim DetCle As New Cryptage.Clef
         Dim sourceCursor As Cursor = Cursor.Current
         Dim idDep As String = ""
         ReDim listeBase(-1)
-        While SauvSempah
+        While Recommencer
             ' Only USB backups are listed here.
             DirBase(listeBase, True, True)
             If listeBase.Count < 1 Then
@@ -290,20 +290,20 @@ Partial Module FonctionsFeuille
                 If TesteClef = False Then Exit Function 'cas ou on teste seulement la clef
 
                 ReponseMsgBox = MsgBox("Pas de Clef ou abscence de sauvegarde , introduire clef ou abandonner", MsgBoxStyle.AbortRetryIgnore, "Absence Clef")
-                SauvSempah = (ReponseMsgBox = MsgBoxResult.Retry)
+                Recommencer = (ReponseMsgBox = MsgBoxResult.Retry)
                 ' Abort and Ignore both end with no restore; only Retry scans again.
                 If ReponseMsgBox = MsgBoxResult.Abort Or ReponseMsgBox = MsgBoxResult.Ignore Then
                     Exit Function
                 End If
             Else
-                SauvSempah = False
+                Recommencer = False
             End If
             ' With several backups the chosen one is moved to index 0, which is the only entry
             ' used below.
             If listeBase.Count > 1 Then
                 Form_SelectBase.ListeBaseSelect = listeBase
                 Form_SelectBase.ShowDialog()
-                SauvSempah = False
+                Recommencer = False
                 Try
                     ' A missing or out-of-range selection both end with no restore.
                     If IsNothing(Form_SelectBase.ListeBaseSelect(Form_SelectBase.SelectedBase)) Then

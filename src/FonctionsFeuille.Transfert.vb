@@ -147,19 +147,19 @@ Partial Module FonctionsFeuille
         End If
         While Essai <= 2
             Try
-                Dim AvionWeb As New System.Net.WebClient
-                AvionWeb.BaseAddress = ""
-                AvionWeb.QueryString = Nothing
+                Dim ClientWeb As New System.Net.WebClient
+                ClientWeb.BaseAddress = ""
+                ClientWeb.QueryString = Nothing
                 If Not IsNothing(tablePW) Then
-                    AvionWeb.Credentials = New Net.NetworkCredential(Login, Pws)
+                    ClientWeb.Credentials = New Net.NetworkCredential(Login, Pws)
                 End If
 
-                AvionWeb.Headers.Add("user-agent",
+                ClientWeb.Headers.Add("user-agent",
                             "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.2; .NET CLR 1.0.3705;)")
 
-                AvionWeb.DownloadFile(urlFTP, fichier)
+                ClientWeb.DownloadFile(urlFTP, fichier)
 
-                AvionWeb.Dispose()
+                ClientWeb.Dispose()
                 Return True
             Catch ex As Exception
                 Essai += 1
@@ -417,9 +417,9 @@ Partial Module FonctionsFeuille
     End Sub
     Public Sub ArchiveFileUSB(nomfich As String, extFich As String)
         Try
-            Dim FSute
-            FSute = CreateObject("Scripting.FileSystemObject")
-            For Each Drive In FSute.Drives
+            Dim fso
+            fso = CreateObject("Scripting.FileSystemObject")
+            For Each Drive In fso.Drives
                 If EstClefUsb(Drive) Then
                     ' The file name is taken relative to the drive root. Only the first USB key
                     ' that holds it is archived.
@@ -466,9 +466,9 @@ Partial Module FonctionsFeuille
     ''' <returns>contenu du fichier ou chaine vide</returns>
     Public Function Lit_FichUSB(nomfich As String) As String
         Try
-            Dim FSute
-            FSute = CreateObject("Scripting.FileSystemObject")
-            For Each Drive In FSute.Drives
+            Dim fso
+            fso = CreateObject("Scripting.FileSystemObject")
+            For Each Drive In fso.Drives
                 If EstClefUsb(Drive) Then
                     If IO.File.Exists(Drive.path & ("/") & nomfich) Then
                         ' The first USB key holding the file wins. An empty string means either
@@ -497,9 +497,9 @@ Partial Module FonctionsFeuille
         Dim fichierFdme As DetFich
         Dim fichFeuille As feuille = Nothing
         Dim dossierPdf As String = ""
-        Dim FSute = CreateObject("Scripting.FileSystemObject")
+        Dim fso = CreateObject("Scripting.FileSystemObject")
 
-        For Each Drive In FSute.Drives
+        For Each Drive In fso.Drives
             If EstClefUsb(Drive) AndAlso IO.Directory.Exists(Drive.path & ("/") & CONST_NOMREPFEUILLES) Then
                 DossiersImp = IO.Directory.GetFiles(Drive.path & ("/") & CONST_NOMREPFEUILLES, "*.fdme")
                 ' This grows the array to hold every drive's files. For example, with 3 files

@@ -477,10 +477,10 @@ Module Fonctions_Sauve
 
             ' The anomaly text is recomputed on every save and emptied when none is found, so
             ' stale text is not kept.
-            Dim Torg As New ControleFeuille(FeuilleEdite)
-            Torg.DetecteAnomalieGenerale()
-            If Torg.Anomalie_detectee Then
-                FeuilleEdite.Text_Anomalie = Torg.VersChaine
+            Dim controle As New ControleFeuille(FeuilleEdite)
+            controle.DetecteAnomalieGenerale()
+            If controle.Anomalie_detectee Then
+                FeuilleEdite.Text_Anomalie = controle.VersChaine
             Else
                 FeuilleEdite.Text_Anomalie = ""
             End If

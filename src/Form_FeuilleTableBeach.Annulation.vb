@@ -284,22 +284,22 @@ Partial Public Class Form_FeuilleTableBeach
     ''' DETAIL_FEUILLE as an action row and rebuilds the timers and scores.
     ''' </summary>
     Public Sub LitActionsXML()
-        Dim Clignotant As XmlNode
-        Dim DoitMettreClignotant As XmlNode = Nothing
+        Dim RacineXML As XmlNode
+        Dim NoeudAction As XmlNode = Nothing
         Try
             InitTable(TableRec)
             InitTable(TableVis)
             DataSetAction.Clear()
             ' ReDim with an upper bound of -1 leaves an empty array.
             ReDim Lst2Mn_en_cours(-1)
-            Clignotant = XML.DataXMLue.FirstChild
+            RacineXML = XML.DataXMLue.FirstChild
             TextScoreRec.Text = 0
             TextScoreVis.Text = 0
-            If Not IsNothing(Clignotant.Item("DETAIL_FEUILLE")) Then
+            If Not IsNothing(RacineXML.Item("DETAIL_FEUILLE")) Then
                 Dim Sortie As Boolean
                 Try
                     ' If FirstChild throws, the sheet is treated as having no actions.
-                    DoitMettreClignotant = Clignotant.Item("DETAIL_FEUILLE").FirstChild
+                    NoeudAction = RacineXML.Item("DETAIL_FEUILLE").FirstChild
                     Sortie = False
                 Catch ex As Exception
                     Sortie = True
@@ -307,7 +307,7 @@ Partial Public Class Form_FeuilleTableBeach
 
                 ' Player and official tables are reset only when there is at least one action to
                 ' replay. A sheet with no actions keeps them.
-                If Not Sortie And Not IsNothing(DoitMettreClignotant) Then
+                If Not Sortie And Not IsNothing(NoeudAction) Then
                     FeuilleTable.joueurs_rec.RazDataTable()
                     FeuilleTable.joueurs_vis.RazDataTable()
                     FeuilleTable.officiels_rec.RazDataTable()
@@ -315,12 +315,12 @@ Partial Public Class Form_FeuilleTableBeach
                     Raz_Table(TableRec)
                     Raz_Table(TableVis)
                 End If
-                While Not Sortie And Not IsNothing(DoitMettreClignotant)
+                While Not Sortie And Not IsNothing(NoeudAction)
                     Dim Rligne As DataRow = DataSetAction.Tables(0).NewRow
                     ' LitActionXML returns True to stop. That row is not added and the loop ends.
-                    Sortie = LitActionXML(DoitMettreClignotant, Rligne)
+                    Sortie = LitActionXML(NoeudAction, Rligne)
                     If Not Sortie Then DataSetAction.Tables(0).Rows.Add(Rligne)
-                    DoitMettreClignotant = DoitMettreClignotant.NextSibling
+                    NoeudAction = NoeudAction.NextSibling
                 End While
             End If
 

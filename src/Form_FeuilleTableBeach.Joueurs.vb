@@ -28,9 +28,9 @@ Partial Public Class Form_FeuilleTableBeach
             Dim typeo As String
             Dim li As Integer
             Dim co As Integer
-            Dim XMLfeuillebenchxx As XmlNode
+            Dim node_root As XmlNode
             Dim feuillej As ButtonFeuille
-            XMLfeuillebenchxx = XML.DataXMLue.FirstChild
+            node_root = XML.DataXMLue.FirstChild
             TableJ.Controls.Clear()
             If TableJ.Name.ToUpper = "TABLEREC" Then
                 listej = FeuilleTable.joueurs_rec
@@ -74,7 +74,7 @@ Partial Public Class Form_FeuilleTableBeach
                         feuillej.li = li
                         feuillej.co = co
                         TableJ.Controls.Add(feuillej, co, li)
-                        XML.MajJoueurXML(XMLfeuillebenchxx, feuillej)
+                        XML.MajJoueurXML(node_root, feuillej)
                         co += 1
                         If co >= 4 Then
                             co = 0
@@ -105,7 +105,7 @@ Partial Public Class Form_FeuilleTableBeach
                     feuillej.li = li
                     feuillej.co = co
                     TableJ.Controls.Add(feuillej, co, li)
-                    XML.MajJoueurXML(XMLfeuillebenchxx, feuillej)
+                    XML.MajJoueurXML(node_root, feuillej)
                     co -= 1
                     If co < 0 Then
                         co = 3

@@ -117,15 +117,15 @@ Partial Public Class Form_FeuilleTableBeach
             Timer_Mitemps.Enabled = False
             Timer_Mitemps.AutoReset = True
             'pour tout controle charge xml pour eviter de lire idxcontrole xml de façon répétitive
-            Dim LUT_XMLN_Table As Xml.XmlNode = XML.DataXMLue.FirstChild
+            Dim noeudXML As Xml.XmlNode = XML.DataXMLue.FirstChild
             For Each contr As Control In TableRec.Controls
                 If TypeOf contr Is ButtonFeuille Then
-                    XML.MajJoueurXML(LUT_XMLN_Table, contr)
+                    XML.MajJoueurXML(noeudXML, contr)
                 End If
             Next
             For Each contr As Control In TableVis.Controls
                 If TypeOf contr Is ButtonFeuille Then
-                    XML.MajJoueurXML(LUT_XMLN_Table, contr)
+                    XML.MajJoueurXML(noeudXML, contr)
                 End If
             Next
             FeuilleTable.Type_Pdf = 0

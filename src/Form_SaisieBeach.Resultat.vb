@@ -391,25 +391,25 @@ Partial Public Class Form_SaisieBeach
     End Sub
     Private Sub Maj_Result()
         Dim TXT_RES As String
-        Dim S_small, S_big As String
+        Dim st_score_r, st_score_v As String
         Dim Rec, Vis As Integer
 
         TXT_RES = ""
         FeuilleEdite.LitScoreFeuille(Rec, Vis)
         ' A 0-0 score produces no text. Otherwise the winner's score is written first: Rec 1, Vis
-        ' 3 gives "Nom_Vis bat Nom_Rec" followed by S_big à S_small. S_small always holds Rec and
-        ' S_big always holds Vis, whatever their size.
+        ' 3 gives "Nom_Vis bat Nom_Rec" followed by st_score_v à st_score_r. st_score_r always holds Rec and
+        ' st_score_v always holds Vis, whatever their size.
         If Rec <> 0 Or Vis <> 0 Then
-            S_small = Somme_en_lettres(Rec)
-            S_big = Somme_en_lettres(Vis)
+            st_score_r = Somme_en_lettres(Rec)
+            st_score_v = Somme_en_lettres(Vis)
             If Rec > Vis Then
-                TXT_RES = Nom_Rec & " bat " & Nom_Vis & vbCrLf & S_small & " à " & S_big
+                TXT_RES = Nom_Rec & " bat " & Nom_Vis & vbCrLf & st_score_r & " à " & st_score_v
             End If
             If Vis > Rec Then
-                TXT_RES = Nom_Vis & " bat " & Nom_Rec & vbCrLf & S_big & " à " & S_small
+                TXT_RES = Nom_Vis & " bat " & Nom_Rec & vbCrLf & st_score_v & " à " & st_score_r
             End If
             If Vis = Rec Then
-                TXT_RES = Nom_Rec & " et " & Nom_Vis & vbCrLf & S_small & " à " & S_big
+                TXT_RES = Nom_Rec & " et " & Nom_Vis & vbCrLf & st_score_r & " à " & st_score_v
             End If
 
 
@@ -623,22 +623,22 @@ Partial Public Class Form_SaisieBeach
         XMLF.SauveFeuille(NomFich, RepSauve)
     End Sub
     Private Sub MenuFeuilleImprime_Click(sender As System.Object, e As System.EventArgs) Handles MenuFeuilleImprime.Click
-        Dim contentforfich As String = ""
-        FeuilleEdite.GenerePdf(contentforfich, True)
+        Dim fichPdf As String = ""
+        FeuilleEdite.GenerePdf(fichPdf, True)
         Me.WindowState = FormWindowState.Minimized
         ' Process.Start opens the PDF with its associated application. The form is minimized first
         ' so the viewer is not hidden behind it. Where no application can be started, the file stays
         ' and its path is shown.
-        If System.IO.File.Exists(contentforfich) Then
-            OuvreFichier(contentforfich)
+        If System.IO.File.Exists(fichPdf) Then
+            OuvreFichier(fichPdf)
         End If
     End Sub
     Private Sub MenuFeuilleImprimeOrg_Click(sender As Object, e As EventArgs)
-        Dim contentforfich As String = ""
-        FeuilleEdite.GenerePdf(contentforfich, True)
+        Dim fichPdf As String = ""
+        FeuilleEdite.GenerePdf(fichPdf, True)
         Me.WindowState = FormWindowState.Minimized
-        If System.IO.File.Exists(contentforfich) Then
-            OuvreFichier(contentforfich)
+        If System.IO.File.Exists(fichPdf) Then
+            OuvreFichier(fichPdf)
         End If
     End Sub
     Private Sub LabelNumRec_Click(sender As Object, e As EventArgs) Handles LabelNumRec.Click

@@ -121,7 +121,7 @@ Partial Public Class Form_SaisieBeach
     ''' on the sheet.
     ''' </summary>
     Private Sub Maj_Verrou_feuille()
-        Dim flg_maj_saisie As Boolean
+        Dim oldverrou As Boolean
         ' Once either referee has signed, every other signature button is disabled. A button is
         ' also disabled when no licensee is assigned to it.
         Dim deverrou As Boolean = Not (FeuilleEdite.sign_arb1.ACTIVE Or FeuilleEdite.sign_arb2.ACTIVE)
@@ -140,7 +140,7 @@ Partial Public Class Form_SaisieBeach
 
         ' This keeps the lock state from the previous call, so the panels are only re-enabled or
         ' disabled when the effective state changes.
-        flg_maj_saisie = Verrou_Feuille
+        oldverrou = Verrou_Feuille
 
         ' Any single active signature locks the sheet.
         Verrou_Feuille = FeuilleEdite.sign_rec.ACTIVE Or FeuilleEdite.sign_vis.ACTIVE Or FeuilleEdite.sign_arb1.ACTIVE Or FeuilleEdite.sign_arb2.ACTIVE Or
@@ -151,7 +151,7 @@ Partial Public Class Form_SaisieBeach
 
         ' Force_deverrouillage overrides the lock, so the panels stay editable even with
         ' signatures present.
-        If (Verrou_Feuille And Not (Force_deverrouillage)) <> flg_maj_saisie Then
+        If (Verrou_Feuille And Not (Force_deverrouillage)) <> oldverrou Then
             Dim flag As Boolean = Not Verrou_Feuille Or Force_deverrouillage
 
             Table_Observ.Enabled = flag

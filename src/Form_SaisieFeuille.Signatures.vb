@@ -5,20 +5,20 @@ Partial Public Class Form_SaisieFeuille
     Private Sub Maj_Verrou_feuille()
 
         Dim oldverrou As Boolean
-        Dim verrouagir As Boolean
+        Dim deverrou As Boolean
         ' Once either referee has signed, the other officials' signature buttons are disabled. A
         ' role's button is enabled only while its licence is set.
-        verrouagir = Not (FeuilleEdite.sign_arb1.ACTIVE Or FeuilleEdite.sign_arb2.ACTIVE)
+        deverrou = Not (FeuilleEdite.sign_arb1.ACTIVE Or FeuilleEdite.sign_arb2.ACTIVE)
 
-        Button_Sig_Chr.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_chronometreur.lic))
-        Button_Sig_Del.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_delegue.lic))
-        Button_Sig_Rec.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_rec.lic))
-        Button_Sig_Vis.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_vis.lic))
-        Button_Sig_Sec.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_secretaire.lic))
-        Button_Sig_Suiv.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_suiv.lic))
-        Button_Sig_Tut.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_tut.lic))
-        Button_Sig_DelOff.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_delegue_off.lic))
-        Button_Sig_RespSalle.Enabled = verrouagir And (Not IsNothing(FeuilleEdite.sign_respsalle.lic))
+        Button_Sig_Chr.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_chronometreur.lic))
+        Button_Sig_Del.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_delegue.lic))
+        Button_Sig_Rec.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_rec.lic))
+        Button_Sig_Vis.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_vis.lic))
+        Button_Sig_Sec.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_secretaire.lic))
+        Button_Sig_Suiv.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_suiv.lic))
+        Button_Sig_Tut.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_tut.lic))
+        Button_Sig_DelOff.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_delegue_off.lic))
+        Button_Sig_RespSalle.Enabled = deverrou And (Not IsNothing(FeuilleEdite.sign_respsalle.lic))
 
 
         oldverrou = Verrou_Feuille
@@ -35,35 +35,35 @@ Partial Public Class Form_SaisieFeuille
         ' is set) differs from the raw lock stored on the previous call. With Force_deverrouillage
         ' set on a signed sheet, this is true on every call.
         If (Verrou_Feuille And Not Force_deverrouillage) <> oldverrou Then
-            Dim oldenable As Boolean
-            oldenable = (Not Verrou_Feuille) Or Force_deverrouillage
+            Dim saisieActive As Boolean
+            saisieActive = (Not Verrou_Feuille) Or Force_deverrouillage
 
-            ' oldenable is True when the sheet is unlocked or forced open. These are the
+            ' saisieActive is True when the sheet is unlocked or forced open. These are the
             ' data-entry areas frozen by any signature.
-            Table_Observ.Enabled = oldenable
-            TableOff.Enabled = oldenable
-            TableVis.Enabled = oldenable
-            TableRec.Enabled = oldenable
-            TableResult.Enabled = oldenable
+            Table_Observ.Enabled = saisieActive
+            TableOff.Enabled = saisieActive
+            TableVis.Enabled = saisieActive
+            TableRec.Enabled = saisieActive
+            TableResult.Enabled = saisieActive
 
-            TableGroupPer1.Enabled = oldenable
-            TableGroupPer2.Enabled = oldenable
-            TableGroupPer3.Enabled = oldenable
+            TableGroupPer1.Enabled = saisieActive
+            TableGroupPer2.Enabled = saisieActive
+            TableGroupPer3.Enabled = saisieActive
 
-            TableGroupScore2.Enabled = oldenable
-            TableGroupScore3.Enabled = oldenable
-            TableGroupScore4.Enabled = oldenable
-            TableGroupScore5.Enabled = oldenable
-            TableScoreLettre.Enabled = oldenable
+            TableGroupScore2.Enabled = saisieActive
+            TableGroupScore3.Enabled = saisieActive
+            TableGroupScore4.Enabled = saisieActive
+            TableGroupScore5.Enabled = saisieActive
+            TableScoreLettre.Enabled = saisieActive
 
-            Check_Rapport_Arb.Enabled = oldenable
+            Check_Rapport_Arb.Enabled = saisieActive
             ' Comment boxes also follow their checkbox, so unlocking does not enable an unchecked
             ' comment.
-            Text_Rapport_Arb.Enabled = oldenable And Check_Rapport_Arb.Checked
-            CheckBox_CommResultat.Enabled = oldenable
-            Text_CommResultat.Enabled = oldenable And CheckBox_CommResultat.Checked
+            Text_Rapport_Arb.Enabled = saisieActive And Check_Rapport_Arb.Checked
+            CheckBox_CommResultat.Enabled = saisieActive
+            Text_CommResultat.Enabled = saisieActive And CheckBox_CommResultat.Checked
 
-            GroupBox_TypeArbitre.Enabled = oldenable
+            GroupBox_TypeArbitre.Enabled = saisieActive
         End If
 
         ' The save entry is shown only while changes are pending.

@@ -90,10 +90,10 @@ Public Class listestruct
         da.SelectCommand = New OleDb.OleDbCommand(masque, connex)
         Try
             da.Fill(dst)
-            Dim nbklt% = dst.Tables(0).Rows.Count - 1
+            Dim dernier% = dst.Tables(0).Rows.Count - 1
             Dim j% = 0
             ' Zero rows gives an upper bound of -1, which makes empty arrays.
-            ReDim bk(nbklt), listeid(nbklt), listenum(nbklt)
+            ReDim bk(dernier), listeid(dernier), listenum(dernier)
             For Each dr As DataRow In dst.Tables(0).Rows
                 listeid(j) = dr("STR_ID")
                 listenum(j) = dr("STR_NUM")
