@@ -255,7 +255,7 @@ Partial Public Class Form_SaisieBeach
         Cursor.Current = Cursors.Default
         My.Application.DoEvents()
     End Sub
-    Private Sub Text_RMA_TextChanged(sender As System.Object, e As System.EventArgs) Handles Text_RP1A.TextChanged
+    Private Sub Text_RP1A_TextChanged(sender As System.Object, e As System.EventArgs) Handles Text_RP1A.TextChanged
         ' Empty or non-numeric text is stored as 0. Clearing the box raises this handler once
         ' more, and it then stays at "". A numeric string outside the Integer range makes CInt
         ' throw, and that exception is not caught here.
@@ -269,7 +269,7 @@ Partial Public Class Form_SaisieBeach
             FeuilleEdite.sc_per_rec(0) = CInt(Text_RP1A.Text)
         End If
     End Sub
-    Private Sub Text_RMB_TextChanged(sender As System.Object, e As System.EventArgs) Handles Text_RP1B.TextChanged
+    Private Sub Text_RP1B_TextChanged(sender As System.Object, e As System.EventArgs) Handles Text_RP1B.TextChanged
         If Not (IsNumeric(Text_RP1B.Text)) Then
             Text_RP1B.Text = ""
             FeuilleEdite.sc_per_vis(0) = 0

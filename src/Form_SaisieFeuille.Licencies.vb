@@ -16,34 +16,34 @@ Partial Public Class Form_SaisieFeuille
         ' cette sub traite le choix d'un licencie dans la liste de recherche
         Dim j As selrivan.jou
 
-        Dim lac As selrivan.lic = Nothing
+        Dim licChoisi As selrivan.lic = Nothing
 
         Dim nomchamp As String
 
-        Dim baton() As String
+        Dim nomcontrole() As String
         Dim Trouve() As String
 
 
         Trouve = {}
 
-        baton = sender.Name.Split("_")
+        nomcontrole = sender.Name.Split("_")
         ' Sender names look like "R_18": side, then a 1-based slot. Slots up to NBJOUEURS are
         ' players and the rest are officials. With NBJOUEURS = 16, slot 18 gives "OR_2" and
         ' officials index 1. CDbl throws if the slot part is not numeric.
-        If CDbl(baton(1)) <= NBJOUEURS Then
-            nomchamp = "J" + baton(0) + "_" + baton(1)
+        If CDbl(nomcontrole(1)) <= NBJOUEURS Then
+            nomchamp = "J" + nomcontrole(0) + "_" + nomcontrole(1)
         Else
-            nomchamp = "O" + baton(0) + "_" + CStr(CDbl(baton(1)) - NBJOUEURS)
+            nomchamp = "O" + nomcontrole(0) + "_" + CStr(CDbl(nomcontrole(1)) - NBJOUEURS)
         End If
 
         'on verifie qu'il n'y a aucune modif sur le licencié existant
-        If baton(0) = "R" Then
+        If nomcontrole(0) = "R" Then
             ' Picking the licensee already held by this slot changes nothing, so leave before any
             ' field or data is touched.
-            If CDbl(baton(1)) <= NBJOUEURS Then
+            If CDbl(nomcontrole(1)) <= NBJOUEURS Then
                 'cas de modif d'un joueur
                 SyncLock FeuilleEdite.joueurs_rec.listeJou.SyncRoot
-                    j = FeuilleEdite.joueurs_rec.listeJou(CDbl(baton(1)) - 1)
+                    j = FeuilleEdite.joueurs_rec.listeJou(CDbl(nomcontrole(1)) - 1)
                     If Lic_Egale(e.licencie, j.lic) Then
                         Exit Sub
                     End If
@@ -51,18 +51,18 @@ Partial Public Class Form_SaisieFeuille
             Else
                 'cas de modif d'un officiel
                 SyncLock FeuilleEdite.officiels_rec.listeJou.SyncRoot
-                    j = FeuilleEdite.officiels_rec.listeJou(CDbl(baton(1)) - NBJOUEURS - 1)
+                    j = FeuilleEdite.officiels_rec.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1)
                     If Lic_Egale(e.licencie, j.lic) Then
                         Exit Sub
                     End If
                 End SyncLock
             End If
         End If
-        If baton(0) = "V" Then
-            If CDbl(baton(1)) <= NBJOUEURS Then
+        If nomcontrole(0) = "V" Then
+            If CDbl(nomcontrole(1)) <= NBJOUEURS Then
                 'cas de modif d'un joueur
                 SyncLock FeuilleEdite.joueurs_vis.listeJou.SyncRoot
-                    j = FeuilleEdite.joueurs_vis.listeJou(CDbl(baton(1)) - 1)
+                    j = FeuilleEdite.joueurs_vis.listeJou(CDbl(nomcontrole(1)) - 1)
                     If Lic_Egale(e.licencie, j.lic) Then
                         Exit Sub
                     End If
@@ -70,7 +70,7 @@ Partial Public Class Form_SaisieFeuille
             Else
                 'cas de modif d'un officiel
                 SyncLock FeuilleEdite.officiels_vis.listeJou.SyncRoot
-                    j = FeuilleEdite.officiels_vis.listeJou(CDbl(baton(1)) - NBJOUEURS - 1)
+                    j = FeuilleEdite.officiels_vis.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1)
                     If Lic_Egale(e.licencie, j.lic) Then
                         Exit Sub
                     End If
@@ -82,47 +82,47 @@ Partial Public Class Form_SaisieFeuille
         If e.licencie.LIC_ID <= 0 Then
             ' Only a licensee without a positive ID is matched by the number typed in the row. A
             ' non-numeric entry is blanked before the lookup.
-            nomchamp = baton(0) + "_" + baton(1) + "_lic"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_lic"
             ' Unlike the helpers below, this indexing throws if the row's control does not exist.
             e.licencie.NumLicence = Controls.Find(nomchamp, True)(0).Text
             If Not IsNumeric(e.licencie.NumLicence) Then
                 e.licencie.NumLicence = ""
             End If
 
-            lac = Data.listelicencie.chercheNUM(e.licencie.NumLicence)
+            licChoisi = Data.listelicencie.chercheNUM(e.licencie.NumLicence)
 
             ' No licensee has that number, so the picked object becomes the record. It gets a
             ' generated ID and the row's names, upper-cased name and lower-cased first name.
-            If IsNothing(lac) Then
-                lac = e.licencie
-                lac.LIC_ID = Data.listelicencie.GenereID
-                nomchamp = baton(0) + "_" + baton(1) + "_nom"
-                lac.nom = Controls.Find(nomchamp, True)(0).Text.ToUpper
-                nomchamp = baton(0) + "_" + baton(1) + "_prenom"
-                lac.prenom = Controls.Find(nomchamp, True)(0).Text.ToLower
-                nomchamp = baton(0) + "_" + baton(1) + "_lic"
-                lac.NumLicence = Controls.Find(nomchamp, True)(0).Text
+            If IsNothing(licChoisi) Then
+                licChoisi = e.licencie
+                licChoisi.LIC_ID = Data.listelicencie.GenereID
+                nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_nom"
+                licChoisi.nom = Controls.Find(nomchamp, True)(0).Text.ToUpper
+                nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_prenom"
+                licChoisi.prenom = Controls.Find(nomchamp, True)(0).Text.ToLower
+                nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_lic"
+                licChoisi.NumLicence = Controls.Find(nomchamp, True)(0).Text
                 ' The licence number is cut to 13 characters, and the box is rewritten so the
                 ' screen matches the stored value.
-                If lac.NumLicence.Length > 13 Then
-                    lac.NumLicence = Controls.Find(nomchamp, True)(0).Text.Substring(0, 13)
-                    Controls.Find(nomchamp, True)(0).Text = lac.NumLicence
+                If licChoisi.NumLicence.Length > 13 Then
+                    licChoisi.NumLicence = Controls.Find(nomchamp, True)(0).Text.Substring(0, 13)
+                    Controls.Find(nomchamp, True)(0).Text = licChoisi.NumLicence
                 End If
             End If
         Else
             'cas où le licencié est partiel
-            lac = e.licencie
+            licChoisi = e.licencie
         End If
 
         ' Rebuilt because nomchamp was reused for the row's text fields above. trouve_lic_feuille
         ' needs the "JR_3"/"OR_1" form.
-        If CDbl(baton(1)) <= NBJOUEURS Then
-            nomchamp = "J" + baton(0) + "_" + baton(1)
+        If CDbl(nomcontrole(1)) <= NBJOUEURS Then
+            nomchamp = "J" + nomcontrole(0) + "_" + nomcontrole(1)
         Else
-            nomchamp = "O" + baton(0) + "_" + CStr(CDbl(baton(1)) - NBJOUEURS)
+            nomchamp = "O" + nomcontrole(0) + "_" + CStr(CDbl(nomcontrole(1)) - NBJOUEURS)
         End If
 
-        Trouve = trouve_lic_feuille(lac, nomchamp, Nothing)
+        Trouve = trouve_lic_feuille(licChoisi, nomchamp, Nothing)
 
 
         ' Ajout du test où on a OR et OR_1 d'utiliser la même licence
@@ -162,132 +162,132 @@ Partial Public Class Form_SaisieFeuille
         End If
 
         ' Either name alone is enough to show the names and enable the delete button.
-        If lac.nom <> "" Or lac.prenom <> "" Then
-            nomchamp = baton(0) + "_" + baton(1) + "_nom"
-            Controls.Find(nomchamp, True)(0).Text = lac.nom.ToUpper
-            nomchamp = baton(0) + "_" + baton(1) + "_prenom"
-            Controls.Find(nomchamp, True)(0).Text = lac.prenom.ToLower
-            nomchamp = baton(0) + "_" + baton(1) + "_buttondel"
+        If licChoisi.nom <> "" Or licChoisi.prenom <> "" Then
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_nom"
+            Controls.Find(nomchamp, True)(0).Text = licChoisi.nom.ToUpper
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_prenom"
+            Controls.Find(nomchamp, True)(0).Text = licChoisi.prenom.ToLower
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_buttondel"
             Libere_Champ(nomchamp)
         End If
 
         ' The row is enabled and the sheet data updated only when both names are present.
-        If Not (lac.nom = "" Or lac.prenom = "") Then
-            nomchamp = baton(0) + "_" + baton(1) + "_nom"
-            Controls.Find(nomchamp, True)(0).Text = lac.nom.ToUpper
+        If Not (licChoisi.nom = "" Or licChoisi.prenom = "") Then
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_nom"
+            Controls.Find(nomchamp, True)(0).Text = licChoisi.nom.ToUpper
             ' Fields are locked only for a licensee with a positive ID. Otherwise they stay
             ' editable so the entry can be corrected.
-            If lac.LIC_ID > 0 Then
+            If licChoisi.LIC_ID > 0 Then
                 Bloque_Champ(nomchamp)
             Else
                 Libere_Champ(nomchamp)
             End If
-            nomchamp = baton(0) + "_" + baton(1) + "_prenom"
-            Controls.Find(nomchamp, True)(0).Text = lac.prenom.ToLower
-            If lac.LIC_ID > 0 Then
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_prenom"
+            Controls.Find(nomchamp, True)(0).Text = licChoisi.prenom.ToLower
+            If licChoisi.LIC_ID > 0 Then
                 Bloque_Champ(nomchamp)
             Else
                 Libere_Champ(nomchamp)
             End If
-            nomchamp = baton(0) + "_" + baton(1) + "_lic"
-            Controls.Find(nomchamp, True)(0).Text = lac.NumLicence
-            If lac.LIC_ID > 0 Then
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_lic"
+            Controls.Find(nomchamp, True)(0).Text = licChoisi.NumLicence
+            If licChoisi.LIC_ID > 0 Then
                 Bloque_Champ(nomchamp)
             Else
                 Libere_Champ(nomchamp)
             End If
-            nomchamp = baton(0) + "_" + baton(1) + "_typlic"
-            Controls.Find(nomchamp, True)(0).Text = lac.AffTypeLic
-            nomchamp = baton(0) + "_" + baton(1) + "_NUM"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_typlic"
+            Controls.Find(nomchamp, True)(0).Text = licChoisi.AffTypeLic
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_NUM"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_BUTS"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_BUTS"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_7m"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_7m"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_tirs"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_tirs"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_arret"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_arret"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_avt"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_avt"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_ButtonBlessure"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_ButtonBlessure"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_exp"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_exp"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_2mn1"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_2mn1"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_2mn2"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_2mn2"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_2mn3"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_2mn3"
             Libere_Champ(nomchamp)
-            nomchamp = baton(0) + "_" + baton(1) + "_dis"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_dis"
             ' Clear the disqualification box before enabling it, so a previous occupant's state is
             ' not kept.
             Raz_ChampCheckBox(nomchamp)
             Libere_Champ(nomchamp)
             'on coche qu'on a une lic non paye
-            nomchamp = baton(0) + "_" + baton(1) + "_lnp"
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_lnp"
             ' The unpaid-licence flag is set both on the checkbox and on the licensee object.
             Set_ChampCheckBox(nomchamp)
-            lac.LNP = True
-            nomchamp = baton(0) + "_" + baton(1) + "_buttondel"
+            licChoisi.LNP = True
+            nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_buttondel"
             Libere_Champ(nomchamp)
 
-            If baton(0) = "R" Then
+            If nomcontrole(0) = "R" Then
                 'met à jour le score et les 2mn si besoin (c'est un joueur)
                 'en meme tps que l'objet
                 SyncLock FeuilleEdite.joueurs_rec.listeJou.SyncRoot
-                    If CDbl(baton(1)) <= NBJOUEURS Then
+                    If CDbl(nomcontrole(1)) <= NBJOUEURS Then
                         ' ReDim gives an upper bound equal to the slot number, so slot 5 on a
                         ' 3-element list makes indices 0..5. Only index 4 gets a new jou, and the
                         ' other added elements stay Nothing.
-                        If CDbl(baton(1)) > FeuilleEdite.joueurs_rec.listeJou.Count Then
+                        If CDbl(nomcontrole(1)) > FeuilleEdite.joueurs_rec.listeJou.Count Then
                             'il faut redimensionner le tableau
-                            ReDim Preserve FeuilleEdite.joueurs_rec.listeJou(CInt(baton(1)))
-                            FeuilleEdite.joueurs_rec.listeJou(CDbl(baton(1)) - 1) = New selrivan.jou
+                            ReDim Preserve FeuilleEdite.joueurs_rec.listeJou(CInt(nomcontrole(1)))
+                            FeuilleEdite.joueurs_rec.listeJou(CDbl(nomcontrole(1)) - 1) = New selrivan.jou
                         End If
-                        With FeuilleEdite.joueurs_rec.listeJou(CDbl(baton(1)) - 1)
+                        With FeuilleEdite.joueurs_rec.listeJou(CDbl(nomcontrole(1)) - 1)
                             'on modifie le joueur en place
                             .lic = New selrivan.lic
-                            ' The sheet entry holds the same lic object as lac, so the LNP flag
+                            ' The sheet entry holds the same lic object as licChoisi, so the LNP flag
                             ' set above is carried with it.
-                            .lic = lac
+                            .lic = licChoisi
                             ' With no captain index set yet, this row's "_exp" box is checked and
                             ' Chgt_Capitaine runs as if it had been clicked.
                             If FeuilleEdite.joueurs_rec.IndexCapt < 0 Then
-                                nomchamp = baton(0) + "_" + baton(1) + "_exp"
+                                nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_exp"
                                 Check_Champ(nomchamp)
                             End If
 
                             Dim ctrl As New ControleFeuille(FeuilleEdite)
-                            ctrl.controle_joueur(FeuilleEdite.joueurs_rec.listeJou(CDbl(baton(1)) - 1), FeuilleEdite.conclusion.EqRec, FeuilleEdite.joueurs_rec)
+                            ctrl.controle_joueur(FeuilleEdite.joueurs_rec.listeJou(CDbl(nomcontrole(1)) - 1), FeuilleEdite.conclusion.EqRec, FeuilleEdite.joueurs_rec)
                             ctrl.MsgBoxAnomalies()
                         End With
                     Else
-                        If CDbl(baton(1)) - NBJOUEURS > FeuilleEdite.officiels_rec.listeJou.Count Then
+                        If CDbl(nomcontrole(1)) - NBJOUEURS > FeuilleEdite.officiels_rec.listeJou.Count Then
                             'il faut redimensionner le tableau
-                            ReDim Preserve FeuilleEdite.officiels_rec.listeJou(CDbl(baton(1)) - NBJOUEURS)
-                            FeuilleEdite.officiels_rec.listeJou(CDbl(baton(1)) - NBJOUEURS - 1) = New selrivan.jou
+                            ReDim Preserve FeuilleEdite.officiels_rec.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS)
+                            FeuilleEdite.officiels_rec.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1) = New selrivan.jou
                         End If
-                        With FeuilleEdite.officiels_rec.listeJou(CDbl(baton(1)) - NBJOUEURS - 1)
+                        With FeuilleEdite.officiels_rec.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1)
                             'on modifie le joueur en place
                             .lic = New selrivan.lic
-                            .lic = lac
+                            .lic = licChoisi
                             ' pos is the 1-based position among officials, not the slot number.
-                            .pos = CDbl(baton(1)) - NBJOUEURS
+                            .pos = CDbl(nomcontrole(1)) - NBJOUEURS
                             ' Same rule for officials: with no responsible index set, this row's
                             ' "_exp" box is checked.
                             If FeuilleEdite.officiels_rec.IndexResp < 0 Then
-                                nomchamp = baton(0) + "_" + baton(1) + "_exp"
+                                nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_exp"
                                 Check_Champ(nomchamp)
                             End If
 
                             Dim ctrl As New ControleFeuille(FeuilleEdite)
-                            ctrl.controle_officiel(FeuilleEdite.officiels_rec.listeJou(CDbl(baton(1)) - NBJOUEURS - 1), FeuilleEdite.conclusion.EqRec)
+                            ctrl.controle_officiel(FeuilleEdite.officiels_rec.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1), FeuilleEdite.conclusion.EqRec)
                             ctrl.MsgBoxAnomalies()
                             ' The honorabilite check runs only for officials, after the anomalies
                             ' box.
-                            ctrl.controle_honorabilite(FeuilleEdite.officiels_rec.listeJou(CDbl(baton(1)) - NBJOUEURS - 1).lic)
+                            ctrl.controle_honorabilite(FeuilleEdite.officiels_rec.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1).lic)
                         End With
                     End If
                 End SyncLock
@@ -297,45 +297,45 @@ Partial Public Class Form_SaisieFeuille
                 ' Any side other than "R" is handled as visiting. Both player and official updates
                 ' here are done under the visiting players list lock.
                 SyncLock FeuilleEdite.joueurs_vis.listeJou.SyncRoot
-                    If CDbl(baton(1)) <= NBJOUEURS Then
-                        If CDbl(baton(1)) > FeuilleEdite.joueurs_vis.listeJou.Count Then
+                    If CDbl(nomcontrole(1)) <= NBJOUEURS Then
+                        If CDbl(nomcontrole(1)) > FeuilleEdite.joueurs_vis.listeJou.Count Then
                             'il faut redimensionner le tableau
-                            ReDim Preserve FeuilleEdite.joueurs_vis.listeJou(CInt(baton(1)))
-                            FeuilleEdite.joueurs_vis.listeJou(CDbl(baton(1)) - 1) = New selrivan.jou
+                            ReDim Preserve FeuilleEdite.joueurs_vis.listeJou(CInt(nomcontrole(1)))
+                            FeuilleEdite.joueurs_vis.listeJou(CDbl(nomcontrole(1)) - 1) = New selrivan.jou
                         End If
-                        With FeuilleEdite.joueurs_vis.listeJou(CDbl(baton(1)) - 1)
+                        With FeuilleEdite.joueurs_vis.listeJou(CDbl(nomcontrole(1)) - 1)
                             'on modifie le joueur en place
                             .lic = New selrivan.lic
-                            .lic = lac
+                            .lic = licChoisi
                             If FeuilleEdite.joueurs_vis.IndexCapt < 0 Then
-                                nomchamp = baton(0) + "_" + baton(1) + "_exp"
+                                nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_exp"
                                 Check_Champ(nomchamp)
                             End If
 
                             Dim ctrl As New ControleFeuille(FeuilleEdite)
-                            ctrl.controle_joueur(FeuilleEdite.joueurs_vis.listeJou(CDbl(baton(1)) - 1), FeuilleEdite.conclusion.EqVis, FeuilleEdite.joueurs_vis)
+                            ctrl.controle_joueur(FeuilleEdite.joueurs_vis.listeJou(CDbl(nomcontrole(1)) - 1), FeuilleEdite.conclusion.EqVis, FeuilleEdite.joueurs_vis)
                             ctrl.MsgBoxAnomalies()
                         End With
                     Else
-                        If CDbl(baton(1)) - NBJOUEURS > FeuilleEdite.officiels_vis.listeJou.Count Then
+                        If CDbl(nomcontrole(1)) - NBJOUEURS > FeuilleEdite.officiels_vis.listeJou.Count Then
                             'il faut redimensionner le tableau
-                            ReDim Preserve FeuilleEdite.officiels_vis.listeJou(CDbl(baton(1)) - NBJOUEURS)
-                            FeuilleEdite.officiels_vis.listeJou(CDbl(baton(1)) - NBJOUEURS - 1) = New selrivan.jou
+                            ReDim Preserve FeuilleEdite.officiels_vis.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS)
+                            FeuilleEdite.officiels_vis.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1) = New selrivan.jou
                         End If
-                        With FeuilleEdite.officiels_vis.listeJou(CDbl(baton(1)) - NBJOUEURS - 1)
+                        With FeuilleEdite.officiels_vis.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1)
                             'on modifie le joueur en place
                             .lic = New selrivan.lic
-                            .lic = lac
-                            .pos = CDbl(baton(1)) - NBJOUEURS
+                            .lic = licChoisi
+                            .pos = CDbl(nomcontrole(1)) - NBJOUEURS
                             If FeuilleEdite.officiels_vis.IndexResp < 0 Then
-                                nomchamp = baton(0) + "_" + baton(1) + "_exp"
+                                nomchamp = nomcontrole(0) + "_" + nomcontrole(1) + "_exp"
                                 Check_Champ(nomchamp)
                             End If
 
                             Dim ctrl As New ControleFeuille(FeuilleEdite)
-                            ctrl.controle_officiel(FeuilleEdite.officiels_vis.listeJou(CDbl(baton(1)) - NBJOUEURS - 1), FeuilleEdite.conclusion.EqVis)
+                            ctrl.controle_officiel(FeuilleEdite.officiels_vis.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1), FeuilleEdite.conclusion.EqVis)
                             ctrl.MsgBoxAnomalies()
-                            ctrl.controle_honorabilite(FeuilleEdite.officiels_vis.listeJou(CDbl(baton(1)) - NBJOUEURS - 1).lic)
+                            ctrl.controle_honorabilite(FeuilleEdite.officiels_vis.listeJou(CDbl(nomcontrole(1)) - NBJOUEURS - 1).lic)
                         End With
                     End If
                 End SyncLock
