@@ -353,7 +353,7 @@ Public Class Form_ChercheFeuille
         End Try
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles ButtonCreeRep.Click
+    Private Sub ButtonCreeRep_Click(sender As Object, e As EventArgs) Handles ButtonCreeRep.Click
         Cree_Sous_Repertoires("C:\fdme\www\nas\fdmetraite\")
 
 

@@ -179,13 +179,13 @@ Partial Public Class Form_FeuilleTable2
                             x += 1
                             ' The court grid is filled four per row and the bench two per row, in
                             ' the number order set by tri.
-                            If x >= 4 Then x = 0 : y += 1
+                            If x >= NBCOTAB Then x = 0 : y += 1
 
                         Else
                             obj.li = yBanc : obj.co = xBanc
                             TableBanc.Controls.Add(obj, xBanc, yBanc)
                             xBanc += 1
-                            If xBanc >= 2 Then xBanc = 0 : yBanc += 1
+                            If xBanc >= NBCOTABANC Then xBanc = 0 : yBanc += 1
                         End If
 
                         XML.MajJoueurXML(NoeudXMl, obj)

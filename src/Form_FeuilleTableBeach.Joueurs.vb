@@ -76,7 +76,7 @@ Partial Public Class Form_FeuilleTableBeach
                         TableJ.Controls.Add(feuillej, co, li)
                         XML.MajJoueurXML(node_root, feuillej)
                         co += 1
-                        If co >= 4 Then
+                        If co >= NBCOTAB Then
                             co = 0
                             li += 1
                         End If

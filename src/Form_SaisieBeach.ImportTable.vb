@@ -385,11 +385,11 @@ Partial Public Class Form_SaisieBeach
         local = Nothing
     End Sub
 
-    Private Sub V_1_2mn3_CheckedChanged(sender As Object, e As EventArgs) Handles V_1_2mn2.CheckedChanged
+    Private Sub V_1_2mn2_CheckedChanged(sender As Object, e As EventArgs) Handles V_1_2mn2.CheckedChanged
 
     End Sub
 
-    Private Sub Label_SF_Vis_Click(sender As Object, e As EventArgs) Handles Label_P1_Vis.Click
+    Private Sub Label_P1_Vis_Click(sender As Object, e As EventArgs) Handles Label_P1_Vis.Click
 
     End Sub
 End Class

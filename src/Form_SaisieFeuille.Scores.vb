@@ -250,7 +250,7 @@ Partial Public Class Form_SaisieFeuille
 
     End Sub
 
-    Private Sub FeuilleDeTableToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub ToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem2.Click
 
         OuvreFeuilleTable2()
 
@@ -288,7 +288,7 @@ Partial Public Class Form_SaisieFeuille
 
     End Sub
 
-    Private Sub off_9_Label_Click(sender As Object, e As EventArgs) Handles off_6_Label.Click
+    Private Sub off_6_Label_Click(sender As Object, e As EventArgs) Handles off_6_Label.Click
 
     End Sub
 End Class
