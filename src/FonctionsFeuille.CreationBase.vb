@@ -539,6 +539,15 @@ Partial Module FonctionsFeuille
 
     End Function
 
+    ''' <summary>Appends the RTF file's content to the end of the box, after what it already shows.</summary>
+    Sub AjouteRtf(Boite As RichTextBox, Fichier As String)
+        Using T_Rtb As New RichTextBox
+            T_Rtb.LoadFile(Fichier)
+            Boite.Select(Boite.TextLength, 0)
+            Boite.SelectedRtf = T_Rtb.Rtf
+        End Using
+    End Sub
+
     Function ResizeImage(image As Image, NewWidth As Integer, newHeight As Integer, Optional resol As Single = 150) As Image
         If IsNothing(image) = False Then
             ' The image is stretched to exactly the given size, so the aspect ratio is not kept.

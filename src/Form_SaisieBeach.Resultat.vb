@@ -234,13 +234,6 @@ Partial Public Class Form_SaisieBeach
         Button_Verif.Enabled = True
         Return Result_INV Or Result_Score_corr
     End Function
-    Private Sub AjouteRtf(Boite As RichTextBox, Fichier As String)
-        Using T_Rtb As New RichTextBox
-            T_Rtb.LoadFile(Fichier)
-            Boite.Select(Boite.TextLength, 0)
-            Boite.SelectedRtf = T_Rtb.Rtf
-        End Using
-    End Sub
     Private Sub VerifAuto()
         Cursor.Current = Cursors.WaitCursor
         My.Application.DoEvents()

@@ -570,13 +570,6 @@ Partial Public Class Form_SaisieFeuille
         Return retourINV Or retourScore
 
     End Function
-    Private Sub AjouteRtf(Boite As RichTextBox, Fichier As String)
-        Using T_Rtb As New RichTextBox
-            T_Rtb.LoadFile(Fichier)
-            Boite.Select(Boite.TextLength, 0)
-            Boite.SelectedRtf = T_Rtb.Rtf
-        End Using
-    End Sub
 
     ''' <summary>
     ''' Same check as the Verif button, but VisuAnomalie(True) is used and nothing waits for the
