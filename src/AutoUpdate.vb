@@ -152,7 +152,7 @@ Public Module AutoUpdate
                                                      , MsgBoxStyle.Information _
                                                      , "Mise à jour SaisieFeuilleHand")
 
-                    myWebClient.DownloadFile("http://downloads.example/Outils/install_feuille_de_match.exe", CONST_REPDATA & "install_feuille_de_match.exe")
+                    myWebClient.DownloadFile("https://downloads.example/Outils/install_feuille_de_match.exe", CONST_REPDATA & "install_feuille_de_match.exe")
                     Process.Start(CONST_REPDATA & "install_feuille_de_match.exe")
                     SaisieFeuilles.Close()
                 Else
@@ -348,7 +348,7 @@ Public Module AutoUpdate
     Public Sub SauveUsb(RepSauve As String)
         Try
             Form_VisuTelech.AddAction("Sauvegarde Fichier Installation install_feuille_de_match.exe")
-            MiseAjourUpload("http://downloads.example/Outils/install_feuille_de_match.exe", CONST_REPDATA & "install_feuille_de_match.exe")
+            MiseAjourUpload("https://downloads.example/Outils/install_feuille_de_match.exe", CONST_REPDATA & "install_feuille_de_match.exe")
             Cursor.Current = Cursors.WaitCursor
             If MajUsbFile(CONST_REPDATA & "install_feuille_de_match.exe", RepSauve & "install_feuille_de_match.exe") Or Not File.Exists(RepSauve & "VersionMaj.dat") Then
                 ' mise a jour du dat pour indiquer dans l'USB la derniere version charger sur le stick
