@@ -472,14 +472,14 @@ Partial Module FonctionsFeuille
             If Not IsNothing(UpFTP) Then
                 UpFTP.Abort()
             End If
-            Return False
+            Return True
 
         Catch ex As Exception
 
             If Not IsNothing(UpFTP) Then
                 UpFTP.Abort()
             End If
-            Return True
+            Return False
 
         End Try
 
