@@ -97,8 +97,8 @@ Partial Module Fonctions_pdf
         Dim para As New Paragraph
         Dim image As MigraDoc.DocumentObjectModel.Shapes.Image = para.AddImage(FonctionsFeuille.CONST_TEMPDIR & "/" & Nomfich & ".png")
 
-        If Not IsNothing(largeur) Then image.Width = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(largeur)
-        If Not IsNothing(hauteur) Then image.Height = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(hauteur)
+        If largeur <> 0 Then image.Width = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(largeur)
+        If hauteur <> 0 Then image.Height = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(hauteur)
         Return para
 
     End Function
@@ -160,8 +160,8 @@ Partial Module Fonctions_pdf
 
         Dim para As New Paragraph
         Dim image As MigraDoc.DocumentObjectModel.Shapes.Image = para.AddImage(FonctionsFeuille.CONST_REPDATA & "LogosComp/" & nomlogo)
-        If Not IsNothing(largeur) Then image.Width = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(largeur)
-        If Not IsNothing(hauteur) Then image.Height = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(hauteur)
+        If largeur <> 0 Then image.Width = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(largeur)
+        If hauteur <> 0 Then image.Height = MigraDoc.DocumentObjectModel.Unit.FromMillimeter(hauteur)
         Return para
     End Function
 
