@@ -224,8 +224,15 @@ Partial Public Class Form_SaisieFeuille
             If .sc_Tb_vis > 0 Then
                 Text_TBB.Text = .sc_Tb_vis
             End If
-            ' From here TableResult refers to the new panel, which took its anchor, size,
-            ' location, font and colours from the previous one.
+            ' The groups move into the new panel at the columns set above, and the new panel
+            ' takes the place of the previous one, whose anchor, size, location, font and colours
+            ' it took. From here TableResult refers to it.
+            For Each groupe As Control In TableResult.Controls.Cast(Of Control).ToArray()
+                table2.Controls.Add(groupe, table2.GetColumn(groupe), 0)
+            Next
+            TableResult.Parent.Controls.Add(table2)
+            TableResult.Parent.Controls.Remove(TableResult)
+            table2.ResumeLayout()
             TableResult = table2
             TableResult.Visible = True
             TableResult.PerformLayout()
