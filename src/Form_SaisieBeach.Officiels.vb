@@ -109,12 +109,13 @@ Partial Public Class Form_SaisieBeach
                 ' referee is actually entered.
                 If s1 = True And (arbit1 <> 0 Or arbit2 <> 0) Then Arbdes_sel1.Checked = True
                 ' A referee who differs from a designated one, and is himself a referee, marks the
-                ' pair as "other referee", unless already ticked as designated.
+                ' pair as "other referee", unless the entered pair is the designated one. A tick
+                ' left on designated by an earlier call does not count.
                 If arbit1 <> arbitc1 And arbit1 <> 0 And arbitc1 <> 0 Then
-                    If FeuilleEdite.arbitre1.EstArbitre = True Then If Arbdes_sel1.Checked = False Then Arbdes_sel2.Checked = True
+                    If FeuilleEdite.arbitre1.EstArbitre = True Then If s1 = False Then Arbdes_sel2.Checked = True
                 End If
                 If arbit2 <> arbitc2 And arbit2 <> 0 And arbitc2 <> 0 Then
-                    If FeuilleEdite.arbitre2.EstArbitre = True Then If Arbdes_sel1.Checked = False Then Arbdes_sel2.Checked = True
+                    If FeuilleEdite.arbitre2.EstArbitre = True Then If s1 = False Then Arbdes_sel2.Checked = True
                 End If
 
 

@@ -106,12 +106,13 @@ Partial Public Class Form_SaisieFeuille
                 ' matching ArbDes1 12, with no arbitre2 and no ArbDes2, checks option 1.
                 If Arb_soft_tempo And (Arb1_Id <> 0 Or Arb2_Id <> 0) Then Arbdes_sel1.Checked = True
                 ' A referee who differs from a nonzero designation and is a referee gives option
-                ' 2, unless option 1 was already checked.
+                ' 2, unless the entered pair is the designated one. A tick left on option 1 by an
+                ' earlier call does not count.
                 If (Arb1_Id <> ArbDes1_Id) And Arb1_Id <> 0 And ArbDes1_Id <> 0 Then
-                    If .arbitre1.EstArbitre Then If Arbdes_sel1.Checked = False Then Arbdes_sel2.Checked = True
+                    If .arbitre1.EstArbitre Then If Arb_soft_tempo = False Then Arbdes_sel2.Checked = True
                 End If
                 If (Arb2_Id <> ArbDes2_Id) And Arb2_Id <> 0 And ArbDes2_Id <> 0 Then
-                    If .arbitre2.EstArbitre Then If Arbdes_sel1.Checked = False Then Arbdes_sel2.Checked = True
+                    If .arbitre2.EstArbitre Then If Arb_soft_tempo = False Then Arbdes_sel2.Checked = True
                 End If
 
 
