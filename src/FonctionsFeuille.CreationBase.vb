@@ -338,20 +338,12 @@ Partial Module FonctionsFeuille
 
         Try
             Form_VisuTelech.AddAction("Début Import Données " & nomtable)
-            ' A failed DROP is ignored, as on a first import where the table does not exist yet.
-            strToControl = "DROP TABLE  [" & nomtable & "] "
-            cmd = New OleDbCommand(strToControl, connex)
-            cmd.ExecuteNonQuery()
-        Catch ex As Exception
-
-        End Try
-
-        Try
             'cree la table 
 
             Dim FileToDbIn As New StreamReader(CONST_REPDATA & nomfichcsv & ".csv")
             ' A first line starting with "ERREUR" means an error text came back instead of data.
-            ' The old table has already been dropped by then, so the base is left without it.
+            ' The old table is dropped only after this check, so it is kept in that case and when
+            ' the file is missing.
             If UCase(Left(FileToDbIn.ReadLine, 6)) = "ERREUR" Then
                 FileToDbIn.Close()
                 DeconnecteBase()
@@ -359,6 +351,14 @@ Partial Module FonctionsFeuille
             End If
 
             FileToDbIn.Close()
+            Try
+                ' A failed DROP is ignored, as on a first import where the table does not exist yet.
+                strToControl = "DROP TABLE  [" & nomtable & "] "
+                cmd = New OleDbCommand(strToControl, connex)
+                cmd.ExecuteNonQuery()
+            Catch ex As Exception
+
+            End Try
             ' The Jet text driver reads nomfichcsv.csv from CONST_REPDATA; "#csv" stands for
             ' ".csv" and HDR=Yes takes column names from the first line.
             strToControl = "SELECT * INTO [" & nomtable & "] " &

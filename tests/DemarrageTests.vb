@@ -18,4 +18,17 @@ Public Class DemarrageTests
         Dim etat As String = Programme.Evaluer(Function() Demarre.Principale.LabelEtat.Text)
         Assert.Contains("valmont", etat)
     End Sub
+
+    <Fact>
+    Public Sub UneReponseDErreurDuServeurLaisseLaTableEnPlace()
+        Programme.Executer(Sub()
+                               ConnecteBase("")
+                               Call New OleDb.OleDbCommand("CREATE TABLE essai_import (A INTEGER)", connex).ExecuteNonQuery()
+                               Call New OleDb.OleDbCommand("INSERT INTO essai_import (A) VALUES (1)", connex).ExecuteNonQuery()
+                               File.WriteAllText(CONST_REPDATA & "essai_import.csv", "ERREUR : fonction inconnue")
+                           End Sub)
+        Assert.False(Programme.Evaluer(Function() replace_table("essai_import", "essai_import", "")))
+        Assert.Equal(1, CInt(Programme.Valeur("SELECT count(*) FROM essai_import")))
+        Programme.Valeur("DROP TABLE essai_import")
+    End Sub
 End Class
