@@ -112,10 +112,11 @@ Partial Module FonctionsFeuille
                 Form_Connexion.ShowDialog()
                 Form_Connexion.BaseInit = False
             End If
-            ' A base opened under a different file name is renamed to the standard name, and the
-            ' connection string follows it, so the download fills the standard file.
+            ' A base opened under a different file name is moved to the standard name, replacing a
+            ' file already there, and the connection string follows it, so the download fills the
+            ' standard file.
             If Base_Locale <> CONST_REPDATA & CONST_NOMFICHDATA Then
-                My.Computer.FileSystem.RenameFile(Base_Locale, CONST_NOMFICHDATA)
+                My.Computer.FileSystem.MoveFile(Base_Locale, CONST_REPDATA & CONST_NOMFICHDATA, True)
                 NomBase = CONST_NOMFICHDATA
                 connex.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & CONST_REPDATA & CONST_NOMFICHDATA _
                 & ";Persist Security Info=True;Jet OLEDB:Database Password=" & PassUserDb
