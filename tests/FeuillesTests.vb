@@ -81,6 +81,9 @@ Public Class FeuillesTests
                                           Appelle(f, If(saisie.Contains("indkil"), "chgt_indkil", "chgt_indfct"), boite, EventArgs.Empty)
                                       Next
                                       Dim frais As Single() = {f.FeuilleEdite.frais_secretaire.Indkil, f.FeuilleEdite.frais_secretaire.Indfrais}
+                                      ' A match in two halves: the final score stands right after the half-time score.
+                                      Dim scoreFinal As Control = Champ(f, "TableGroupScore2")
+                                      Dim colonneFinale As Integer = CType(scoreFinal.Parent, TableLayoutPanel).GetColumn(scoreFinal)
                                       Champ(f, "Text_RA").Text = "28"
                                       Champ(f, "Text_RB").Text = "25"
                                       ' Checked as "Vérification Saisie Feuille" checks it, with no responsible official entered.
@@ -93,15 +96,20 @@ Public Class FeuillesTests
                                       Dim noms = {f.FeuilleEdite.conclusion.EqRec.nom, f.FeuilleEdite.conclusion.EqVis.nom, jr(0).nom, jv(0).nom}
                                       ' "Imprimer": the PDF is made and the form goes on where no viewer can be started.
                                       Appelle(f, "MenuFeuilleImprime_Click", Nothing, EventArgs.Empty)
+                                      ' A qualified referee entered in place of the designated one: "other referee".
+                                      Choisit(f, "Off_selected", "off_5", f.Licencie_arb.listeLic.First(Function(l) l IsNot Nothing AndAlso l.LIC_ID = 4100126))
+                                      Dim autreArbitre As Boolean = CType(Champ(f, "Arbdes_sel2"), RadioButton).Checked
                                       Ferme(f)
                                       ' Reopened as Form_SelectionFeuille reopens a saved sheet: the .fdme of the match.
                                       Dim relue As New selrivan.feuille(IDCONC)
                                       relue.InitConc(relue.conclusion)
                                       Dim fichier As String = relue.NomFichSveExistant
                                       relue.lit_fdme(fichier)
-                                      Return New With {doublon, erreurControle, sigAvant, sigApres, frais, pdf, noms, fichier, relue, .lics = {jr(0).LIC_ID, jr(1).LIC_ID, jv(0).LIC_ID, jr(3).LIC_ID}}
+                                      Return New With {doublon, autreArbitre, colonneFinale, erreurControle, sigAvant, sigApres, frais, pdf, noms, fichier, relue, .lics = {jr(0).LIC_ID, jr(1).LIC_ID, jv(0).LIC_ID, jr(3).LIC_ID}}
                                   End Function)
         Assert.True(r.doublon)
+        Assert.True(r.autreArbitre)
+        Assert.Equal(1, r.colonneFinale)
         Assert.Equal("", r.erreurControle)
         Assert.False(r.sigAvant)
         Assert.True(r.sigApres)
@@ -148,6 +156,8 @@ Public Class FeuillesTests
                                       Appelle(f, "SauvegardeFDME", False)
                                       Dim pdf As String = CONST_REPFEUILLES & "Pdf/" & f.FeuilleEdite.GenereNomFich() & ".pdf"
                                       Dim noms = {f.FeuilleEdite.conclusion.EqRec.nom, f.FeuilleEdite.conclusion.EqVis.nom, jr(0).nom, jv(0).nom}
+                                      Choisit(f, "Off_selected", "off_8", f.Licencie_arb.listeLic.First(Function(l) l IsNot Nothing AndAlso l.LIC_ID = 4100130))
+                                      Dim autreArbitre As Boolean = CType(Champ(f, "Arbdes_sel2"), RadioButton).Checked
                                       Ferme(f)
                                       Dim relue As New selrivan.feuille(IDCONC)
                                       relue.InitConc(relue.conclusion)
@@ -160,7 +170,7 @@ Public Class FeuillesTests
                                       Dim sigRec As Boolean = Champ(g, "Button_Sig_Rec").Enabled
                                       Dim signataire As Integer = If(g.FeuilleEdite.sign_rec.lic Is Nothing, 0, g.FeuilleEdite.sign_rec.lic.LIC_ID)
                                       Ferme(g)
-                                      Return New With {pdf, noms, relue, sets, affiche, sigRec, signataire, .lics = {jr(0).LIC_ID, jv(0).LIC_ID, jr(2).LIC_ID}}
+                                      Return New With {pdf, noms, relue, autreArbitre, sets, affiche, sigRec, signataire, .lics = {jr(0).LIC_ID, jv(0).LIC_ID, jr(2).LIC_ID}}
                                   End Function)
         With r.relue
             Assert.True(.EstBeach)
@@ -172,6 +182,7 @@ Public Class FeuillesTests
         End With
         Assert.Equal(1, CInt(Programme.Valeur("SELECT count(*) FROM feuilles WHERE CON_ID=" & 80203)))
         Assert.Equal("4 7", r.affiche)
+        Assert.True(r.autreArbitre)
         Assert.True(r.sigRec)
         ' The base names the responsible official who signed, not the captain.
         Assert.Equal(r.lics(2), r.signataire)
