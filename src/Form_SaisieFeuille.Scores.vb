@@ -231,7 +231,7 @@ Partial Public Class Form_SaisieFeuille
                 table2.Controls.Add(groupe, table2.GetColumn(groupe), 0)
             Next
             TableResult.Parent.Controls.Add(table2)
-            TableResult.Parent.Controls.Remove(TableResult)
+            TableResult.Dispose()
             table2.ResumeLayout()
             TableResult = table2
             TableResult.Visible = True

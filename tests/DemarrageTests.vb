@@ -21,12 +21,9 @@ Public Class DemarrageTests
 
     <Fact>
     Public Sub UneReponseDErreurDuServeurLaisseLaTableEnPlace()
-        Programme.Executer(Sub()
-                               ConnecteBase("")
-                               Call New OleDb.OleDbCommand("CREATE TABLE essai_import (A INTEGER)", connex).ExecuteNonQuery()
-                               Call New OleDb.OleDbCommand("INSERT INTO essai_import (A) VALUES (1)", connex).ExecuteNonQuery()
-                               File.WriteAllText(CONST_REPDATA & "essai_import.csv", "ERREUR : fonction inconnue")
-                           End Sub)
+        Programme.Valeur("CREATE TABLE essai_import (A INTEGER)")
+        Programme.Valeur("INSERT INTO essai_import (A) VALUES (1)")
+        File.WriteAllText(Programme.Evaluer(Function() CONST_REPDATA) & "essai_import.csv", "ERREUR : fonction inconnue")
         Assert.False(Programme.Evaluer(Function() replace_table("essai_import", "essai_import", "")))
         Assert.Equal(1, CInt(Programme.Valeur("SELECT count(*) FROM essai_import")))
         Programme.Valeur("DROP TABLE essai_import")
